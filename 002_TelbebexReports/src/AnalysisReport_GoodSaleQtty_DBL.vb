@@ -1,0 +1,260 @@
+Imports Telbebex.CommonReportModule
+Public Class AnalysisReport_GoodSaleQtty_DBL
+    Inherits Telbebex.Reports.BaseClasses.BaseDBLayer
+
+    Protected Overrides Sub GenerateSelectStatement()
+        m_ColumnCounter = 0
+        'Вземане информация за стоки
+        m_sSQL = "SELECT "
+        If Config.CodeSort Then
+            m_sSQL &= "CASE IsNumeric(goods.Code) " & _
+            "WHEN 1 THEN CAST(goods.Code AS float) ELSE 0 END AS CodeSort, "
+        Else
+            m_sSQL &= "goods.Code AS CodeSort, "
+        End If
+        m_ColumnCounter += 1
+        If pDateFrom.InSELECT Then
+            m_sSQL &= "operations.Date AS [Date], "
+            m_ColumnCounter += 1
+        End If
+        m_sSQL &= "goods.Code AS [Code], "
+        m_ColumnCounter += 1
+        m_sSQL &= "goods.ID AS [ItemID], "
+        m_ColumnCounter += 1
+        m_sSQL &= "goods.Name AS [GoodName], "
+        m_ColumnCounter += 1
+        If pGoodBarCode.InSELECT Then
+            m_sSQL &= " goods.Barcode1 AS [Barcode1], goods.Barcode2 AS [Barcode2], goods.Barcode3 AS [Barcode3], "
+            m_ColumnCounter += 3
+        End If
+        If pGoodCatalog.InSELECT Then
+            m_sSQL &= " goods.Catalog1 AS [Catalog1], goods.Catalog2 AS [Catalog2], goods.Catalog3 AS [Catalog3], "
+            m_ColumnCounter += 3
+        End If
+        If Config.Lot Then
+            If pOperationLot.InSELECT Then
+                m_sSQL &= "operations.Lot AS [Lot], "
+                m_ColumnCounter += 1
+            End If
+            If pLotSerial.InSELECT Then
+                m_sSQL &= "lots.SerialNo AS [SerialNo], "
+                m_ColumnCounter += 1
+            End If
+
+            If pLotProductionDateFrom.InSELECT Then
+                m_sSQL &= "lots.ProductionDate AS [ProductionDate], "
+                m_ColumnCounter += 1
+            End If
+
+            If pLotEndDateFrom.InSELECT Then
+                m_sSQL &= "lots.EndDate AS [EndDate], "
+                m_ColumnCounter += 1
+            End If
+
+            If pLotLocation.InSELECT Then
+                m_sSQL &= "lots.Location AS [Location], "
+                m_ColumnCounter += 1
+            End If
+        End If
+        If pObjectName.InSELECT Then
+            m_sSQL &= "objects.ID AS [LocationID], "
+            m_ColumnCounter += 1
+            m_sSQL &= "objects.Name AS [Object], "
+            m_ColumnCounter += 1
+        End If
+
+        If pUserName.InSELECT Then
+            m_sSQL &= "users.Name AS [UserName], "
+            m_ColumnCounter += 1
+        End If
+        If pPartnerCompany.InSELECT Then
+            m_sSQL &= "partners.ID AS [PartnerID], "
+            m_ColumnCounter += 1
+            m_sSQL &= "partners.Company AS [Partner], "
+            m_ColumnCounter += 1
+        End If
+        If pPartnerGroup.InSELECT Then
+            m_sSQL &= " partnersgroups.Code AS [PartnerGroupCode],"
+            m_ColumnCounter += 1
+            m_sSQL &= " partnersgroups.name AS [PartnerGroupName],"
+            m_ColumnCounter += 1
+        End If
+
+        m_sSQL &= "goods.Measure1 AS Measure1, "
+        m_sSQL &= "SUM(operations.Qtty)  AS [SaleQtty]"
+        m_ColumnCounter += 2
+        If m_sSQL.Substring(m_sSQL.Length - 2).Contains(",") Then
+            m_sSQL = m_sSQL.Substring(0, m_sSQL.Length - 2)
+        End If
+    End Sub
+
+
+    Protected Overrides Sub GenerateFromStatement()
+        If Config.Lot = True Then
+            m_fSQL = " FROM (((((operations LEFT JOIN goods ON operations.GoodID=goods.ID)" 'Стоки
+            m_fSQL &= " LEFT JOIN partners ON operations.PartnerID=partners.ID)" 'Партньори
+            m_fSQL &= " LEFT JOIN partnersgroups ON ABS(partners.GroupID) = partnersgroups.ID)" 'Групи партньори
+            m_fSQL &= " LEFT JOIN objects ON operations.ObjectID=objects.ID)" 'Обекти
+            m_fSQL &= " LEFT JOIN users ON operations.OperatorID=users.ID)" 'Потребители
+            m_fSQL &= " LEFT JOIN lots ON lots.ID = operations.LotID"
+        Else
+            m_fSQL = " FROM ((((operations LEFT JOIN goods ON operations.GoodID=goods.ID)" 'Стоки
+            m_fSQL &= " LEFT JOIN partners ON operations.PartnerID=partners.ID)" 'Партньори
+            m_fSQL &= " LEFT JOIN partnersgroups ON ABS(partners.GroupID) = partnersgroups.ID)" 'Групи партньори
+            m_fSQL &= " LEFT JOIN objects ON operations.ObjectID=objects.ID)" 'Обекти
+            m_fSQL &= " LEFT JOIN users ON operations.OperatorID=users.ID"   'Потребители
+        End If
+    End Sub
+
+    Protected Overrides Sub GenerateWhereStatement()
+        m_wSQL = " WHERE "
+        m_wSQL &= "operations.PartnerID <> 0 AND "
+        If Not pDateFrom.Empty Then
+            m_wSQL &= "operations.Date >= '" & m_dbApplication.ParseInputParameter(pDateFrom.ParameterText, False) & "' AND "
+        End If
+        If Not pDateTo.Empty Then
+            m_wSQL &= "operations.Date <= '" & m_dbApplication.ParseInputParameter(pDateTo.ParameterText, False) & "' AND "
+        End If
+        If Not pGoodCode.Empty Then
+            m_wSQL &= "goods.Code LIKE '" & m_dbApplication.ParseInputParameter(pGoodCode.ParameterText, False) & "%' AND "
+        End If
+        If Not pGoodName.Empty Then
+            m_wSQL &= "goods.Name LIKE '" & m_dbApplication.ParseInputParameter(pGoodName.ParameterText, False) & "%' AND "
+        End If
+        If Not pGoodBarCode.Empty Then
+            m_wSQL &= "(goods.Barcode1 LIKE '" & m_dbApplication.ParseInputParameter(pGoodBarCode.ParameterText, False) & "%' OR " & _
+            "goods.Barcode2 LIKE '" & m_dbApplication.ParseInputParameter(pGoodBarCode.ParameterText, False) & "%' OR " & _
+            "goods.Barcode3 LIKE '%" & m_dbApplication.ParseInputParameter(pGoodBarCode.ParameterText, False) & "%') AND "
+        End If
+        If Not pGoodCatalog.Empty Then
+            m_wSQL &= "(goods.Catalog1 LIKE '" & m_dbApplication.ParseInputParameter(pGoodCatalog.ParameterText, False) & "%' OR " & _
+            "goods.Catalog2 LIKE '" & m_dbApplication.ParseInputParameter(pGoodCatalog.ParameterText, False) & "%' OR " & _
+            "goods.Catalog3 LIKE '" & m_dbApplication.ParseInputParameter(pGoodCatalog.ParameterText, False) & "%') AND "
+        End If
+        If Not pObjectName.Empty Then
+            m_wSQL &= "objects.Name LIKE '" & m_dbApplication.ParseInputParameter(pObjectName.ParameterText, False) & "%' AND "
+        End If
+        If Not pUserName.Empty Then
+            m_wSQL &= "users.Name LIKE '" & m_dbApplication.ParseInputParameter(pUserName.ParameterText, False) & "%' AND "
+        End If
+        If Not pPartnerCompany.Empty Then
+            m_wSQL &= "partners.Company LIKE '" & m_dbApplication.ParseInputParameter(pPartnerCompany.ParameterText, False) & "%' AND "
+        End If
+        If Not pPartnerGroup.Empty Then
+            m_wSQL &= " partnersgroups.Code LIKE '" & m_dbApplication.ParseInputParameter(pPartnerGroup.ParameterText, False) & "%' AND "
+        End If
+        If Config.Lot Then
+            If Not pOperationLot.Empty Then
+                m_wSQL &= "operations.Lot LIKE '" & m_dbApplication.ParseInputParameter(pOperationLot.ParameterText, False) & "%' AND "
+            End If
+            If Not pLotSerial.Empty Then
+                m_wSQL &= " lots.SerialNo LIKE '" & m_dbApplication.ParseInputParameter(pLotSerial.ParameterText, False) & "%' AND "
+            End If
+            If Not pLotLocation.Empty Then
+                m_wSQL &= " lots.Location LIKE '" & m_dbApplication.ParseInputParameter(pLotLocation.ParameterText, False) & "%' AND "
+            End If
+            If Not pLotProductionDateFrom.Empty Then
+                m_wSQL &= "lots.ProductionDate >= '" & m_dbApplication.ParseInputParameter(pLotProductionDateFrom.ParameterText, False) & "' AND "
+            End If
+            If Not pLotProductionDateTo.Empty Then
+                m_wSQL &= "lots.ProductionDate <= '" & m_dbApplication.ParseInputParameter(pLotProductionDateTo.ParameterText, False) & "' AND "
+            End If
+
+            If Not pLotEndDateFrom.Empty Then
+                m_wSQL &= "lots.EndDate >= '" & m_dbApplication.ParseInputParameter(pLotEndDateFrom.ParameterText, False) & "' AND "
+            End If
+            If Not pLotEndDateTo.Empty Then
+                m_wSQL &= "lots.EndDate <= '" & m_dbApplication.ParseInputParameter(pLotEndDateTo.ParameterText, False) & "' AND "
+            End If
+        End If
+        m_wSQL &= "(operations.OperType = " & OperationType.ReturnsFromBuyers & " OR " & _
+                          "operations.OperType = " & OperationType.SoldGoodsAndServices & ")"
+        If m_wSQL.Substring(m_wSQL.Length - 4).Contains("AND") Then
+            m_wSQL = m_wSQL.Substring(0, m_wSQL.Length - 4)
+        End If
+    End Sub
+
+
+    Protected Overrides Sub GenerateGroupByStatement()
+
+        m_gSQL = " GROUP BY goods.ID, goods.Name, goods.Code, goods.Measure1 "
+
+        If pDateFrom.InSELECT Then
+            m_gSQL &= ", operations.Date"
+        End If
+        If pGoodBarCode.InSELECT Then
+            m_gSQL &= ", goods.Barcode1, goods.Barcode2, goods.Barcode3"
+        End If
+        If pGoodCatalog.InSELECT Then
+            m_gSQL &= ", goods.Catalog1, goods.Catalog2, goods.Catalog3"
+        End If
+        If Config.Lot Then
+            If pOperationLot.InSELECT Then
+                m_gSQL &= ", operations.Lot "
+            End If
+
+            If pLotSerial.InSELECT Then
+                m_gSQL &= ", lots.SerialNo "
+            End If
+
+            If pLotProductionDateFrom.InSELECT Then
+                m_gSQL &= ", lots.ProductionDate "
+            End If
+
+            If pLotEndDateFrom.InSELECT Then
+                m_gSQL &= ", lots.EndDate "
+            End If
+
+            If pLotLocation.InSELECT Then
+                m_gSQL &= ", lots.Location "
+            End If
+        End If
+        If pPartnerCompany.InSELECT Then
+            m_gSQL &= ", partners.ID, partners.Company"
+        End If
+        If pPartnerGroup.InSELECT Then
+            m_gSQL &= ", partnersgroups.Code"
+            m_gSQL &= ", partnersgroups.Name"
+        End If
+        If pObjectName.InSELECT Then
+            m_gSQL &= ", objects.ID, objects.Name"
+        End If
+
+        If pUserName.InSELECT Then
+            m_gSQL &= ", users.Name"
+        End If
+
+    End Sub
+
+    Protected Overrides Sub GenerateOrderbyStatement()
+
+        m_oSQL = " ORDER BY "
+        Select Case CInt(pSortBy.Parameter)
+            Case Nomenclatures.NomenclatureSort.BySaleQtty
+                m_oSQL &= m_ColumnCounter.ToString() & " DESC, goods.Name, 1"
+            Case Nomenclatures.NomenclatureSort.ByGoodName
+                m_oSQL &= " goods.Name, 1 "
+            Case Nomenclatures.NomenclatureSort.ByGoodCode
+                m_oSQL &= " 1, goods.Name "
+            Case Nomenclatures.NomenclatureSort.ByPartnerCompany
+                If pPartnerCompany.InSELECT Then
+                    m_oSQL &= "partners.Company, goods.Name, 1"
+                Else
+                    m_oSQL &= m_ColumnCounter.ToString() & " DESC, goods.Name, 1"
+                End If
+            Case Nomenclatures.NomenclatureSort.ByObject
+                If pObjectName.InSELECT Then
+                    m_oSQL &= "objects.Name, goods.Name, 1"
+                Else
+                    m_oSQL &= m_ColumnCounter.ToString() & " DESC, goods.Name, 1"
+                End If
+            Case Nomenclatures.NomenclatureSort.ByUser
+                If pUserName.InSELECT Then
+                    m_oSQL &= "users.Name, goods.Name, 1"
+                Else
+                    m_oSQL &= m_ColumnCounter.ToString() & " DESC, goods.Name, 1"
+                End If
+        End Select
+    End Sub
+
+End Class

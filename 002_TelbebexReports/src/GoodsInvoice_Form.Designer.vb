@@ -1,0 +1,810 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class GoodsInvoice_Form
+    Inherits Telbebex.Reports.BaseClasses.StandartReportsFilterForm
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.chbOperationType = New Telbebex.Controls.MICheckBox()
+        Me.lblOperation = New Telbebex.Controls.MILabel()
+        Me.chbInvoice = New Telbebex.Controls.MICheckBox()
+        Me.tbInvoiceTo = New Telbebex.Controls.MITextBox(Me.components)
+        Me.tbInvoiceFrom = New Telbebex.Controls.MITextBox(Me.components)
+        Me.lblInvoice = New Telbebex.Controls.MILabel()
+        Me.lblSort = New Telbebex.Controls.MILabel()
+        Me.chbUser = New Telbebex.Controls.MICheckBox()
+        Me.tbUser = New Telbebex.Controls.MITextBox(Me.components)
+        Me.lblUser = New Telbebex.Controls.MILabel()
+        Me.chbPartner = New Telbebex.Controls.MICheckBox()
+        Me.tbPartner = New Telbebex.Controls.MITextBox(Me.components)
+        Me.lblPartner = New Telbebex.Controls.MILabel()
+        Me.chbCatalog = New Telbebex.Controls.MICheckBox()
+        Me.tbCatalog = New Telbebex.Controls.MITextBox(Me.components)
+        Me.lblCatalog = New Telbebex.Controls.MILabel()
+        Me.chbBarcode = New Telbebex.Controls.MICheckBox()
+        Me.tbBarCode = New Telbebex.Controls.MITextBox(Me.components)
+        Me.lblBarcode = New Telbebex.Controls.MILabel()
+        Me.tbGood = New Telbebex.Controls.MITextBox(Me.components)
+        Me.lblGoodName = New Telbebex.Controls.MILabel()
+        Me.tbGoodCode = New Telbebex.Controls.MITextBox(Me.components)
+        Me.lblGoodCode = New Telbebex.Controls.MILabel()
+        Me.tbDateTo = New Telbebex.Controls.MITextBox(Me.components)
+        Me.tbDateFrom = New Telbebex.Controls.MITextBox(Me.components)
+        Me.lblDate = New Telbebex.Controls.MILabel()
+        Me.lblObject = New Telbebex.Controls.MILabel()
+        Me.cmbObject = New Telbebex.Controls.MIComboBox()
+        Me.chbObject = New Telbebex.Controls.MICheckBox()
+        Me.cmbOperationType = New Telbebex.Controls.MIComboBox()
+        Me.cmbSort = New Telbebex.Controls.MIComboBox()
+        Me.lblDateRangeGlyph = New Telbebex.Controls.MILabel()
+        Me.lblInvoiceRangeGlyph = New Telbebex.Controls.MILabel()
+        Me.pnlLots = New Telbebex.Controls.MIPanel()
+        Me.lblEndDateRangeGlyph = New Telbebex.Controls.MILabel()
+        Me.lblProductionDateRangeGlyph = New Telbebex.Controls.MILabel()
+        Me.chbEndDate = New Telbebex.Controls.MICheckBox()
+        Me.chbProductionDate = New Telbebex.Controls.MICheckBox()
+        Me.chbLocation = New Telbebex.Controls.MICheckBox()
+        Me.tbLocation = New Telbebex.Controls.MITextBox(Me.components)
+        Me.lblLotLocation = New Telbebex.Controls.MILabel()
+        Me.tbEndDateTo = New Telbebex.Controls.MITextBox(Me.components)
+        Me.tbEndDateFrom = New Telbebex.Controls.MITextBox(Me.components)
+        Me.lblEndDate = New Telbebex.Controls.MILabel()
+        Me.tbProductionDateTo = New Telbebex.Controls.MITextBox(Me.components)
+        Me.tbProductionDateFrom = New Telbebex.Controls.MITextBox(Me.components)
+        Me.lblProductionDate = New Telbebex.Controls.MILabel()
+        Me.chbSerial = New Telbebex.Controls.MICheckBox()
+        Me.tbSerial = New Telbebex.Controls.MITextBox(Me.components)
+        Me.lblSerial = New Telbebex.Controls.MILabel()
+        Me.chbLot = New Telbebex.Controls.MICheckBox()
+        Me.tbLot = New Telbebex.Controls.MITextBox(Me.components)
+        Me.lblLot = New Telbebex.Controls.MILabel()
+        Me.pnlLots.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'btnClear
+        '
+        Me.btnClear.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(223, Byte), Integer), CType(CType(227, Byte), Integer))
+        Me.btnClear.Text = "Изчистване"
+        '
+        'btnCancel
+        '
+        Me.btnCancel.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(223, Byte), Integer), CType(CType(227, Byte), Integer))
+        Me.btnCancel.Text = "Отказ"
+        '
+        'btnOK
+        '
+        Me.btnOK.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(223, Byte), Integer), CType(CType(227, Byte), Integer))
+        Me.btnOK.Text = "ОК"
+        '
+        'chbOperationType
+        '
+        Me.chbOperationType.Anchor = System.Windows.Forms.AnchorStyles.Bottom
+        Me.chbOperationType.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.chbOperationType.Location = New System.Drawing.Point(327, 343)
+        Me.chbOperationType.Name = "chbOperationType"
+        Me.chbOperationType.Size = New System.Drawing.Size(15, 18)
+        Me.chbOperationType.TabIndex = 30
+        Me.chbOperationType.UseVisualStyleBackColor = True
+        '
+        'lblOperation
+        '
+        Me.lblOperation.Anchor = System.Windows.Forms.AnchorStyles.Bottom
+        Me.lblOperation.AutoSize = True
+        Me.lblOperation.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.lblOperation.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.lblOperation.Location = New System.Drawing.Point(3, 345)
+        Me.lblOperation.Name = "lblOperation"
+        Me.lblOperation.Size = New System.Drawing.Size(57, 13)
+        Me.lblOperation.TabIndex = 206
+        Me.lblOperation.Text = "Операция"
+        '
+        'chbInvoice
+        '
+        Me.chbInvoice.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.chbInvoice.Location = New System.Drawing.Point(327, 31)
+        Me.chbInvoice.Name = "chbInvoice"
+        Me.chbInvoice.Size = New System.Drawing.Size(15, 18)
+        Me.chbInvoice.TabIndex = 4
+        Me.chbInvoice.UseVisualStyleBackColor = True
+        '
+        'tbInvoiceTo
+        '
+        Me.tbInvoiceTo.BrowseButton = False
+        Me.tbInvoiceTo.EnableEmpty = True
+        Me.tbInvoiceTo.IsOperational = False
+        Me.tbInvoiceTo.Location = New System.Drawing.Point(230, 30)
+        Me.tbInvoiceTo.Name = "tbInvoiceTo"
+        Me.tbInvoiceTo.NumbersOnly = True
+        Me.tbInvoiceTo.Size = New System.Drawing.Size(91, 20)
+        Me.tbInvoiceTo.TabIndex = 3
+        Me.tbInvoiceTo.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'tbInvoiceFrom
+        '
+        Me.tbInvoiceFrom.BrowseButton = False
+        Me.tbInvoiceFrom.EnableEmpty = True
+        Me.tbInvoiceFrom.IsOperational = False
+        Me.tbInvoiceFrom.Location = New System.Drawing.Point(105, 30)
+        Me.tbInvoiceFrom.Name = "tbInvoiceFrom"
+        Me.tbInvoiceFrom.NumbersOnly = True
+        Me.tbInvoiceFrom.Size = New System.Drawing.Size(112, 20)
+        Me.tbInvoiceFrom.TabIndex = 2
+        Me.tbInvoiceFrom.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'lblInvoice
+        '
+        Me.lblInvoice.AutoSize = True
+        Me.lblInvoice.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.lblInvoice.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.lblInvoice.Location = New System.Drawing.Point(3, 33)
+        Me.lblInvoice.Name = "lblInvoice"
+        Me.lblInvoice.Size = New System.Drawing.Size(66, 13)
+        Me.lblInvoice.TabIndex = 204
+        Me.lblInvoice.Text = "Фактура №"
+        '
+        'lblSort
+        '
+        Me.lblSort.Anchor = System.Windows.Forms.AnchorStyles.Bottom
+        Me.lblSort.AutoSize = True
+        Me.lblSort.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.lblSort.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.lblSort.Location = New System.Drawing.Point(3, 369)
+        Me.lblSort.Name = "lblSort"
+        Me.lblSort.Size = New System.Drawing.Size(61, 13)
+        Me.lblSort.TabIndex = 203
+        Me.lblSort.Text = "Сортиране"
+        '
+        'chbUser
+        '
+        Me.chbUser.Anchor = System.Windows.Forms.AnchorStyles.Bottom
+        Me.chbUser.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.chbUser.Location = New System.Drawing.Point(327, 319)
+        Me.chbUser.Name = "chbUser"
+        Me.chbUser.Size = New System.Drawing.Size(15, 18)
+        Me.chbUser.TabIndex = 28
+        Me.chbUser.UseVisualStyleBackColor = True
+        '
+        'tbUser
+        '
+        Me.tbUser.Anchor = System.Windows.Forms.AnchorStyles.Bottom
+        Me.tbUser.BrowseButton = True
+        Me.tbUser.EnableEmpty = True
+        Me.tbUser.IsOperational = False
+        Me.tbUser.Location = New System.Drawing.Point(105, 318)
+        Me.tbUser.Name = "tbUser"
+        Me.tbUser.NumbersOnly = False
+        Me.tbUser.Size = New System.Drawing.Size(219, 20)
+        Me.tbUser.TabIndex = 27
+        '
+        'lblUser
+        '
+        Me.lblUser.Anchor = System.Windows.Forms.AnchorStyles.Bottom
+        Me.lblUser.AutoSize = True
+        Me.lblUser.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.lblUser.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.lblUser.Location = New System.Drawing.Point(3, 321)
+        Me.lblUser.Name = "lblUser"
+        Me.lblUser.Size = New System.Drawing.Size(67, 13)
+        Me.lblUser.TabIndex = 202
+        Me.lblUser.Text = "Потребител"
+        '
+        'chbPartner
+        '
+        Me.chbPartner.Anchor = System.Windows.Forms.AnchorStyles.Bottom
+        Me.chbPartner.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.chbPartner.Location = New System.Drawing.Point(327, 271)
+        Me.chbPartner.Name = "chbPartner"
+        Me.chbPartner.Size = New System.Drawing.Size(15, 18)
+        Me.chbPartner.TabIndex = 24
+        Me.chbPartner.UseVisualStyleBackColor = True
+        '
+        'tbPartner
+        '
+        Me.tbPartner.Anchor = System.Windows.Forms.AnchorStyles.Bottom
+        Me.tbPartner.BrowseButton = True
+        Me.tbPartner.EnableEmpty = True
+        Me.tbPartner.IsOperational = False
+        Me.tbPartner.Location = New System.Drawing.Point(105, 270)
+        Me.tbPartner.Name = "tbPartner"
+        Me.tbPartner.NumbersOnly = False
+        Me.tbPartner.Size = New System.Drawing.Size(219, 20)
+        Me.tbPartner.TabIndex = 23
+        '
+        'lblPartner
+        '
+        Me.lblPartner.Anchor = System.Windows.Forms.AnchorStyles.Bottom
+        Me.lblPartner.AutoSize = True
+        Me.lblPartner.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.lblPartner.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.lblPartner.Location = New System.Drawing.Point(3, 273)
+        Me.lblPartner.Name = "lblPartner"
+        Me.lblPartner.Size = New System.Drawing.Size(56, 13)
+        Me.lblPartner.TabIndex = 201
+        Me.lblPartner.Text = "Партньор"
+        '
+        'chbCatalog
+        '
+        Me.chbCatalog.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.chbCatalog.Location = New System.Drawing.Point(327, 127)
+        Me.chbCatalog.Name = "chbCatalog"
+        Me.chbCatalog.Size = New System.Drawing.Size(15, 18)
+        Me.chbCatalog.TabIndex = 10
+        Me.chbCatalog.UseVisualStyleBackColor = True
+        '
+        'tbCatalog
+        '
+        Me.tbCatalog.BrowseButton = False
+        Me.tbCatalog.EnableEmpty = True
+        Me.tbCatalog.IsOperational = False
+        Me.tbCatalog.Location = New System.Drawing.Point(105, 126)
+        Me.tbCatalog.Name = "tbCatalog"
+        Me.tbCatalog.NumbersOnly = False
+        Me.tbCatalog.Size = New System.Drawing.Size(219, 20)
+        Me.tbCatalog.TabIndex = 9
+        '
+        'lblCatalog
+        '
+        Me.lblCatalog.AutoSize = True
+        Me.lblCatalog.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.lblCatalog.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.lblCatalog.Location = New System.Drawing.Point(3, 129)
+        Me.lblCatalog.Name = "lblCatalog"
+        Me.lblCatalog.Size = New System.Drawing.Size(48, 13)
+        Me.lblCatalog.TabIndex = 200
+        Me.lblCatalog.Text = "Каталог"
+        '
+        'chbBarcode
+        '
+        Me.chbBarcode.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.chbBarcode.Location = New System.Drawing.Point(327, 103)
+        Me.chbBarcode.Name = "chbBarcode"
+        Me.chbBarcode.Size = New System.Drawing.Size(15, 18)
+        Me.chbBarcode.TabIndex = 8
+        Me.chbBarcode.UseVisualStyleBackColor = True
+        '
+        'tbBarCode
+        '
+        Me.tbBarCode.BrowseButton = False
+        Me.tbBarCode.EnableEmpty = True
+        Me.tbBarCode.IsOperational = False
+        Me.tbBarCode.Location = New System.Drawing.Point(105, 102)
+        Me.tbBarCode.Name = "tbBarCode"
+        Me.tbBarCode.NumbersOnly = False
+        Me.tbBarCode.Size = New System.Drawing.Size(219, 20)
+        Me.tbBarCode.TabIndex = 7
+        '
+        'lblBarcode
+        '
+        Me.lblBarcode.AutoSize = True
+        Me.lblBarcode.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.lblBarcode.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.lblBarcode.Location = New System.Drawing.Point(3, 105)
+        Me.lblBarcode.Name = "lblBarcode"
+        Me.lblBarcode.Size = New System.Drawing.Size(44, 13)
+        Me.lblBarcode.TabIndex = 199
+        Me.lblBarcode.Text = "Баркод"
+        '
+        'tbGood
+        '
+        Me.tbGood.BrowseButton = True
+        Me.tbGood.EnableEmpty = True
+        Me.tbGood.IsOperational = False
+        Me.tbGood.Location = New System.Drawing.Point(105, 78)
+        Me.tbGood.Name = "tbGood"
+        Me.tbGood.NumbersOnly = False
+        Me.tbGood.Size = New System.Drawing.Size(237, 20)
+        Me.tbGood.TabIndex = 6
+        '
+        'lblGoodName
+        '
+        Me.lblGoodName.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.lblGoodName.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.lblGoodName.Location = New System.Drawing.Point(3, 73)
+        Me.lblGoodName.Name = "lblGoodName"
+        Me.lblGoodName.Size = New System.Drawing.Size(94, 30)
+        Me.lblGoodName.TabIndex = 446
+        Me.lblGoodName.Text = "Име на стока"
+        Me.lblGoodName.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'tbGoodCode
+        '
+        Me.tbGoodCode.BrowseButton = True
+        Me.tbGoodCode.EnableEmpty = True
+        Me.tbGoodCode.IsOperational = False
+        Me.tbGoodCode.Location = New System.Drawing.Point(105, 54)
+        Me.tbGoodCode.Name = "tbGoodCode"
+        Me.tbGoodCode.NumbersOnly = True
+        Me.tbGoodCode.Size = New System.Drawing.Size(237, 20)
+        Me.tbGoodCode.TabIndex = 5
+        '
+        'lblGoodCode
+        '
+        Me.lblGoodCode.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.lblGoodCode.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.lblGoodCode.Location = New System.Drawing.Point(3, 48)
+        Me.lblGoodCode.Name = "lblGoodCode"
+        Me.lblGoodCode.Size = New System.Drawing.Size(94, 30)
+        Me.lblGoodCode.TabIndex = 447
+        Me.lblGoodCode.Text = "Код на стока"
+        Me.lblGoodCode.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'tbDateTo
+        '
+        Me.tbDateTo.BrowseButton = True
+        Me.tbDateTo.EnableEmpty = False
+        Me.tbDateTo.IsOperational = False
+        Me.tbDateTo.Location = New System.Drawing.Point(230, 6)
+        Me.tbDateTo.Name = "tbDateTo"
+        Me.tbDateTo.NumbersOnly = False
+        Me.tbDateTo.Size = New System.Drawing.Size(112, 20)
+        Me.tbDateTo.TabIndex = 1
+        Me.tbDateTo.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'tbDateFrom
+        '
+        Me.tbDateFrom.BrowseButton = True
+        Me.tbDateFrom.EnableEmpty = False
+        Me.tbDateFrom.IsOperational = False
+        Me.tbDateFrom.Location = New System.Drawing.Point(105, 6)
+        Me.tbDateFrom.Name = "tbDateFrom"
+        Me.tbDateFrom.NumbersOnly = False
+        Me.tbDateFrom.Size = New System.Drawing.Size(112, 20)
+        Me.tbDateFrom.TabIndex = 0
+        Me.tbDateFrom.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'lblDate
+        '
+        Me.lblDate.AutoSize = True
+        Me.lblDate.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.lblDate.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.lblDate.Location = New System.Drawing.Point(3, 9)
+        Me.lblDate.Name = "lblDate"
+        Me.lblDate.Size = New System.Drawing.Size(33, 13)
+        Me.lblDate.TabIndex = 209
+        Me.lblDate.Text = "Дата"
+        '
+        'lblObject
+        '
+        Me.lblObject.Anchor = System.Windows.Forms.AnchorStyles.Bottom
+        Me.lblObject.AutoSize = True
+        Me.lblObject.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.lblObject.Location = New System.Drawing.Point(3, 297)
+        Me.lblObject.Name = "lblObject"
+        Me.lblObject.Size = New System.Drawing.Size(38, 13)
+        Me.lblObject.TabIndex = 210
+        Me.lblObject.Text = "Обект"
+        '
+        'cmbObject
+        '
+        Me.cmbObject.Anchor = System.Windows.Forms.AnchorStyles.Bottom
+        Me.cmbObject.BackColor = System.Drawing.SystemColors.Window
+        Me.cmbObject.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbObject.ItemHeight = 13
+        Me.cmbObject.Location = New System.Drawing.Point(105, 294)
+        Me.cmbObject.Name = "cmbObject"
+        Me.cmbObject.Size = New System.Drawing.Size(219, 21)
+        Me.cmbObject.TabIndex = 25
+        '
+        'chbObject
+        '
+        Me.chbObject.Anchor = System.Windows.Forms.AnchorStyles.Bottom
+        Me.chbObject.Location = New System.Drawing.Point(327, 295)
+        Me.chbObject.Name = "chbObject"
+        Me.chbObject.Size = New System.Drawing.Size(15, 18)
+        Me.chbObject.TabIndex = 26
+        Me.chbObject.UseVisualStyleBackColor = True
+        '
+        'cmbOperationType
+        '
+        Me.cmbOperationType.Anchor = System.Windows.Forms.AnchorStyles.Bottom
+        Me.cmbOperationType.BackColor = System.Drawing.SystemColors.Window
+        Me.cmbOperationType.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbOperationType.ItemHeight = 13
+        Me.cmbOperationType.Location = New System.Drawing.Point(105, 342)
+        Me.cmbOperationType.Name = "cmbOperationType"
+        Me.cmbOperationType.Size = New System.Drawing.Size(219, 21)
+        Me.cmbOperationType.TabIndex = 29
+        '
+        'cmbSort
+        '
+        Me.cmbSort.Anchor = System.Windows.Forms.AnchorStyles.Bottom
+        Me.cmbSort.BackColor = System.Drawing.SystemColors.Window
+        Me.cmbSort.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbSort.ItemHeight = 13
+        Me.cmbSort.Location = New System.Drawing.Point(105, 366)
+        Me.cmbSort.Name = "cmbSort"
+        Me.cmbSort.Size = New System.Drawing.Size(237, 21)
+        Me.cmbSort.TabIndex = 31
+        '
+        'lblDateRangeGlyph
+        '
+        Me.lblDateRangeGlyph.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.lblDateRangeGlyph.Location = New System.Drawing.Point(218, 7)
+        Me.lblDateRangeGlyph.Name = "lblDateRangeGlyph"
+        Me.lblDateRangeGlyph.Size = New System.Drawing.Size(12, 15)
+        Me.lblDateRangeGlyph.TabIndex = 408
+        Me.lblDateRangeGlyph.Text = "--"
+        '
+        'lblInvoiceRangeGlyph
+        '
+        Me.lblInvoiceRangeGlyph.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.lblInvoiceRangeGlyph.Location = New System.Drawing.Point(218, 31)
+        Me.lblInvoiceRangeGlyph.Name = "lblInvoiceRangeGlyph"
+        Me.lblInvoiceRangeGlyph.Size = New System.Drawing.Size(12, 15)
+        Me.lblInvoiceRangeGlyph.TabIndex = 409
+        Me.lblInvoiceRangeGlyph.Text = "--"
+        '
+        'pnlLots
+        '
+        Me.pnlLots.BackColor = System.Drawing.SystemColors.Control
+        Me.pnlLots.Controls.Add(Me.lblEndDateRangeGlyph)
+        Me.pnlLots.Controls.Add(Me.lblProductionDateRangeGlyph)
+        Me.pnlLots.Controls.Add(Me.chbEndDate)
+        Me.pnlLots.Controls.Add(Me.chbProductionDate)
+        Me.pnlLots.Controls.Add(Me.chbLocation)
+        Me.pnlLots.Controls.Add(Me.tbLocation)
+        Me.pnlLots.Controls.Add(Me.lblLotLocation)
+        Me.pnlLots.Controls.Add(Me.tbEndDateTo)
+        Me.pnlLots.Controls.Add(Me.tbEndDateFrom)
+        Me.pnlLots.Controls.Add(Me.lblEndDate)
+        Me.pnlLots.Controls.Add(Me.tbProductionDateTo)
+        Me.pnlLots.Controls.Add(Me.tbProductionDateFrom)
+        Me.pnlLots.Controls.Add(Me.lblProductionDate)
+        Me.pnlLots.Controls.Add(Me.chbSerial)
+        Me.pnlLots.Controls.Add(Me.tbSerial)
+        Me.pnlLots.Controls.Add(Me.lblSerial)
+        Me.pnlLots.Controls.Add(Me.chbLot)
+        Me.pnlLots.Controls.Add(Me.tbLot)
+        Me.pnlLots.Controls.Add(Me.lblLot)
+        Me.pnlLots.Location = New System.Drawing.Point(0, 150)
+        Me.pnlLots.Name = "pnlLots"
+        Me.pnlLots.Size = New System.Drawing.Size(345, 119)
+        Me.pnlLots.TabIndex = 445
+        '
+        'lblEndDateRangeGlyph
+        '
+        Me.lblEndDateRangeGlyph.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.lblEndDateRangeGlyph.Location = New System.Drawing.Point(208, 72)
+        Me.lblEndDateRangeGlyph.Name = "lblEndDateRangeGlyph"
+        Me.lblEndDateRangeGlyph.Size = New System.Drawing.Size(12, 15)
+        Me.lblEndDateRangeGlyph.TabIndex = 442
+        Me.lblEndDateRangeGlyph.Text = "--"
+        '
+        'lblProductionDateRangeGlyph
+        '
+        Me.lblProductionDateRangeGlyph.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.lblProductionDateRangeGlyph.Location = New System.Drawing.Point(208, 48)
+        Me.lblProductionDateRangeGlyph.Name = "lblProductionDateRangeGlyph"
+        Me.lblProductionDateRangeGlyph.Size = New System.Drawing.Size(12, 15)
+        Me.lblProductionDateRangeGlyph.TabIndex = 441
+        Me.lblProductionDateRangeGlyph.Text = "--"
+        '
+        'chbEndDate
+        '
+        Me.chbEndDate.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.chbEndDate.Location = New System.Drawing.Point(327, 73)
+        Me.chbEndDate.Name = "chbEndDate"
+        Me.chbEndDate.Size = New System.Drawing.Size(15, 18)
+        Me.chbEndDate.TabIndex = 20
+        Me.chbEndDate.UseVisualStyleBackColor = True
+        '
+        'chbProductionDate
+        '
+        Me.chbProductionDate.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.chbProductionDate.Location = New System.Drawing.Point(327, 49)
+        Me.chbProductionDate.Name = "chbProductionDate"
+        Me.chbProductionDate.Size = New System.Drawing.Size(15, 18)
+        Me.chbProductionDate.TabIndex = 17
+        Me.chbProductionDate.UseVisualStyleBackColor = True
+        '
+        'chbLocation
+        '
+        Me.chbLocation.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.chbLocation.Location = New System.Drawing.Point(327, 97)
+        Me.chbLocation.Name = "chbLocation"
+        Me.chbLocation.Size = New System.Drawing.Size(15, 18)
+        Me.chbLocation.TabIndex = 22
+        Me.chbLocation.UseVisualStyleBackColor = True
+        '
+        'tbLocation
+        '
+        Me.tbLocation.BrowseButton = False
+        Me.tbLocation.EnableEmpty = True
+        Me.tbLocation.IsOperational = False
+        Me.tbLocation.Location = New System.Drawing.Point(105, 96)
+        Me.tbLocation.Name = "tbLocation"
+        Me.tbLocation.NumbersOnly = False
+        Me.tbLocation.Size = New System.Drawing.Size(219, 20)
+        Me.tbLocation.TabIndex = 21
+        '
+        'lblLotLocation
+        '
+        Me.lblLotLocation.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.lblLotLocation.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.lblLotLocation.Location = New System.Drawing.Point(5, 99)
+        Me.lblLotLocation.Name = "lblLotLocation"
+        Me.lblLotLocation.Size = New System.Drawing.Size(103, 13)
+        Me.lblLotLocation.TabIndex = 440
+        Me.lblLotLocation.Text = "Местоположение"
+        '
+        'tbEndDateTo
+        '
+        Me.tbEndDateTo.BrowseButton = True
+        Me.tbEndDateTo.EnableEmpty = False
+        Me.tbEndDateTo.IsOperational = False
+        Me.tbEndDateTo.Location = New System.Drawing.Point(222, 72)
+        Me.tbEndDateTo.Name = "tbEndDateTo"
+        Me.tbEndDateTo.NumbersOnly = False
+        Me.tbEndDateTo.Size = New System.Drawing.Size(102, 20)
+        Me.tbEndDateTo.TabIndex = 19
+        Me.tbEndDateTo.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'tbEndDateFrom
+        '
+        Me.tbEndDateFrom.BrowseButton = True
+        Me.tbEndDateFrom.EnableEmpty = False
+        Me.tbEndDateFrom.IsOperational = False
+        Me.tbEndDateFrom.Location = New System.Drawing.Point(105, 72)
+        Me.tbEndDateFrom.Name = "tbEndDateFrom"
+        Me.tbEndDateFrom.NumbersOnly = False
+        Me.tbEndDateFrom.Size = New System.Drawing.Size(102, 20)
+        Me.tbEndDateFrom.TabIndex = 18
+        Me.tbEndDateFrom.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'lblEndDate
+        '
+        Me.lblEndDate.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.lblEndDate.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.lblEndDate.Location = New System.Drawing.Point(5, 75)
+        Me.lblEndDate.Name = "lblEndDate"
+        Me.lblEndDate.Size = New System.Drawing.Size(103, 13)
+        Me.lblEndDate.TabIndex = 439
+        Me.lblEndDate.Text = "Годност"
+        '
+        'tbProductionDateTo
+        '
+        Me.tbProductionDateTo.BrowseButton = True
+        Me.tbProductionDateTo.EnableEmpty = False
+        Me.tbProductionDateTo.IsOperational = False
+        Me.tbProductionDateTo.Location = New System.Drawing.Point(222, 48)
+        Me.tbProductionDateTo.Name = "tbProductionDateTo"
+        Me.tbProductionDateTo.NumbersOnly = False
+        Me.tbProductionDateTo.Size = New System.Drawing.Size(102, 20)
+        Me.tbProductionDateTo.TabIndex = 16
+        Me.tbProductionDateTo.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'tbProductionDateFrom
+        '
+        Me.tbProductionDateFrom.BrowseButton = True
+        Me.tbProductionDateFrom.EnableEmpty = False
+        Me.tbProductionDateFrom.IsOperational = False
+        Me.tbProductionDateFrom.Location = New System.Drawing.Point(105, 48)
+        Me.tbProductionDateFrom.Name = "tbProductionDateFrom"
+        Me.tbProductionDateFrom.NumbersOnly = False
+        Me.tbProductionDateFrom.Size = New System.Drawing.Size(102, 20)
+        Me.tbProductionDateFrom.TabIndex = 15
+        Me.tbProductionDateFrom.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'lblProductionDate
+        '
+        Me.lblProductionDate.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.lblProductionDate.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.lblProductionDate.Location = New System.Drawing.Point(5, 51)
+        Me.lblProductionDate.Name = "lblProductionDate"
+        Me.lblProductionDate.Size = New System.Drawing.Size(103, 13)
+        Me.lblProductionDate.TabIndex = 438
+        Me.lblProductionDate.Text = "Дата на произв."
+        '
+        'chbSerial
+        '
+        Me.chbSerial.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.chbSerial.Location = New System.Drawing.Point(327, 25)
+        Me.chbSerial.Name = "chbSerial"
+        Me.chbSerial.Size = New System.Drawing.Size(15, 18)
+        Me.chbSerial.TabIndex = 14
+        Me.chbSerial.UseVisualStyleBackColor = True
+        '
+        'tbSerial
+        '
+        Me.tbSerial.BrowseButton = False
+        Me.tbSerial.EnableEmpty = True
+        Me.tbSerial.IsOperational = False
+        Me.tbSerial.Location = New System.Drawing.Point(105, 24)
+        Me.tbSerial.Name = "tbSerial"
+        Me.tbSerial.NumbersOnly = False
+        Me.tbSerial.Size = New System.Drawing.Size(219, 20)
+        Me.tbSerial.TabIndex = 13
+        '
+        'lblSerial
+        '
+        Me.lblSerial.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.lblSerial.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.lblSerial.Location = New System.Drawing.Point(5, 27)
+        Me.lblSerial.Name = "lblSerial"
+        Me.lblSerial.Size = New System.Drawing.Size(103, 13)
+        Me.lblSerial.TabIndex = 437
+        Me.lblSerial.Text = "Сериен номер"
+        '
+        'chbLot
+        '
+        Me.chbLot.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.chbLot.Location = New System.Drawing.Point(327, 1)
+        Me.chbLot.Name = "chbLot"
+        Me.chbLot.Size = New System.Drawing.Size(15, 18)
+        Me.chbLot.TabIndex = 12
+        Me.chbLot.UseVisualStyleBackColor = True
+        '
+        'tbLot
+        '
+        Me.tbLot.BrowseButton = False
+        Me.tbLot.EnableEmpty = True
+        Me.tbLot.IsOperational = False
+        Me.tbLot.Location = New System.Drawing.Point(105, 0)
+        Me.tbLot.Name = "tbLot"
+        Me.tbLot.NumbersOnly = False
+        Me.tbLot.Size = New System.Drawing.Size(219, 20)
+        Me.tbLot.TabIndex = 11
+        '
+        'lblLot
+        '
+        Me.lblLot.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.lblLot.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.lblLot.Location = New System.Drawing.Point(5, 3)
+        Me.lblLot.Name = "lblLot"
+        Me.lblLot.Size = New System.Drawing.Size(91, 13)
+        Me.lblLot.TabIndex = 436
+        Me.lblLot.Text = "Партида"
+        '
+        'GoodsInvoice_Form
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(432, 395)
+        Me.Controls.Add(Me.pnlLots)
+        Me.Controls.Add(Me.lblInvoiceRangeGlyph)
+        Me.Controls.Add(Me.lblDateRangeGlyph)
+        Me.Controls.Add(Me.cmbSort)
+        Me.Controls.Add(Me.cmbOperationType)
+        Me.Controls.Add(Me.chbObject)
+        Me.Controls.Add(Me.cmbObject)
+        Me.Controls.Add(Me.lblObject)
+        Me.Controls.Add(Me.tbDateTo)
+        Me.Controls.Add(Me.tbDateFrom)
+        Me.Controls.Add(Me.lblDate)
+        Me.Controls.Add(Me.chbOperationType)
+        Me.Controls.Add(Me.lblOperation)
+        Me.Controls.Add(Me.chbInvoice)
+        Me.Controls.Add(Me.tbInvoiceTo)
+        Me.Controls.Add(Me.tbInvoiceFrom)
+        Me.Controls.Add(Me.lblInvoice)
+        Me.Controls.Add(Me.lblSort)
+        Me.Controls.Add(Me.chbUser)
+        Me.Controls.Add(Me.tbUser)
+        Me.Controls.Add(Me.lblUser)
+        Me.Controls.Add(Me.chbPartner)
+        Me.Controls.Add(Me.tbPartner)
+        Me.Controls.Add(Me.lblPartner)
+        Me.Controls.Add(Me.chbCatalog)
+        Me.Controls.Add(Me.tbCatalog)
+        Me.Controls.Add(Me.lblCatalog)
+        Me.Controls.Add(Me.chbBarcode)
+        Me.Controls.Add(Me.tbBarCode)
+        Me.Controls.Add(Me.lblBarcode)
+        Me.Controls.Add(Me.tbGood)
+        Me.Controls.Add(Me.lblGoodName)
+        Me.Controls.Add(Me.tbGoodCode)
+        Me.Controls.Add(Me.lblGoodCode)
+        Me.Name = "GoodsInvoice_Form"
+        Me.Controls.SetChildIndex(Me.btnClear, 0)
+        Me.Controls.SetChildIndex(Me.btnCancel, 0)
+        Me.Controls.SetChildIndex(Me.btnOK, 0)
+        Me.Controls.SetChildIndex(Me.lblGoodCode, 0)
+        Me.Controls.SetChildIndex(Me.tbGoodCode, 0)
+        Me.Controls.SetChildIndex(Me.lblGoodName, 0)
+        Me.Controls.SetChildIndex(Me.tbGood, 0)
+        Me.Controls.SetChildIndex(Me.lblBarcode, 0)
+        Me.Controls.SetChildIndex(Me.tbBarCode, 0)
+        Me.Controls.SetChildIndex(Me.chbBarcode, 0)
+        Me.Controls.SetChildIndex(Me.lblCatalog, 0)
+        Me.Controls.SetChildIndex(Me.tbCatalog, 0)
+        Me.Controls.SetChildIndex(Me.chbCatalog, 0)
+        Me.Controls.SetChildIndex(Me.lblPartner, 0)
+        Me.Controls.SetChildIndex(Me.tbPartner, 0)
+        Me.Controls.SetChildIndex(Me.chbPartner, 0)
+        Me.Controls.SetChildIndex(Me.lblUser, 0)
+        Me.Controls.SetChildIndex(Me.tbUser, 0)
+        Me.Controls.SetChildIndex(Me.chbUser, 0)
+        Me.Controls.SetChildIndex(Me.lblSort, 0)
+        Me.Controls.SetChildIndex(Me.lblInvoice, 0)
+        Me.Controls.SetChildIndex(Me.tbInvoiceFrom, 0)
+        Me.Controls.SetChildIndex(Me.tbInvoiceTo, 0)
+        Me.Controls.SetChildIndex(Me.chbInvoice, 0)
+        Me.Controls.SetChildIndex(Me.lblOperation, 0)
+        Me.Controls.SetChildIndex(Me.chbOperationType, 0)
+        Me.Controls.SetChildIndex(Me.lblDate, 0)
+        Me.Controls.SetChildIndex(Me.tbDateFrom, 0)
+        Me.Controls.SetChildIndex(Me.tbDateTo, 0)
+        Me.Controls.SetChildIndex(Me.lblObject, 0)
+        Me.Controls.SetChildIndex(Me.cmbObject, 0)
+        Me.Controls.SetChildIndex(Me.chbObject, 0)
+        Me.Controls.SetChildIndex(Me.cmbOperationType, 0)
+        Me.Controls.SetChildIndex(Me.cmbSort, 0)
+        Me.Controls.SetChildIndex(Me.lblDateRangeGlyph, 0)
+        Me.Controls.SetChildIndex(Me.lblInvoiceRangeGlyph, 0)
+        Me.Controls.SetChildIndex(Me.pnlLots, 0)
+        Telbebex.Resources.Dictionary.ApplyResources(Me)
+        Me.pnlLots.ResumeLayout(False)
+        Me.pnlLots.PerformLayout()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents chbOperationType As Telbebex.Controls.MICheckBox
+    Friend WithEvents lblOperation As Telbebex.Controls.MILabel
+    Friend WithEvents chbInvoice As Telbebex.Controls.MICheckBox
+    Friend WithEvents tbInvoiceTo As Telbebex.Controls.MITextBox
+    Friend WithEvents tbInvoiceFrom As Telbebex.Controls.MITextBox
+    Friend WithEvents lblInvoice As Telbebex.Controls.MILabel
+    Friend WithEvents lblSort As Telbebex.Controls.MILabel
+    Friend WithEvents chbUser As Telbebex.Controls.MICheckBox
+    Friend WithEvents tbUser As Telbebex.Controls.MITextBox
+    Friend WithEvents lblUser As Telbebex.Controls.MILabel
+    Friend WithEvents chbPartner As Telbebex.Controls.MICheckBox
+    Friend WithEvents tbPartner As Telbebex.Controls.MITextBox
+    Friend WithEvents lblPartner As Telbebex.Controls.MILabel
+    Friend WithEvents chbCatalog As Telbebex.Controls.MICheckBox
+    Friend WithEvents tbCatalog As Telbebex.Controls.MITextBox
+    Friend WithEvents lblCatalog As Telbebex.Controls.MILabel
+    Friend WithEvents chbBarcode As Telbebex.Controls.MICheckBox
+    Friend WithEvents tbBarCode As Telbebex.Controls.MITextBox
+    Friend WithEvents lblBarcode As Telbebex.Controls.MILabel
+    Friend WithEvents tbGood As Telbebex.Controls.MITextBox
+    Friend WithEvents lblGoodName As Telbebex.Controls.MILabel
+    Friend WithEvents tbGoodCode As Telbebex.Controls.MITextBox
+    Friend WithEvents lblGoodCode As Telbebex.Controls.MILabel
+    Friend WithEvents tbDateTo As Telbebex.Controls.MITextBox
+    Friend WithEvents tbDateFrom As Telbebex.Controls.MITextBox
+    Friend WithEvents lblDate As Telbebex.Controls.MILabel
+    Friend WithEvents lblObject As Telbebex.Controls.MILabel
+    Friend WithEvents cmbObject As Telbebex.Controls.MIComboBox
+    Friend WithEvents chbObject As Telbebex.Controls.MICheckBox
+    Friend WithEvents cmbOperationType As Telbebex.Controls.MIComboBox
+    Friend WithEvents cmbSort As Telbebex.Controls.MIComboBox
+    Friend WithEvents lblDateRangeGlyph As Telbebex.Controls.MILabel
+    Friend WithEvents lblInvoiceRangeGlyph As Telbebex.Controls.MILabel
+    Friend WithEvents pnlLots As Telbebex.Controls.MIPanel
+    Friend WithEvents lblEndDateRangeGlyph As Telbebex.Controls.MILabel
+    Friend WithEvents lblProductionDateRangeGlyph As Telbebex.Controls.MILabel
+    Friend WithEvents chbEndDate As Telbebex.Controls.MICheckBox
+    Friend WithEvents chbProductionDate As Telbebex.Controls.MICheckBox
+    Friend WithEvents chbLocation As Telbebex.Controls.MICheckBox
+    Friend WithEvents tbLocation As Telbebex.Controls.MITextBox
+    Friend WithEvents lblLotLocation As Telbebex.Controls.MILabel
+    Friend WithEvents tbEndDateTo As Telbebex.Controls.MITextBox
+    Friend WithEvents tbEndDateFrom As Telbebex.Controls.MITextBox
+    Friend WithEvents lblEndDate As Telbebex.Controls.MILabel
+    Friend WithEvents tbProductionDateTo As Telbebex.Controls.MITextBox
+    Friend WithEvents tbProductionDateFrom As Telbebex.Controls.MITextBox
+    Friend WithEvents lblProductionDate As Telbebex.Controls.MILabel
+    Friend WithEvents chbSerial As Telbebex.Controls.MICheckBox
+    Friend WithEvents tbSerial As Telbebex.Controls.MITextBox
+    Friend WithEvents lblSerial As Telbebex.Controls.MILabel
+    Friend WithEvents chbLot As Telbebex.Controls.MICheckBox
+    Friend WithEvents tbLot As Telbebex.Controls.MITextBox
+    Friend WithEvents lblLot As Telbebex.Controls.MILabel
+End Class

@@ -1,0 +1,4 @@
+Partial Class OperationsReport_Form
+    Inherits Telbebex.Reports.BaseClasses.StandartReportsFilterForm
+
+End Class

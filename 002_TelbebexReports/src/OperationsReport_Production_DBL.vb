@@ -1,0 +1,266 @@
+#Region " Imports "
+
+Imports Telbebex.Common
+Imports Telbebex.Database
+Imports Telbebex.Setup
+Imports Telbebex.Nomenclatures
+Imports Telbebex.Resources
+
+Imports CrystalDecisions.CrystalReports.Engine
+Imports CrystalDecisions.Shared
+
+Imports Telbebex.Reports.BaseClasses
+
+#End Region ' Imports
+
+Public Class OperationsReport_Production_DBL
+	Inherits BaseDBLayer
+
+	Protected Overrides Sub GenerateSelectStatement()
+		m_ColumnCounter = 0
+
+		m_sSQL = "SELECT"
+
+		If (Config.CodeSort) Then
+			m_sSQL += " CASE IsNumeric(goods.Code) WHEN 1 THEN CAST(goods.Code AS float) ELSE 0 END AS CodeSort,"
+		Else
+			m_sSQL += " goods.Code AS CodeSort,"
+		End If
+		m_ColumnCounter += 1
+
+		m_sSQL += " operations.Acct AS [Acct], operations.Date AS [Date],"
+		m_ColumnCounter += 2
+
+		m_sSQL += "operations.OperType AS [OperTypeInvisible], "
+		m_ColumnCounter += 1
+
+		If (pGoodCode.InSELECT) Then
+			m_sSQL += " goods.Code AS [Code],"
+			m_ColumnCounter += 1
+		End If
+
+		m_sSQL += " goods.ID AS [ItemID],"
+		m_ColumnCounter += 1
+		m_sSQL += " goods.Name AS [GoodName],"
+		m_ColumnCounter += 1
+
+		If (pGoodBarCode.InSELECT) Then
+			m_sSQL += " goods.Barcode1 AS [Barcode1], goods.Barcode2 AS [Barcode2], goods.Barcode3 AS [Barcode3],"
+			m_ColumnCounter += 3
+		End If
+
+		If (pGoodCatalog.InSELECT) Then
+			m_sSQL += " goods.Catalog1 AS [Catalog1], goods.Catalog2 AS [Catalog2], goods.Catalog3 AS [Catalog3],"
+			m_ColumnCounter += 3
+		End If
+
+		If (pGoodGroup.InSELECT) Then
+			m_sSQL += " goodsgroups.Code AS [ItemGroupCode],"
+			m_ColumnCounter += 1
+			m_sSQL += " goodsgroups.name AS [GroupName],"
+			m_ColumnCounter += 1
+		End If
+
+		If (Config.Lot) Then
+			If (pOperationLot.InSELECT) Then
+				m_sSQL += " operations.Lot AS [Lot],"
+				m_ColumnCounter += 1
+			End If
+			If (pLotSerial.InSELECT) Then
+				m_sSQL += " lots.SerialNo AS [SerialNo],"
+				m_ColumnCounter += 1
+			End If
+			If (pLotProductionDateFrom.InSELECT) Then
+				m_sSQL += " lots.ProductionDate AS [ProductionDate],"
+				m_ColumnCounter += 1
+			End If
+			If (pLotEndDateFrom.InSELECT) Then
+				m_sSQL += " lots.EndDate AS [EndDate],"
+				m_ColumnCounter += 1
+			End If
+			If (pLotLocation.InSELECT) Then
+				m_sSQL += " lots.Location AS [Location],"
+				m_ColumnCounter += 1
+			End If
+
+		End If
+		If (pObjectName.InSELECT) Then
+			m_sSQL += " objects.ID AS [LocationID],"
+			m_ColumnCounter += 1
+			m_sSQL += " objects.Name AS [Object],"
+			m_ColumnCounter += 1
+		End If
+
+		If (pUserName.InSELECT) Then
+			m_sSQL += " users.Name AS [UserName],"
+			m_ColumnCounter += 1
+		End If
+
+		If (pQuantity.InSELECT) Then
+			m_sSQL += " operations.Qtty AS [Qtty],"
+			m_sSQL += " goods.Measure1 AS Measure1,"
+			m_ColumnCounter += 2
+		End If
+
+		m_sSQL += " operations.PriceIN AS [PriceDelivery], (operations.Qtty * operations.PriceIn) AS [SumDelivery], " & _
+			" CASE operations.OperType WHEN " & OperationType.toProductionIn & " THEN '" & Dictionary.GetResource("strProductionIn") & "' ELSE '" & Dictionary.GetResource("strProductionOut") & "' END AS [Type],"
+		If (pNote.InSELECT) Then
+			m_sSQL += " operations.Note,"
+			m_ColumnCounter += 1
+		End If
+
+		If (pOperationType.InSELECT) Then
+			m_sSQL += " operationtype." + Config.CultureAbbreviation(False)
+			m_ColumnCounter += 1
+		End If
+
+		If (m_sSQL.Substring(m_sSQL.Length - 1).EndsWith(",")) Then
+			m_sSQL = m_sSQL.Substring(0, m_sSQL.Length - 1)
+		End If
+	End Sub
+
+	Protected Overrides Sub GenerateFromStatement()
+		If Config.Lot Then
+			m_fSQL = " FROM ((((((operations LEFT JOIN goods ON operations.GoodID=goods.ID) LEFT JOIN goodsgroups ON ABS(goods.GroupID) = goodsgroups.ID) LEFT JOIN partners ON operations.PartnerID=partners.ID) LEFT JOIN objects ON operations.ObjectID=objects.ID) LEFT JOIN users ON operations.OperatorID=users.ID) LEFT JOIN operationtype ON operations.OperType = operationtype.ID) LEFT JOIN lots On lots.ID = operations.LotID"
+		Else
+			m_fSQL = " FROM (((((operations LEFT JOIN goods ON operations.GoodID=goods.ID) LEFT JOIN goodsgroups ON ABS(goods.GroupID) = goodsgroups.ID) LEFT JOIN partners ON operations.PartnerID=partners.ID) LEFT JOIN objects ON operations.ObjectID=objects.ID) LEFT JOIN users ON operations.OperatorID=users.ID) LEFT JOIN operationtype ON operations.OperType = operationtype.ID"
+		End If
+	End Sub
+
+	Protected Overrides Sub GenerateWhereStatement()
+		m_wSQL = " WHERE"
+
+		m_wSQL += " operations.PartnerID <> 0 AND"
+
+		If Not pDocNoFrom.Empty Then
+			m_wSQL += " operations.Acct >= " + pDocNoFrom.ParameterText + " AND"
+		End If
+		If Not pDocNoTo.Empty Then
+			m_wSQL += " operations.Acct <= " + pDocNoTo.ParameterText + " AND"
+		End If
+		If Not pDateFrom.Empty Then
+			m_wSQL += " operations.Date >= '" + pDateFrom.ParameterText + "' AND"
+		End If
+		If Not pDateTo.Empty Then
+			m_wSQL += " operations.Date <= '" + pDateTo.ParameterText + "' AND"
+		End If
+
+		If Not pGoodCode.Empty Then
+			If CInt(pExtra.Parameter) = 1 Then
+				m_wSQL += " operations.Acct IN (SELECT Acct FROM operations, goods WHERE (operations.OperType = " & OperationType.toProductionIn & " OR operations.OperType = " & OperationType.toProductionOut & ") AND operations.GoodID = goods.ID AND goods.Code LIKE '" & m_dbApplication.ParseInputParameter(pGoodCode.ParameterText, False) & "%' GROUP BY Acct) AND"
+			Else
+				m_wSQL += " goods.Code LIKE '" + m_dbApplication.ParseInputParameter(pGoodCode.ParameterText, False) + "%' AND"
+			End If
+		End If
+		If Not pGoodName.Empty Then
+			If CInt(pExtra.Parameter) = 1 Then
+				m_wSQL += " operations.Acct IN (SELECT Acct FROM operations, goods WHERE (operations.OperType = " & OperationType.toProductionIn & " OR operations.OperType = " & OperationType.toProductionOut & ") AND operations.GoodID = goods.ID AND goods.Name LIKE '" & m_dbApplication.ParseInputParameter(pGoodName.ParameterText, False) & "%' GROUP BY Acct) AND"
+			Else
+				m_wSQL += " goods.Name LIKE '" + m_dbApplication.ParseInputParameter(pGoodName.ParameterText, False) + "%' AND"
+			End If
+		End If
+		If Not pGoodBarCode.Empty Then
+			If CInt(pExtra.Parameter) = 1 Then
+				m_wSQL += " operations.Acct IN (SELECT Acct FROM operations, goods WHERE (operations.OperType = " & OperationType.toProductionIn & " OR operations.OperType = " & OperationType.toProductionOut & ") AND operations.GoodID = goods.ID AND (goods.Barcode1 LIKE '" & m_dbApplication.ParseInputParameter(pGoodBarCode.ParameterText, False) & "%' OR goods.Barcode2 LIKE '" & m_dbApplication.ParseInputParameter(pGoodBarCode.ParameterText, False) & "%' OR goods.Barcode3 LIKE '%" & m_dbApplication.ParseInputParameter(pGoodBarCode.ParameterText, False) & "%') GROUP BY Acct) AND"
+			Else
+				m_wSQL += "(goods.Barcode1 LIKE '" + m_dbApplication.ParseInputParameter(pGoodBarCode.ParameterText, False) + "%' OR goods.Barcode2 LIKE '" + m_dbApplication.ParseInputParameter(pGoodBarCode.ParameterText, False) + "%' OR goods.Barcode3 LIKE '%" + m_dbApplication.ParseInputParameter(pGoodBarCode.ParameterText, False) + "%') AND"
+			End If
+		End If
+		If Not pGoodCatalog.Empty Then
+			If CInt(pExtra.Parameter) = 1 Then
+				m_wSQL += " operations.Acct IN (SELECT Acct FROM operations, goods WHERE (operations.OperType = " & OperationType.toProductionIn & " OR operations.OperType = " & OperationType.toProductionOut & ") AND operations.GoodID = goods.ID AND (goods.Catalog1 LIKE '" & m_dbApplication.ParseInputParameter(pGoodCatalog.ParameterText, False) & "%' OR goods.Catalog2 LIKE '" & m_dbApplication.ParseInputParameter(pGoodCatalog.ParameterText, False) & "%' OR goods.Catalog3 LIKE '" & m_dbApplication.ParseInputParameter(pGoodCatalog.ParameterText, False) & "%') GROUP BY Acct) AND"
+			Else
+				m_wSQL += "(goods.Catalog1 LIKE '" + m_dbApplication.ParseInputParameter(pGoodCatalog.ParameterText, False) + "%' OR goods.Catalog2 LIKE '" + m_dbApplication.ParseInputParameter(pGoodCatalog.ParameterText, False) + "%' OR goods.Catalog3 LIKE '" + m_dbApplication.ParseInputParameter(pGoodCatalog.ParameterText, False) + "%') AND"
+			End If
+		End If
+		If Not pGoodGroup.Empty Then
+			m_wSQL += " (" + pGoodGroup.ParameterText + ") AND"
+		End If
+		If (Config.Lot) Then
+			If Not pOperationLot.Empty Then
+				m_wSQL += " operations.Lot LIKE '" + m_dbApplication.ParseInputParameter(pOperationLot.ParameterText, False) + "%' AND"
+			End If
+			If Not pLotSerial.Empty Then
+			End If
+			If Not pLotLocation.Empty Then
+				m_wSQL += " lots.Location LIKE '" + m_dbApplication.ParseInputParameter(pLotLocation.ParameterText, False) + "%' AND"
+			End If
+			If Not pLotProductionDateFrom.Empty Then
+				m_wSQL += " lots.ProductionDate >= '" + pLotProductionDateFrom.ParameterText + "' AND"
+			End If
+			If Not pLotProductionDateTo.Empty Then
+				m_wSQL += " lots.ProductionDate <= '" + pLotProductionDateTo.ParameterText + "' AND"
+			End If
+			If Not pLotEndDateFrom.Empty Then
+				m_wSQL += " lots.EndDate >= '" + pLotEndDateFrom.ParameterText + "' AND"
+			End If
+			If Not pLotEndDateTo.Empty Then
+				m_wSQL += " lots.EndDate <= '" + pLotEndDateTo.ParameterText + "' AND"
+			End If
+		End If
+		If Not pNote.Empty Then
+			m_wSQL += " operations.Note LIKE '" + m_dbApplication.ParseInputParameter(pNote.ParameterText, False) + "%' AND"
+		End If
+		If Not pObjectName.Empty Then
+			m_wSQL += " objects.Name LIKE '" + m_dbApplication.ParseInputParameter(pObjectName.ParameterText, False) + "%' AND"
+		End If
+		If Not pUserName.Empty Then
+			m_wSQL += " users.Name LIKE '" + m_dbApplication.ParseInputParameter(pUserName.ParameterText, False) + "%' AND"
+		End If
+		If Not pQuantity.Empty Then
+			m_wSQL += " operations.Qtty " + pQuantity.Sign + " " + pQuantity.ParameterText + " AND"
+		End If
+		If Not pGoodPrice.Empty Then
+			m_wSQL += " operations.PriceIn " + pGoodPrice.Sign + " " + pGoodPrice.ParameterText + " AND"
+		End If
+
+		Select Case CInt(pExtra.Parameter)
+			Case 0, 1
+				m_wSQL += " (operations.OperType = " & OperationType.toProductionIn & " OR operations.OperType = " & OperationType.toProductionOut & ") AND"
+			Case 2
+				m_wSQL += " operations.OperType = " & OperationType.toProductionOut & " AND"
+			Case 3
+				m_wSQL += " operations.OperType = " & OperationType.toProductionIn & " AND"
+		End Select
+
+		Select Case CInt(pExtra3.Parameter)
+			Case 1
+				m_wSQL += " operations.Acct IN (SELECT Acct FROM operations, goods WHERE operations.OperType = " & OperationType.toPriceCalc & " AND operations.GoodID = goods.ID AND goods.Deleted = 0 GROUP BY Acct) AND"
+			Case 2
+				m_wSQL += " operations.Acct IN (SELECT Acct FROM operations, goods WHERE operations.OperType = " & OperationType.toPriceCalc & " AND operations.GoodID = goods.ID AND goods.Deleted = 0 AND goods.IsVeryUsed = -1 GROUP BY Acct) AND"
+			Case 3
+				m_wSQL += " operations.Acct IN (SELECT Acct FROM operations, goods WHERE operations.OperType = " & OperationType.toPriceCalc & " AND operations.GoodID = goods.ID AND goods.Deleted = -1 GROUP BY Acct) AND"
+		End Select
+
+		If (m_wSQL.Substring(m_wSQL.Length - 3).EndsWith("AND")) Then
+			m_wSQL = m_wSQL.Substring(0, m_wSQL.Length - 3)
+		End If
+	End Sub
+
+	Protected Overrides Sub GenerateOrderbyStatement()
+		m_oSQL = " ORDER BY "
+
+		Select Case CInt(pSortBy.Parameter)
+			Case 2
+				m_oSQL += "goods.Name, 1,"
+			Case 3
+				m_oSQL += "1, goods.Name,"
+			Case 4
+				If (pObjectName.InSELECT) Then
+					m_oSQL += "objects.Name,"
+				End If
+			Case 5
+				If (pUserName.InSELECT) Then
+					m_oSQL += "users.Name,"
+				End If
+		End Select
+
+		m_oSQL += " [Acct], [Date], operations.ID"
+
+		If CInt(pSortBy.Parameter) = 0 Then
+			m_oSQL = " ORDER BY operations.ID"
+		End If
+
+	End Sub
+
+End Class
