@@ -1,0 +1,4 @@
+Namespace Common
+    Public Module CommonModule
+    End Module
+End Namespace
