@@ -86,7 +86,11 @@ Namespace Microsoft.Reporting.WinForms
         ''' <summary>The page settings the viewer was given, else A4 with half-inch margins.</summary>
         Public Function GetDefaultPageSettings() As ReportPageSettings
             Dim given As PageSettings = m_viewer.PageSettings
-            If given IsNot Nothing Then Return New ReportPageSettings(given.PaperSize, given.Margins)
+            Try
+                If given IsNot Nothing Then Return New ReportPageSettings(given.PaperSize, given.Margins)
+            Catch ex As InvalidPrinterException
+                ' Settings of a printer that is not installed: the default below.
+            End Try
             Return New ReportPageSettings(New PaperSize("A4", 827, 1169), New Margins(50, 50, 50, 50))
         End Function
 

@@ -315,7 +315,7 @@ Namespace xlsgen
         Public Sub ExportAsOpenOfficeFormat(ByVal filename As String)
             Const office As String = "urn:oasis:names:tc:opendocument:xmlns:office:1.0"
             Const table As String = "urn:oasis:names:tc:opendocument:xmlns:table:1.0"
-            Using w As XmlWriter = XmlWriter.Create(filename, New XmlWriterSettings With {.Indent = True})
+            Using w As XmlWriter = XmlWriter.Create(filename, New XmlWriterSettings())
                 w.WriteStartElement("office", "document", office)
                 w.WriteAttributeString("xmlns", "table", Nothing, table)
                 w.WriteAttributeString("xmlns", "text", Nothing, "urn:oasis:names:tc:opendocument:xmlns:text:1.0")
