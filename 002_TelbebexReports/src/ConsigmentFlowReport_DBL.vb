@@ -332,6 +332,9 @@ Public Class ConsigmentFlowReport_DBL
     End Sub
 
     Protected Overrides Sub GenerateOrderbyStatement()
+        ' A report type other than 0 (all) selects only its own quantity and sum, so each quantity
+        ' sort falls on that quantity column.
+        If CInt(pExtra.Parameter) <> 0 AndAlso CInt(pSortBy.Parameter) >= 2 Then m_oSQL = " ORDER BY " & (m_ColumnCounter - 2).ToString : Exit Sub
         Select Case CInt(pSortBy.Parameter)
             Case 0
                 If (pDateFrom.InSELECT) Then

@@ -261,7 +261,7 @@ Public Class GoodsQuantityOnDate_DBL : Inherits BaseDBLayer
             m_sSQL &= "ABS(SUM(Case o.OperType When 37 Then ISNULL(o.PriceIn * o.Qtty, 0) " _
                     & "When 38 Then 0 Else ISNULL(o.PriceIn *o.Qtty*o.Sign, 0) End)- " _
                     & "SUM(Case o.OperType When 38 Then ISNULL(o.PriceIn * o.Qtty, 0) Else 0 " _
-                    & "End) As DeliverySum,"
+                    & "End)) As DeliverySum,"
           End If
 
         End If

@@ -81,7 +81,7 @@ Public Class GoodsReport_DBL
         If pGoodNomQtty.InSELECT Then m_sSQL += "goods.NormalQtty, "
 
         Select Case m_dbApplication.DatabaseType
-            Case Database.DatabaseTypes.SqlServer
+            Case Database.DatabaseTypes.SqlServer, Database.DatabaseTypes.MySQL
                 m_sSQL += "CONCAT("
                 m_sSQL += String.Format("(CASE goods.Type WHEN {0} THEN '{1}' ELSE '' END) ", Config.GoodTypes.Products, Dictionary.GetResource("strTypeStandard"))
                 m_sSQL += String.Format(", (CASE goods.Type WHEN {0} THEN '{1}' ELSE '' END) ", Config.GoodTypes.Excise, Dictionary.GetResource("strTypeExcise"))

@@ -133,7 +133,7 @@ Public Class OperationsReport_ComplexRecipe_DBL
                     " LEFT JOIN partners ON operations.PartnerID=partners.ID)" & _
                     " LEFT JOIN objects ON operations.ObjectID=objects.ID)" & _
                     " LEFT JOIN users ON operations.OperatorID=users.ID)" & _
-                    " LEFT JOIN operationtype ON operations.OperType = operationtype.ID"
+                    " LEFT JOIN operationtype ON operations.OperType = operationtype.ID LEFT JOIN lots ON lots.ID = operations.LotID"
 	End Sub
 
 	''' <summary>

@@ -135,7 +135,7 @@ Public Class OperationsReport_Offers_DBL
             m_ColumnCounter += 1
         End If
 
-        If m_sSQL.Substring(m_sSQL.Length - 2).Contains(",") Then m_sSQL = m_sSQL.Substring(0, m_sSQL.Length - 2)
+        If m_sSQL.Substring(m_sSQL.Length - 2).Contains(",") Then m_sSQL = m_sSQL.TrimEnd().TrimEnd(","c)
 
 
     End Sub

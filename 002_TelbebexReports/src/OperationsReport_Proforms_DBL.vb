@@ -130,7 +130,7 @@ Public Class OperationsReport_Proforms_DBL
         End If
 
         If m_sSQL.Substring(m_sSQL.Length - 2).Contains(",") Then
-            m_sSQL = m_sSQL.Substring(0, m_sSQL.Length - 2)
+            m_sSQL = m_sSQL.TrimEnd().TrimEnd(","c)
         End If
     End Sub
 

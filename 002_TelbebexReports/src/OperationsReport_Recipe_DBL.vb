@@ -127,7 +127,7 @@ Public Class OperationsReport_Recipe_DBL
     End Sub
 
     Protected Overrides Sub GenerateFromStatement()
-        m_fSQL = " FROM (((((operations LEFT JOIN goods ON operations.GoodID=goods.ID) LEFT JOIN goodsgroups ON ABS(goods.GroupID) = goodsgroups.ID) LEFT JOIN partners ON operations.PartnerID=partners.ID) LEFT JOIN objects ON operations.ObjectID=objects.ID) LEFT JOIN users ON operations.OperatorID=users.ID) LEFT JOIN operationtype ON operations.OperType = operationtype.ID"
+        m_fSQL = " FROM (((((operations LEFT JOIN goods ON operations.GoodID=goods.ID) LEFT JOIN goodsgroups ON ABS(goods.GroupID) = goodsgroups.ID) LEFT JOIN partners ON operations.PartnerID=partners.ID) LEFT JOIN objects ON operations.ObjectID=objects.ID) LEFT JOIN users ON operations.OperatorID=users.ID) LEFT JOIN operationtype ON operations.OperType = operationtype.ID LEFT JOIN lots ON lots.ID = operations.LotID"
     End Sub
 
 

@@ -106,15 +106,15 @@ Public Class OwnerReport_DBL
                                 "-Sum(payments.Qtty * payments.mode) AS [Sum]  " & _
                                 " FROM payments, operationtype " & _
                                 " WHERE payments.OperType = operationtype.ID " & _
-                                " AND CAST(payments.Acct AS varchar(10))+'|'+CAST(payments.OperType AS varchar(10)) IN " & _
-                                " (SELECT CAST(Acct AS varchar(10))+'|'+CAST(OperType AS varchar(10)) " & _
+                                " AND CONCAT(payments.Acct, '|', payments.OperType) IN " & _
+                                " (SELECT CONCAT(Acct, '|', OperType) " & _
                                 " FROM operations " & _
                                 " WHERE Date>= '" & _
                                 Format(dtmFrom, "yyyy-MM-dd").ToString & "' " & _
                                 " AND Date<= '" & _
                                 Format(dtmTo, "yyyy-MM-dd").ToString & "'  " & _
                                 " AND OperType <> 36" & _
-                                " GROUP BY CAST(Acct AS varchar(10))+'|'+CAST(OperType AS varchar(10))) " & _
+                                " GROUP BY CONCAT(Acct, '|', OperType)) " & _
                                 " GROUP BY payments.Acct, payments.EndDate, operationtype." & lang & "  " & _
                                 " HAVING Sum(payments.Qtty * payments.mode)<>0 AND payments.EndDate < GETDATE()" & _
                                 " ORDER BY operationtype." & lang & ", payments.Acct"
@@ -185,9 +185,9 @@ Public Class OwnerReport_DBL
     End Function
 
     Protected Overrides Sub ExpColumns()
-        Select Case pExtra.ParameterText
-            Case Dictionary.GetResource("strUnPayedDocsOnDay"), _
-            Dictionary.GetResource("strUnPayedDocsOnMonth")
+        Select Case CInt(pExtra.ParameterText)
+            Case OwnerReports.UnPayedDocsOnDay, _
+            OwnerReports.UnPayedDocsOnMonth
                 Dim Incoming As New DataColumn("Incoming")
                 Incoming.DataType = System.Type.GetType("System.Double")
                 Incoming.DefaultValue = 0

@@ -236,9 +236,7 @@ Public Class PaymentsReport_PaymentsByDocuments_DBL
 		Select Case sortParam
 			Case 1 ' by Date
 				If pDateFrom.InSELECT Then
-					' Ordinal positions count every column selected before them: Date is 4th after
-					' the three fixed columns, and any change to the SELECT shifts what 4, 11 and
-					' 12 point to.
+					' Ordinal position: Date is 4th after the three fixed columns.
 					m_oSQL &= " 4,"
 				End If
 
@@ -257,11 +255,11 @@ Public Class PaymentsReport_PaymentsByDocuments_DBL
 					m_oSQL &= " ot." & Config.CultureAbbreviation(False) & ","
 				End If
 
-			Case 5 ' by Due document number
-				m_oSQL &= " 11,"
+			Case 5 ' by Due
+				m_oSQL &= " [DUEDOC],"
 
-			Case 6 ' by Transaction number
-				m_oSQL &= " 12,"
+			Case 6 ' by Remaining
+				m_oSQL &= " [Remaining],"
 
 		End Select
 
