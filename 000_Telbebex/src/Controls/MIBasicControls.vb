@@ -1,0 +1,200 @@
+Imports System.ComponentModel
+
+Namespace Controls
+
+    ' The plain MI* controls: the WinForms control of the same kind, plus the few properties the
+    ' designers set on them. Each has New() and New(IContainer), as the designers create them both ways.
+
+    Public Class MILabel
+        Inherits Label
+
+        Public Sub New()
+            MyBase.New()
+        End Sub
+
+        Public Sub New(ByVal container As IContainer)
+            Me.New()
+            If container IsNot Nothing Then container.Add(Me)
+        End Sub
+    End Class
+
+    Public Class MILinkLabel
+        Inherits LinkLabel
+
+        Public Sub New()
+            MyBase.New()
+        End Sub
+
+        Public Sub New(ByVal container As IContainer)
+            Me.New()
+            If container IsNot Nothing Then container.Add(Me)
+        End Sub
+    End Class
+
+    Public Class MICheckBox
+        Inherits CheckBox
+
+        Public Sub New()
+            MyBase.New()
+        End Sub
+
+        Public Sub New(ByVal container As IContainer)
+            Me.New()
+            If container IsNot Nothing Then container.Add(Me)
+        End Sub
+    End Class
+
+    Public Class MIRadioButton
+        Inherits RadioButton
+
+        Public Sub New()
+            MyBase.New()
+        End Sub
+
+        Public Sub New(ByVal container As IContainer)
+            Me.New()
+            If container IsNot Nothing Then container.Add(Me)
+        End Sub
+    End Class
+
+    Public Class MIComboBox
+        Inherits ComboBox
+
+        Public Sub New()
+            MyBase.New()
+        End Sub
+
+        Public Sub New(ByVal container As IContainer)
+            Me.New()
+            If container IsNot Nothing Then container.Add(Me)
+        End Sub
+    End Class
+
+    Public Class MIButton
+        Inherits Button
+
+        Private m_IsComboButton As Boolean
+
+        Public Sub New()
+            MyBase.New()
+        End Sub
+
+        Public Sub New(ByVal container As IContainer)
+            Me.New()
+            If container IsNot Nothing Then container.Add(Me)
+        End Sub
+
+        ''' <summary>
+        ''' Marks the small button that opens a list next to a field. It only changes the look: the
+        ''' button shows "..." when it has no text.
+        ''' </summary>
+        <DefaultValue(False)>
+        Public Property IsComboButton() As Boolean
+            Get
+                Return m_IsComboButton
+            End Get
+            Set(ByVal value As Boolean)
+                m_IsComboButton = value
+                If value AndAlso String.IsNullOrEmpty(Text) Then Text = "..."
+            End Set
+        End Property
+    End Class
+
+    Public Class MIPanel
+        Inherits Panel
+
+        Public Sub New()
+            MyBase.New()
+        End Sub
+
+        Public Sub New(ByVal container As IContainer)
+            Me.New()
+            If container IsNot Nothing Then container.Add(Me)
+        End Sub
+    End Class
+
+    Public Class MIGroupBox
+        Inherits GroupBox
+
+        Public Sub New()
+            MyBase.New()
+        End Sub
+
+        Public Sub New(ByVal container As IContainer)
+            Me.New()
+            If container IsNot Nothing Then container.Add(Me)
+        End Sub
+    End Class
+
+    Public Class MIMaskedTextBox
+        Inherits MaskedTextBox
+
+        Public Sub New()
+            MyBase.New()
+        End Sub
+
+        Public Sub New(ByVal container As IContainer)
+            Me.New()
+            If container IsNot Nothing Then container.Add(Me)
+        End Sub
+    End Class
+
+    Public Class MITabControl
+        Inherits TabControl
+
+        Public Sub New()
+            MyBase.New()
+        End Sub
+
+        Public Sub New(ByVal container As IContainer)
+            Me.New()
+            If container IsNot Nothing Then container.Add(Me)
+        End Sub
+    End Class
+
+    Public Class MITableLayoutPanel
+        Inherits TableLayoutPanel
+
+        Public Sub New()
+            MyBase.New()
+        End Sub
+
+        Public Sub New(ByVal container As IContainer)
+            Me.New()
+            If container IsNot Nothing Then container.Add(Me)
+        End Sub
+    End Class
+
+    ''' <summary>
+    ''' An item of the old (MainMenu / ContextMenu) menus.
+    ''' </summary>
+    Public Class MIMenuItem
+        Inherits MenuItem
+
+        Public Sub New()
+            MyBase.New()
+        End Sub
+
+        Public Sub New(ByVal text As String)
+            MyBase.New(text)
+        End Sub
+
+        Public Sub New(ByVal text As String, ByVal onClick As EventHandler)
+            MyBase.New(text, onClick)
+        End Sub
+    End Class
+
+    Public Class MIPrintPreviewDialog
+        Inherits PrintPreviewDialog
+
+        Public Sub New()
+            MyBase.New()
+        End Sub
+
+        Public Sub New(ByVal container As IContainer)
+            Me.New()
+            If container IsNot Nothing Then container.Add(Me)
+        End Sub
+    End Class
+
+End Namespace

@@ -1,0 +1,185 @@
+Imports System.ComponentModel
+
+Namespace Controls
+
+    ''' <summary>
+    ''' A DataGridView with a preset per use (Type) and link columns: display columns paired with an
+    ''' ID column in LinkColumnsName. While IsActiveLinkColumns is on, those columns look like links
+    ''' and a click on one of their cells calls m_LinkCellClicked with the display column's name and
+    ''' the row's ID. A row whose IsTotal column is 1 is drawn bold.
+    ''' </summary>
+    Public Class MIDataGridView
+        Inherits DataGridView
+
+        Public Enum DataGridViewType
+            Standard = 0
+            ReportResult = 1
+            MenuList = 2
+        End Enum
+
+        Public Delegate Sub LinkCellClicked(ByVal colName As String, ByVal ID As Integer)
+
+        ''' <summary>Called for a click on a link cell (see the class summary).</summary>
+        Public m_LinkCellClicked As LinkCellClicked
+
+        Private m_Type As DataGridViewType = DataGridViewType.Standard
+        Private ReadOnly m_LinkColumnsName As New Dictionary(Of String, String)
+        Private m_IsActiveLinkColumns As Boolean
+        Private m_BoldFont As Font
+        Private m_LinkFont As Font
+
+        Public Sub New()
+            MyBase.New()
+        End Sub
+
+        Public Sub New(ByVal container As IContainer)
+            Me.New()
+            If container IsNot Nothing Then container.Add(Me)
+        End Sub
+
+        ''' <summary>
+        ''' ReportResult makes the grid a read-only, whole-row-select result list; Standard and
+        ''' MenuList leave the designer's settings as they are.
+        ''' </summary>
+        <DefaultValue(GetType(DataGridViewType), "Standard")>
+        Public Property Type() As DataGridViewType
+            Get
+                Return m_Type
+            End Get
+            Set(ByVal value As DataGridViewType)
+                m_Type = value
+                If value = DataGridViewType.ReportResult Then
+                    [ReadOnly] = True
+                    AllowUserToAddRows = False
+                    AllowUserToDeleteRows = False
+                    AllowUserToResizeRows = False
+                    RowHeadersVisible = False
+                    SelectionMode = DataGridViewSelectionMode.FullRowSelect
+                    AlternatingRowsDefaultCellStyle.BackColor = Color.FromArgb(240, 244, 252)
+                End If
+            End Set
+        End Property
+
+        ''' <summary>Pairs of ID column name (key) and link column name (value).</summary>
+        <Browsable(False), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)>
+        Public ReadOnly Property LinkColumnsName() As Dictionary(Of String, String)
+            Get
+                Return m_LinkColumnsName
+            End Get
+        End Property
+
+        <DefaultValue(False)>
+        Public Property IsActiveLinkColumns() As Boolean
+            Get
+                Return m_IsActiveLinkColumns
+            End Get
+            Set(ByVal value As Boolean)
+                m_IsActiveLinkColumns = value
+                Invalidate()
+            End Set
+        End Property
+
+        ''' <summary>The ID column paired with a link column, or Nothing.</summary>
+        Private Function IdColumnOf(ByVal linkColumn As String) As String
+            For Each pair As KeyValuePair(Of String, String) In m_LinkColumnsName
+                If String.Equals(pair.Value, linkColumn, StringComparison.OrdinalIgnoreCase) Then Return pair.Key
+            Next
+            Return Nothing
+        End Function
+
+        Private Function IsTotalRow(ByVal rowIndex As Integer) As Boolean
+            If rowIndex < 0 OrElse rowIndex >= Rows.Count Then Return False
+            Dim view As DataRowView = TryCast(Rows(rowIndex).DataBoundItem, DataRowView)
+            If view Is Nothing OrElse Not view.DataView.Table.Columns.Contains("IsTotal") Then Return False
+            Dim value As Object = view("IsTotal")
+            If value Is Nothing OrElse IsDBNull(value) Then Return False
+            Try
+                Return Convert.ToInt32(value) = 1
+            Catch
+                Return False
+            End Try
+        End Function
+
+        Protected Overrides Sub OnCellFormatting(ByVal e As DataGridViewCellFormattingEventArgs)
+            MyBase.OnCellFormatting(e)
+            If e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Return
+            If IsTotalRow(e.RowIndex) Then
+                If m_BoldFont Is Nothing Then m_BoldFont = New Font(Font, FontStyle.Bold)
+                e.CellStyle.Font = m_BoldFont
+            ElseIf m_IsActiveLinkColumns AndAlso IdColumnOf(Columns(e.ColumnIndex).Name) IsNot Nothing Then
+                e.CellStyle.ForeColor = Color.Blue
+                If m_LinkFont Is Nothing Then m_LinkFont = New Font(Font, FontStyle.Underline)
+                e.CellStyle.Font = m_LinkFont
+            End If
+        End Sub
+
+        Protected Overrides Sub OnCellMouseMove(ByVal e As DataGridViewCellMouseEventArgs)
+            MyBase.OnCellMouseMove(e)
+            Dim overLink As Boolean = m_IsActiveLinkColumns AndAlso e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 AndAlso
+                                      Not IsTotalRow(e.RowIndex) AndAlso IdColumnOf(Columns(e.ColumnIndex).Name) IsNot Nothing
+            Cursor = If(overLink, Cursors.Hand, Cursors.Default)
+        End Sub
+
+        Protected Overrides Sub OnCellClick(ByVal e As DataGridViewCellEventArgs)
+            MyBase.OnCellClick(e)
+            If Not m_IsActiveLinkColumns OrElse m_LinkCellClicked Is Nothing Then Return
+            If e.RowIndex < 0 OrElse e.ColumnIndex < 0 OrElse IsTotalRow(e.RowIndex) Then Return
+            Dim linkColumn As String = Columns(e.ColumnIndex).Name
+            Dim idColumn As String = IdColumnOf(linkColumn)
+            If idColumn Is Nothing OrElse Not Columns.Contains(idColumn) Then Return
+            Dim value As Object = Rows(e.RowIndex).Cells(idColumn).Value
+            If value Is Nothing OrElse IsDBNull(value) Then Return
+            Dim id As Integer
+            Try
+                id = Convert.ToInt32(value)
+            Catch
+                Return
+            End Try
+            m_LinkCellClicked.Invoke(linkColumn, id)
+        End Sub
+
+        Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+            If disposing Then
+                If m_BoldFont IsNot Nothing Then m_BoldFont.Dispose()
+                If m_LinkFont IsNot Nothing Then m_LinkFont.Dispose()
+                m_BoldFont = Nothing
+                m_LinkFont = Nothing
+            End If
+            MyBase.Dispose(disposing)
+        End Sub
+
+    End Class
+
+    ''' <summary>
+    ''' The text column of the result grid. FakeValue holds a total computed outside the data
+    ''' (for expression columns); DefaultFakeValue means none.
+    ''' </summary>
+    Public Class MIDataGridViewReportTextBoxColumn
+        Inherits DataGridViewTextBoxColumn
+
+        Public Shared ReadOnly DefaultFakeValue As Double = Double.MinValue
+
+        Private m_FakeValue As Double = DefaultFakeValue
+
+        Public Sub New()
+            MyBase.New()
+        End Sub
+
+        Public Property FakeValue() As Double
+            Get
+                Return m_FakeValue
+            End Get
+            Set(ByVal value As Double)
+                m_FakeValue = value
+            End Set
+        End Property
+
+        Public Overrides Function Clone() As Object
+            Dim copy As MIDataGridViewReportTextBoxColumn = DirectCast(MyBase.Clone(), MIDataGridViewReportTextBoxColumn)
+            copy.m_FakeValue = m_FakeValue
+            Return copy
+        End Function
+
+    End Class
+
+End Namespace
