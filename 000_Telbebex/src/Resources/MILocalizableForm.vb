@@ -58,8 +58,9 @@ Namespace Resources
 
         ''' <summary>
         ''' Translates the Text of a control and of all controls inside it, using the key
-        ''' "&lt;Name&gt;.Text" (and "&lt;Name&gt;.HeaderText" for grid columns, "&lt;Name&gt;.ToolTipText" for
-        ''' tool bar buttons). A key without a translation leaves the text as designed.
+        ''' "&lt;Name&gt;.Text" (and "&lt;Name&gt;.HeaderText" for grid columns). A key without a
+        ''' translation leaves the text as designed; the text of input controls (text boxes, combo
+        ''' and list boxes, pickers) is their value and is left alone.
         ''' </summary>
         Public Shared Sub ApplyResources(ByVal root As System.Windows.Forms.Control)
             If root Is Nothing Then Return
@@ -72,8 +73,13 @@ Namespace Resources
         Private Shared Sub TranslateText(ByVal ctrl As System.Windows.Forms.Control)
             Dim name As String = ctrl.Name
             If String.IsNullOrEmpty(name) Then Return
-            Dim translation As String = Translate(name & ".Text")
-            If translation IsNot Nothing Then ctrl.Text = translation
+            ' the text of an input control is its value, not a caption
+            Dim isInput As Boolean = TypeOf ctrl Is System.Windows.Forms.TextBoxBase OrElse TypeOf ctrl Is System.Windows.Forms.ListControl OrElse
+                                     TypeOf ctrl Is System.Windows.Forms.UpDownBase OrElse TypeOf ctrl Is System.Windows.Forms.DateTimePicker
+            If Not isInput Then
+                Dim translation As String = Translate(name & ".Text")
+                If translation IsNot Nothing Then ctrl.Text = translation
+            End If
 
             Dim grid As System.Windows.Forms.DataGridView = TryCast(ctrl, System.Windows.Forms.DataGridView)
             If grid IsNot Nothing Then
