@@ -12,7 +12,7 @@ Namespace Controls
         Inherits TextBox
 
         Private m_BrowseButton As Boolean
-        Private m_Button As Button
+        Private m_Button As Label
         Private m_NumbersOnly As Boolean
         Private m_EnableEmpty As Boolean = True
         Private m_IsOperational As Boolean
@@ -39,11 +39,15 @@ Namespace Controls
                 m_BrowseButton = value
                 If value Then
                     If m_Button Is Nothing Then
-                        m_Button = New Button()
+                        m_Button = New Label()
                         m_Button.Name = "btnBrowse"
                         m_Button.Text = "..."
-                        m_Button.TabStop = False
-                        m_Button.Cursor = Cursors.Default
+                        m_Button.TextAlign = ContentAlignment.MiddleCenter
+                        m_Button.BorderStyle = BorderStyle.FixedSingle
+                        m_Button.BackColor = SystemColors.Control
+                        m_Button.ForeColor = SystemColors.ControlText
+                        m_Button.Padding = New Padding(0)
+                        m_Button.Cursor = Cursors.Hand
                         m_Button.Dock = DockStyle.Right
                         m_Button.Width = 18
                         AddHandler m_Button.Click, AddressOf BrowseButton_Click
