@@ -1,4 +1,0 @@
-Namespace Common
-    Public Module CommonModule
-    End Module
-End Namespace
