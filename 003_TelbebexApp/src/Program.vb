@@ -1,0 +1,47 @@
+Imports Telbebex.Common
+Imports Telbebex.Common.CommonModule
+Imports Telbebex.Data
+Imports Telbebex.Setup
+
+''' <summary>
+''' The start: reads the settings, creates the configuration, the database, the host delegates and
+''' the main window.
+''' </summary>
+Public Module Program
+
+    <STAThread()>
+    Public Sub Main()
+        Application.EnableVisualStyles()
+        Dim db As New Database(Setting("DbHost", "TELBEBEX_DB_HOST"), CInt(Setting("DbPort", "TELBEBEX_DB_PORT")),
+                               Setting("DbName", "TELBEBEX_DB"), Setting("DbUser", "TELBEBEX_DB_USER"),
+                               Setting("DbPassword", "TELBEBEX_DB_PASSWORD"))
+        Dim currentConfig As New Configuration(db)
+        With currentConfig
+            .ServerName = Setting("DbHost", "TELBEBEX_DB_HOST")
+            .Port = CInt(Setting("DbPort", "TELBEBEX_DB_PORT"))
+            .DatabaseName = Setting("DbName", "TELBEBEX_DB")
+            .UserName = Setting("DbUser", "TELBEBEX_DB_USER")
+            .UserPassword = Setting("DbPassword", "TELBEBEX_DB_PASSWORD")
+            .ActiveUserID = CInt(Setting("ActiveUserID", Nothing))
+            .Language = CType([Enum].Parse(GetType(TLanguage), Setting("Language", Nothing)), TLanguage)
+            .Country = CType([Enum].Parse(GetType(TCountry), Setting("Country", Nothing)), TCountry)
+            .EmailSetup.SmtpServer = Setting("SmtpHost", Nothing)
+            .EmailSetup.SmtpPort = CInt(Setting("SmtpPort", Nothing))
+        End With
+        Config.Current = currentConfig
+
+        Dim main As New MainForm(db, currentConfig)
+        Delegates.GetMDIParent = Function() main
+        SetMDITempStatusWithColor = AddressOf main.SetStatus
+        Application.Run(main)
+    End Sub
+
+    ''' <summary>The environment variable, when it is set, else the appSettings value.</summary>
+    Private Function Setting(ByVal key As String, ByVal environmentName As String) As String
+        Dim value As String = Nothing
+        If environmentName IsNot Nothing Then value = Environment.GetEnvironmentVariable(environmentName)
+        If String.IsNullOrEmpty(value) Then value = System.Configuration.ConfigurationManager.AppSettings(key)
+        Return value
+    End Function
+
+End Module
