@@ -1,3 +1,5 @@
+Imports Telbebex.Common.CommonModule
+
 ''' <summary>
 ''' The report enums the data layers and filter forms name under Telbebex.Reports. Operation
 ''' types go into SQL as numbers (operations.OperType = n), so they are the numbers of the
@@ -8,16 +10,16 @@
 ''' Operation types of the consignment and transfer reports.
 ''' </summary>
 Public Enum OperType
-    Consignment = 15
-    ConsignmentEnd = 16
-    ConsignmentBack = 17
-    Consign_Buy = 41
-    Consign_BuyEnd = 42
-    Consign_BuyBack = 43
+    Consignment = TOperType.Consignation
+    ConsignmentEnd = TOperType.ConsignationAccounting
+    ConsignmentBack = TOperType.ReturnConsignation
+    Consign_Buy = TOperType.ConsignationBySupplier
+    Consign_BuyEnd = TOperType.ReceiveConsignationBySupplier
+    Consign_BuyBack = TOperType.ReceiveConsignationReturnBySupplier
     ''' <summary>Transfer, the row leaving the source location.</summary>
-    Transfer = 7
+    Transfer = TOperType.StoreTransfer
     ''' <summary>Transfer, the row arriving at the target location (same Acct).</summary>
-    InternalTransfer = 8
+    InternalTransfer = TOperType.StoreReceipt
 End Enum
 
 ''' <summary>
@@ -25,126 +27,130 @@ End Enum
 ''' use. Several names stand for one type.
 ''' </summary>
 Public Enum OperationType
-    Delivery = 1
-    Sale = 2
-    otSale = 2
-    SoldGoodsAndServices = 2
+    Delivery = TOperType.Delivery
+    Sale = TOperType.Sale
+    otSale = TOperType.Sale
+    SoldGoodsAndServices = TOperType.Sale
     ''' <summary>Consignment accounting, counted with Sale in every sales report (2 or 16).</summary>
-    otScrap_Sale = 16
-    ReturnsFromBuyers = 16
-    Waste = 3
-    Revision = 4
-    op_InventoryInitial = 4
-    op_InventoryAdd = 4
-    op_InventorySubstract = 4
-    op_InventoryAbsence = 4
-    op_SurplusOfGoods = 4
-    op_SurplusOfGoodsWarranty = 4
-    op_LackOfGoods = 4
-    op_LackOfGoodsWarranty = 4
-    op_Repair = 4
-    op_RepairWarranty = 4
-    ''' <summary>Production: materials going into production (5) and the product (6).</summary>
-    ProduceIN = 5
-    toProductionIn = 5
-    ProduceOut = 6
-    toProductionOut = 6
-    toPriceCalc = 6
-    TransferOut = 7
-    TransferIn = 8
-    GiveOnTrust = 15
-    AcctOnTrust = 16
-    ReturnByCustomer = 17
-    WriteOut = 11
-    ComplexProduceIN = 24
-    ComplexProduceOUT = 25
-    DebitGoods = 26
-    CreditGoods = 27
-    GiveBySupplier = 41
-    AcctBySupplier = 42
-    ReturnBySupplier = 43
-    Refund = 34
-    DebitNote = 37
-    CreditNote = 38
+    otScrap_Sale = TOperType.ConsignationAccounting
+    ReturnsFromBuyers = TOperType.ConsignationAccounting
+    Waste = TOperType.Waste
+    Revision = TOperType.Revision
+    op_InventoryInitial = TOperType.Revision
+    op_InventoryAdd = TOperType.Revision
+    op_InventorySubstract = TOperType.Revision
+    op_InventoryAbsence = TOperType.Revision
+    op_SurplusOfGoods = TOperType.Revision
+    op_SurplusOfGoodsWarranty = TOperType.Revision
+    op_LackOfGoods = TOperType.Revision
+    op_LackOfGoodsWarranty = TOperType.Revision
+    op_Repair = TOperType.Revision
+    op_RepairWarranty = TOperType.Revision
+    ''' <summary>Production: the products coming in (6) and the materials going out (5).</summary>
+    ProduceIN = TOperType.Production
+    toProductionIn = TOperType.Production
+    ProduceOut = TOperType.Materials
+    toProductionOut = TOperType.Materials
+    toPriceCalc = TOperType.Production
+    TransferOut = TOperType.StoreTransfer
+    TransferIn = TOperType.StoreReceipt
+    GiveOnTrust = TOperType.Consignation
+    AcctOnTrust = TOperType.ConsignationAccounting
+    ReturnByCustomer = TOperType.ReturnConsignation
+    WriteOut = TOperType.WriteOut
+    ComplexProduceIN = TOperType.ProductionProducts
+    ComplexProduceOUT = TOperType.ProductionMaterials
+    DebitGoods = TOperType.DebitNote
+    CreditGoods = TOperType.CreditNote
+    GiveBySupplier = TOperType.ConsignationBySupplier
+    AcctBySupplier = TOperType.ReceiveConsignationBySupplier
+    ReturnBySupplier = TOperType.ReceiveConsignationReturnBySupplier
+    Refund = TOperType.Refund
+    DebitNote = TOperType.ReceivedDebitNote
+    CreditNote = TOperType.ReceivedCreditNote
 End Enum
 
 ''' <summary>
 ''' The six consignment operation types (given / received from a supplier).
 ''' </summary>
 Public Enum OperationTypes
-    optSaleConsignment = 15
-    optClientDevolutionFromConsignment = 16
-    optReturnFromSaleConsignment = 17
-    optSupplierConsignment = 41
-    optSaleFromSupplierConsignment = 42
-    optReturnFromSupplierConsignment = 43
+    optSaleConsignment = TOperType.Consignation
+    optClientDevolutionFromConsignment = TOperType.ConsignationAccounting
+    optReturnFromSaleConsignment = TOperType.ReturnConsignation
+    optSupplierConsignment = TOperType.ConsignationBySupplier
+    optSaleFromSupplierConsignment = TOperType.ReceiveConsignationBySupplier
+    optReturnFromSupplierConsignment = TOperType.ReceiveConsignationReturnBySupplier
 End Enum
 
 Public Enum OperationTypeID
-    ReceivedCreditNote = 38
+    ReceivedCreditNote = TOperType.ReceivedCreditNote
 End Enum
 
 Public Enum DBOperationType
-    Proforma = 14
+    Proforma = TOperType.ProformaInvoice
 End Enum
 
 ''' <summary>
-''' Complex recipe: the materials entry (22) and the exit (23), which carries the product.
+''' Complex recipe: the entry (22) and the exit (23); the goods-status filter looks at the exit.
 ''' </summary>
 Public Enum enumOperationType
-    ORT_RECIPE_COMPL_ENTRY = 22
-    ORT_RECIPE_COMPL_EXIT = 23
-    ORT_COMPOUNDED_RECIPE = 23
+    ORT_RECIPE_COMPL_ENTRY = TOperType.ComplexRecipeIn
+    ORT_RECIPE_COMPL_EXIT = TOperType.ComplexRecipeOut
+    ORT_COMPOUNDED_RECIPE = TOperType.ComplexRecipeOut
 End Enum
 
 ''' <summary>
-''' Primary document kinds of the operations-grouping report.
+''' Primary document kinds of the operations-grouping report (from another version). Kinds this
+''' program has no operation for are 0 (TOperType.empty), which matches no operation.
 ''' </summary>
 Public Enum ePrimaryDocumentType
-    Purchase = 1
-    Delivery = 1
-    Sale = 2
-    RetailSale = 16
-    ServiceSale = 16
-    CancelledSale = 34
-    Destruction = 3
-    Revision = 4
-    ProductionOutcome = 5
-    ProductionIncome = 6
-    TransferOut = 7
-    TransferIn = 8
-    ServiceOut = 15
-    ServiceIn = 41
-    Decommission = 11
-    Engagement = 5
-    Harvesting = 6
-    Assembling = 24
-    Disassembling = 25
-    Revaluation = 39
+    Purchase = TOperType.Delivery
+    Delivery = TOperType.Delivery
+    Sale = TOperType.Sale
+    RetailSale = TOperType.ComplexSale
+    ServiceSale = TOperType.empty
+    CancelledSale = TOperType.Refund
+    Destruction = TOperType.Waste
+    Revision = TOperType.Revision
+    ProductionOutcome = TOperType.Materials
+    ProductionIncome = TOperType.Production
+    TransferOut = TOperType.StoreTransfer
+    TransferIn = TOperType.StoreReceipt
+    ServiceOut = TOperType.empty
+    ServiceIn = TOperType.empty
+    Decommission = TOperType.WriteOut
+    Engagement = TOperType.Production
+    Harvesting = TOperType.Production
+    Assembling = TOperType.ProductionProducts
+    Disassembling = TOperType.ProductionMaterials
+    Revaluation = TOperType.eChangePrice
 End Enum
 
 ''' <summary>
-''' Item types (goods.Type). The data layers write them into SQL with String.Format, so they are
-''' integer constants, not an Enum (an Enum would format as its name).
+''' Item types (goods.Type) of the goods-moves report. The data layers write them into SQL with
+''' String.Format, so they are integer constants, not an Enum (an Enum would format as its name).
+''' Product and Packing are the codes of Configuration.GoodTypes (Products 0, Packing 8); the
+''' other kinds come from another version and have codes of their own that no item type of this
+''' program uses.
 ''' </summary>
 Public NotInheritable Class GoodsType
     Public Const Product As Integer = 0
-    Public Const Material As Integer = 1
-    Public Const ComplexGood As Integer = 2
     Public Const Packing As Integer = 8
-    Public Const Container As Integer = 9
-    Public Const Fuel As Integer = 10
-    Public Const Taxes As Integer = 11
-    Public Const Commission As Integer = 12
-    Public Const Temporary As Integer = 13
-    Public Const mtTrademark As Integer = 14
+    Public Const Material As Integer = 10
+    Public Const ComplexGood As Integer = 11
+    Public Const Container As Integer = 12
+    Public Const Fuel As Integer = 13
+    Public Const Taxes As Integer = 14
+    Public Const Commission As Integer = 15
+    Public Const Temporary As Integer = 16
+    Public Const mtTrademark As Integer = 17
 
     Private Sub New()
     End Sub
 End Class
 
 ''' <summary>
-''' Item types of the extended goods-type list (GoodsQuantity).
+''' Item types of the goods-quantity report, with the codes of Configuration.GoodTypes.
 ''' </summary>
 Public NotInheritable Class TGoodType
     Public Enum glExtendedodsType
@@ -153,7 +159,7 @@ Public NotInheritable Class TGoodType
         gtService = 3
         gtBeerExcise = 4
         gtStandardWithMatch = 6
-        gtPayment = 8
+        gtPayment = 7
         gtNonTypified = 9
     End Enum
 
