@@ -93,6 +93,11 @@ Namespace CrystalDecisions.CrystalReports.Engine
                         subreport._Name = child.GetAttribute("Name")
                         subreport.LoadTemplate(child)
                         Subreports.Add(subreport)
+                        ' As in Crystal, the main report's parameter fields include its subreports' ones (ReportName tells them apart).
+                        For Each field As ParameterFieldDefinition In subreport.ParameterFields
+                            field.ReportName = subreport.Name
+                            ParameterFields.Add(field)
+                        Next
                 End Select
             Next
             If ReportDefinition.Sections.Count = 0 Then ReportDefinition.Sections.Add(New Section)
@@ -115,7 +120,7 @@ Namespace CrystalDecisions.CrystalReports.Engine
         ''' </summary>
         Public Function ToText() As List(Of String)
             Dim lines As New List(Of String) From {If(IsSubreport, "Subreport: " & Name, "Report: " & Path.GetFileName(FileName))}
-            For Each p As ParameterFieldDefinition In ParameterFields
+            For Each p As ParameterFieldDefinition In ParameterFields.Where(Function(f) f.ReportName = Name)
                 lines.Add(p.Name & " = " & String.Join(", ", p.CurrentValues.Select(Function(v) PlainOutput.CellText(v.Value))))
             Next
             Dim dataShown As Boolean = IsSubreport
@@ -211,6 +216,8 @@ Namespace CrystalDecisions.CrystalReports.Engine
 
     Public Class ParameterFieldDefinition
         Public Property Name As String = ""
+        ''' <summary>The subreport the field belongs to; empty for the main report.</summary>
+        Public Property ReportName As String = ""
         Public Property IsLinked As Boolean
         Public ReadOnly Property CurrentValues As New ParameterValues
 
