@@ -56,7 +56,7 @@ Namespace Common
         Private m_DpiX As Single
         Private m_DpiY As Single
         Private m_BusyCount As Integer
-        Private ReadOnly m_HelpProvider As New HelpProvider
+        Private m_HelpProvider As HelpProvider
         Private ReadOnly m_ErrorLock As New Object
 
         Private Sub TraceStatus(ByVal text As String, ByVal color As Color)
@@ -93,6 +93,7 @@ Namespace Common
         ''' </summary>
         Public Sub SetHelpKeyword(ByVal control As Control, ByVal keyword As String)
             If control Is Nothing Then Return
+            If m_HelpProvider Is Nothing Then m_HelpProvider = New HelpProvider
             m_HelpProvider.HelpNamespace = HelpFile
             m_HelpProvider.SetHelpKeyword(control, keyword)
             m_HelpProvider.SetHelpNavigator(control, HelpNavigator.KeywordIndex)
