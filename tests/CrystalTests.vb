@@ -1,0 +1,195 @@
+' Crystal output (jobs R90-R92) through the plain Crystal stand-in (stubs/CrystalEngine.vb): a plain XML template in
+' an .rpt file, CrystalReportsDocument (data, parameters, translation, details, PDF), CrystalReportsForm and its
+' MICrystalViewer, and ReportsLauncher's Crystal overloads. No printer is needed.
+Imports System.IO
+Imports System.Text
+Imports Telbebex.Controls
+Imports Telbebex.Reports
+Imports Xunit
+
+Public Class CrystalTests
+
+    Public Sub New()
+        MIMessageBox.Interactive = False
+    End Sub
+
+    ''' <summary>The Documents folder beside the test assembly (002's templates are copied there).</summary>
+    Private Shared ReadOnly Property DocumentsFolder As String
+        Get
+            Return Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Documents")
+        End Get
+    End Property
+
+    Private Shared Function NewConfig() As Telbebex.Setup.Configuration
+        Dim config As New Telbebex.Setup.Configuration(Nothing)
+        config.ActiveUserID = 7
+        config.DecimalPlacesPrice = 2
+        config.DecimalPlacesQuantity = 3
+        Return config
+    End Function
+
+    ''' <summary>An operation's header (ReceiptNo 1001, OperType 2) and two sale rows.</summary>
+    Private Shared Function SaleData() As DataSet
+        Dim ds As New DataSet("Sale")
+        Dim header As DataTable = ds.Tables.Add("OperationHeader")
+        header.Columns.Add("ReceiptNo", GetType(Long))
+        header.Columns.Add("OperType", GetType(Integer))
+        header.Rows.Add(1001L, 2)
+        Dim details As DataTable = ds.Tables.Add("Sales")
+        details.Columns.Add("Good", GetType(String))
+        details.Columns.Add("Quantity", GetType(Double))
+        details.Columns.Add("Price", GetType(Decimal))
+        details.Rows.Add("Apples", 2.5, 1.2345D)
+        details.Rows.Add("Pears", 10.0, 3D)
+        Return ds
+    End Function
+
+    Private Shared Function WriteTemplate(ByVal xml As String) As String
+        Dim templateFile As String = Path.Combine(Path.GetTempPath(), "crystal-" & Guid.NewGuid().ToString("N") & ".rpt")
+        File.WriteAllText(templateFile, xml, Encoding.UTF8)
+        Return templateFile
+    End Function
+
+    Private Shared Function Rendering(ByVal doc As CrystalReportsDocument) As String
+        Return String.Join(vbLf, doc.ReportDocument.ToText())
+    End Function
+
+    <Fact>
+    Public Sub ShippedTemplateIsBesideTheProgram()
+        Assert.True(File.Exists(Path.Combine(DocumentsFolder, "Sales.rpt")), "Documents/Sales.rpt is not copied beside the program")
+    End Sub
+
+    <Fact>
+    Public Sub DocumentRendersRowsAndParameterValues()
+        Using doc As New CrystalReportsDocument(Path.Combine(DocumentsFolder, "Sales.rpt"), SaleData(), NewConfig())
+            Dim text As String = Rendering(doc)
+            Assert.Contains("@acct = 1001", text)
+            Assert.Contains("@opertype = 2", text)
+            Assert.Contains("@activeuserid = 7", text)
+            Assert.Contains("[Sales]", text)
+            ' Quantity and Price are field objects: formatted with the configuration's decimals.
+            Assert.Matches("Apples +2\.500 +1\.23", text)
+            Assert.Matches("Pears +10\.000 +3\.00", text)
+            ' "str" text objects are translated, the suppressed details are not shown.
+            Assert.Contains(Telbebex.Resources.Dictionary.GetResource("strSales"), text)
+            Assert.DoesNotContain("ReportTitle", text)
+            Assert.DoesNotContain("The rows of the report's data", text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DetailsComeFromTheTemplatesTextObjects()
+        Using doc As New CrystalReportsDocument(Path.Combine(DocumentsFolder, "Sales.rpt"))
+            Dim details As CrystalReportsDocument.CrystalDocumentsDetails = doc.GetCrystalDocumentDetails()
+            Assert.Equal("Sales", details.Caption)
+            Assert.Equal("Reports", details.Type)
+            Assert.Equal("Sales.rpt", details.FilePath)
+            Assert.Equal(Telbebex.Common.CommonModule.TDocStyles.dsNone, details.VisualStyle)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ParametersOnlyWhereTheDataHasThem()
+        Dim templateFile As String = WriteTemplate(
+            "<Report><Table Name=""Sales""/><Parameter Name=""@acct""/><Parameter Name=""@activeuserid""/>" &
+            "<Parameter Name=""@other"" Value=""kept""/><Parameter Name=""@opertype"" IsLinked=""true"" Value=""9""/>" &
+            "<Section Name=""PageHeaderSection1""><Text Name=""Head"">Head line</Text></Section>" &
+            "<Section Name=""DetailSection1""/>" &
+            "<Section Name=""PageFooterSection1""><Text Name=""Foot"">strLicFooter</Text><Line Name=""lnPageFooter"" Left=""0"" Right=""500""/></Section>" &
+            "<Subreport Name=""Totals""><Parameter Name=""@activeuserid""/><Section Name=""ReportHeaderSection1""><Text Name=""t"">Totals here</Text></Section></Subreport>" &
+            "</Report>")
+        Try
+            Dim ds As DataSet = SaleData()
+            ds.Tables("OperationHeader").Rows.Clear()
+            Dim config As Telbebex.Setup.Configuration = NewConfig()
+            config.HideDocumentFooter = True
+            Using doc As New CrystalReportsDocument(templateFile, ds, config)
+                Dim lines As List(Of String) = doc.ReportDocument.ToText()
+                Dim text As String = String.Join(vbLf, lines)
+                Assert.Contains("@acct = " & vbLf, text & vbLf)           ' no OperationHeader row: left empty
+                Assert.Contains("@other = kept", text)                       ' other names keep the template's value
+                Assert.Contains("@opertype = 9", text)                       ' linked parameters are left alone
+                Assert.Contains("@activeuserid = 7", text)
+                Assert.Contains("Subreport: Totals", text)
+                Assert.Equal(2, lines.Where(Function(l) l = "@activeuserid = 7").Count())
+                ' Only the template's tables, at the detail section: after the page header, before the footer.
+                Assert.DoesNotContain("[OperationHeader]", text)
+                Assert.True(lines.IndexOf("Head line") < lines.IndexOf("[Sales]"))
+                Assert.Contains("Totals here", text)
+                ' HideDocumentFooter blanks the footer text and collapses the footer line.
+                Assert.DoesNotContain("strLicFooter", text)
+                Dim line As CrystalDecisions.CrystalReports.Engine.LineObject = doc.ReportDocument.ReportDefinition.Sections(2).ReportObjects.OfType(Of CrystalDecisions.CrystalReports.Engine.LineObject)().Single()
+                Assert.Equal(line.Left, line.Right)
+            End Using
+        Finally
+            File.Delete(templateFile)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PdfStreamHoldsTheRendering()
+        Using doc As New CrystalReportsDocument(Path.Combine(DocumentsFolder, "Sales.rpt"), SaleData(), NewConfig())
+            Using stream As MemoryStream = doc.ToStream()
+                Assert.Equal(0L, stream.Position)
+                Dim pdf As String = Encoding.GetEncoding(28591).GetString(stream.ToArray())
+                Assert.StartsWith("%PDF", pdf)
+                Assert.Contains("(@acct = 1001)", pdf)
+                Assert.Contains("Apples", pdf)
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BinaryRptKeepsOnlyItsName()
+        Dim templateFile As String = Path.Combine(Path.GetTempPath(), "crystal-" & Guid.NewGuid().ToString("N") & ".rpt")
+        File.WriteAllBytes(templateFile, New Byte() {&HD0, &HCF, &H11, &HE0, &HA1, &HB1, &H1A, &HE1, 0, 0})
+        Try
+            Using doc As New CrystalReportsDocument(templateFile, SaleData(), NewConfig())
+                Assert.Empty(doc.ReportDocument.ParameterFields)
+                Assert.Equal(templateFile, doc.GetCrystalDocumentDetails().Caption)
+                Assert.Contains("Pears", Rendering(doc))
+            End Using
+        Finally
+            File.Delete(templateFile)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MissingTemplateThrows()
+        Assert.ThrowsAny(Of Exception)(Sub()
+                                           Dim doc As New CrystalReportsDocument(Path.Combine(DocumentsFolder, "NoSuch.rpt"), SaleData(), NewConfig())
+                                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FormShowsTheRenderingInItsViewer()
+        Using doc As New CrystalReportsDocument(Path.Combine(DocumentsFolder, "Sales.rpt"), SaleData(), NewConfig())
+            Using form As New CrystalReportsForm(doc, "Preview caption")
+                form.WindowState = FormWindowState.Normal
+                form.Show()
+                Application.DoEvents()
+                Assert.Equal("Preview caption", form.Text)
+                Dim viewer As MICrystalViewer = CType(form.Controls.Find("MiCrystalViewer1", True).Single(), MICrystalViewer)
+                Assert.True(viewer.Visible)
+                Assert.Same(doc.ReportDocument, viewer.ReportSource)
+                Assert.Contains("@activeuserid = 7", viewer.ReportText)
+                Assert.Matches("Apples +2\.500 +1\.23", viewer.ReportText)
+                form.Close()
+            End Using
+        End Using
+        ' Without a caption the form takes the template's title.
+        Dim table As New DataTable()
+        table.Columns.Add("Path", GetType(String))
+        table.Columns.Add("Copies", GetType(Integer))
+        Using doc As New CrystalReportsDocument(Path.Combine(DocumentsFolder, "Sales.rpt"), SaleData(), NewConfig())
+            Using form As New CrystalReportsForm(doc, table)
+                form.WindowState = FormWindowState.Normal
+                form.Show()
+                Application.DoEvents()
+                Assert.Equal("Sales", form.Text)
+                form.Close()
+            End Using
+        End Using
+    End Sub
+
+End Class
