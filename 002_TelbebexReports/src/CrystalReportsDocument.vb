@@ -59,7 +59,7 @@ Public Class CrystalReportsDocument
 
             m_document.Load(filePath)
 
-            Busy(True)
+            Busy(False)
         Else
             Throw New Exception("Document '" + filePath + "' does not exist.")
         End If
