@@ -57,7 +57,6 @@ Namespace Common
         Private m_DpiY As Single
         Private m_BusyCount As Integer
         Private m_HelpProvider As HelpProvider
-        Private ReadOnly m_ErrorLock As New Object
 
         Private Sub TraceStatus(ByVal text As String, ByVal color As Color)
             Trace.WriteLine(text, "Status")
@@ -177,18 +176,13 @@ Namespace Common
         End Function
 
         ''' <summary>
-        ''' Appends an error to Errors.log in the application data folder (and the trace output),
-        ''' without showing anything.
+        ''' Writes an error to the program's error log (Controls.ErrorReport.LogFile) and the trace
+        ''' output, without showing anything.
         ''' </summary>
         Public Sub WriteError(ByVal ex As Exception, ByVal source As String)
-            Dim text As New StringBuilder
-            text.AppendLine(String.Format(CultureInfo.InvariantCulture, "{0:yyyy-MM-dd HH:mm:ss} {1}", Date.Now, source))
-            If ex IsNot Nothing Then text.AppendLine(ex.ToString())
-            Trace.WriteLine(text.ToString(), "Error")
+            Trace.WriteLine(String.Format(CultureInfo.InvariantCulture, "{0}: {1}", source, If(ex Is Nothing, String.Empty, ex.Message)), "Error")
             Try
-                SyncLock m_ErrorLock
-                    File.AppendAllText(Path.Combine(GetApplicationDataPath(), "Errors.log"), text.ToString(), Encoding.UTF8)
-                End SyncLock
+                Global.Telbebex.Controls.ErrorReport.WriteError(ex, source)
             Catch logError As Exception
                 Trace.WriteLine(logError.Message, "WriteError")
             End Try
@@ -364,7 +358,7 @@ Namespace Common
         ''' Exports a Crystal report to a stream (for e-mail attachments), positioned at its start.
         ''' </summary>
         Public Function ExportCrystalReport(ByVal document As CrystalDecisions.CrystalReports.Engine.ReportDocument,
-                                            ByVal format As CrystalDecisions.Shared.ExportFormatType) As Stream
+                                            ByVal format As CrystalDecisions.Shared.ExportFormatType) As MemoryStream
             Dim exported As Stream = document.ExportToStream(format)
             Dim result As New MemoryStream
             exported.CopyTo(result)

@@ -4,9 +4,11 @@ Namespace Common
 
     ''' <summary>
     ''' Where the program keeps the saved state of its windows and caches: SerializationFolder, one
-    ''' subfolder per SerializationIndex (the host sets it, e.g. per user). Save and Restore keep the
-    ''' state of a window and of some of its controls there (Controls.ControlState); a form's own
-    ''' Save and Restore (MIForm) use the same folder.
+    ''' subfolder per SerializationIndex (the host sets them, e.g. the index per user). Save and
+    ''' Restore keep the state of a window and of some of its controls in a file of
+    ''' Controls.ControlState.Folder, as a form's own Save and Restore (MIForm) do, so both read and
+    ''' write the same files; setting SerializationFolder or SerializationIndex makes that folder
+    ''' SerializationFolder\SerializationIndex.
     ''' </summary>
     Public NotInheritable Class Serialization
 
@@ -17,11 +19,11 @@ Namespace Common
         End Sub
 
         ''' <summary>
-        ''' The root folder. Default: Serialization in the application data folder.
+        ''' The root folder. Default: the application data folder.
         ''' </summary>
         Public Shared Property SerializationFolder() As String
             Get
-                If String.IsNullOrEmpty(m_Folder) Then Return Path.Combine(CommonModule.ApplicationDataPath, "Serialization")
+                If String.IsNullOrEmpty(m_Folder) Then Return CommonModule.ApplicationDataPath
                 Return m_Folder
             End Get
             Set(ByVal value As String)
@@ -51,17 +53,18 @@ Namespace Common
         End Function
 
         ''' <summary>
-        ''' Saves the state of the given controls (a form among them) to fileName in StateFolder.
+        ''' Saves the state of the given controls (a form among them) to fileName (relative names:
+        ''' in Controls.ControlState.Folder).
         ''' </summary>
         Public Shared Sub Save(ByVal fileName As String, ByVal ParamArray controls() As Object)
-            Global.Telbebex.Controls.ControlState.Save(Path.Combine(StateFolder(), fileName), controls)
+            Global.Telbebex.Controls.ControlState.Save(fileName, controls)
         End Sub
 
         ''' <summary>
         ''' Gives the given controls the state saved in fileName.
         ''' </summary>
         Public Shared Sub Restore(ByVal fileName As String, ByVal ParamArray controls() As Object)
-            Global.Telbebex.Controls.ControlState.Restore(Path.Combine(StateFolder(), fileName), controls)
+            Global.Telbebex.Controls.ControlState.Restore(fileName, controls)
         End Sub
 
     End Class
