@@ -4,7 +4,7 @@ Imports Telbebex.Setup
 ''' <summary>
 ''' The MDI main window: one menu item for each job of the Reports and Documents parts.
 ''' </summary>
-Public Class MainForm
+Partial Public Class MainForm
     Inherits Form
 
     Private ReadOnly m_db As Database
