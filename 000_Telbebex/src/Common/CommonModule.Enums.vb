@@ -489,8 +489,9 @@ Namespace Common
             DivisionPercentMinus = 6
         End Enum
 
+        ''' <summary>Kind of a form (only imported by DocumentsReport_Form; no member is used).</summary>
         Public Enum TForm As Integer
-            None = 0
+            tfDefault = 0
         End Enum
 
     End Module

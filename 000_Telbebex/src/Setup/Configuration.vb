@@ -11,7 +11,7 @@ Namespace Setup
     ''' everybody, rows of the active user over them; `Key` is the property name, Value its text:
     ''' -1/1/True for Boolean, the number or member name for enums) with the defaults below. The
     ''' location and company of a user are the rows 'configkey47' (objects.ID) and 'configkey49'
-    ''' (registration.ID). Properties set in code win over the database until Reload.
+    ''' (registration.ID). Properties set in code win over the database (see ClearOverrides).
     ''' </summary>
     Public Class Configuration
 
@@ -84,12 +84,11 @@ Namespace Setup
         End Property
 
         ''' <summary>
-        ''' Reads the configuration rows again (UserID 0 and the active user) and drops the values
-        ''' set in code. Read errors are logged and leave the defaults.
+        ''' Reads the configuration rows again (UserID 0 and the active user). Values set in code
+        ''' stay (ClearOverrides drops them). Read errors are logged and leave the defaults.
         ''' </summary>
         Public Sub Reload()
             m_Values.Clear()
-            m_Overrides.Clear()
             If m_Database Is Nothing Then Return
             Try
                 Dim table As DataTable = m_Database.ExecuteDataset(
@@ -104,6 +103,11 @@ Namespace Setup
         End Sub
 
 #Region "Settings of the start"
+
+        ''' <summary>Drops the values set in code: the database values (or defaults) apply again.</summary>
+        Public Sub ClearOverrides()
+            m_Overrides.Clear()
+        End Sub
 
         ''' <summary>users.ID of the active user. Setting it reads that user's rows.</summary>
         Public Property ActiveUserID As Integer
