@@ -1,0 +1,116 @@
+Imports Telbebex.Common
+Imports Telbebex.Data
+Imports Telbebex.Setup
+
+Namespace Nomenclatures
+
+    ''' <summary>
+    ''' The goods (table goods, groups goodsgroups). Good is the current item.
+    ''' </summary>
+    Public Class Goods
+        Inherits Nomenclature
+
+        Public Sub New(ByVal dbApp As Database, ByVal dbRep As Database, ByVal config As Configuration)
+            MyBase.New(dbApp, dbRep, config)
+        End Sub
+
+        Public Overrides ReadOnly Property TableName() As String
+            Get
+                Return "goods"
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property NameColumn() As String
+            Get
+                Return "Name"
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property GroupType() As enNomencGroups
+            Get
+                Return enNomencGroups.Goods
+            End Get
+        End Property
+
+        Protected Overrides ReadOnly Property Columns() As String()
+            Get
+                Return New String() {"ID", "Code", "Name", "Name2", "Barcode1", "Barcode2", "Barcode3", "Catalog1", "Measure1", _
+                                     "Measure2", "PriceIn", "PriceOut1", "MinQtty", "NormalQtty", "GroupID", "Type", "IsVeryUsed", "Deleted"}
+            End Get
+        End Property
+
+        Protected Friend Overrides ReadOnly Property ListColumns() As String()
+            Get
+                Return New String() {"Code", "Name", "Barcode1", "Measure1", "PriceOut1"}
+            End Get
+        End Property
+
+        Protected Overrides ReadOnly Property SearchColumns() As String()
+            Get
+                Return New String() {"Code", "Name", "Name2", "Barcode1"}
+            End Get
+        End Property
+
+        Protected Friend Overrides Function CreateSelectionForm() As NomenclatureForm
+            Return New GoodsForm(Me, False, True)
+        End Function
+
+        Protected Friend Overrides ReadOnly Property HasEditForm() As Boolean
+            Get
+                Return True
+            End Get
+        End Property
+
+        Protected Friend Overrides Function CreateEditForm() As Form
+            Return New GoodsEditForm(Me, Nomenclature_Groups, True)
+        End Function
+
+        ''' <summary>
+        ''' The current good, or Nothing.
+        ''' </summary>
+        Public ReadOnly Property Good() As GoodItem
+            Get
+                If CurrentRow Is Nothing Then Return Nothing
+                Return New GoodItem(CurrentRow)
+            End Get
+        End Property
+
+    End Class
+
+    Public Class GoodItem
+        Inherits NomenclatureItem
+
+        Public Sub New(ByVal row As DataRow)
+            MyBase.New(row)
+        End Sub
+
+        Public ReadOnly Property Name() As String
+            Get
+                Return Text("Name")
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' The print name.
+        ''' </summary>
+        Public ReadOnly Property Name2() As String
+            Get
+                Return Text("Name2")
+            End Get
+        End Property
+
+        Public ReadOnly Property Barcode1() As String
+            Get
+                Return Text("Barcode1")
+            End Get
+        End Property
+
+        Public ReadOnly Property Measure1() As String
+            Get
+                Return Text("Measure1")
+            End Get
+        End Property
+
+    End Class
+
+End Namespace
