@@ -49,6 +49,8 @@ Namespace Controls
             Set(ByVal value As DataGridViewType)
                 m_Type = value
                 If value = DataGridViewType.ReportResult Then
+                    ' the result window adds a column for every field itself
+                    AutoGenerateColumns = False
                     [ReadOnly] = True
                     AllowUserToAddRows = False
                     AllowUserToDeleteRows = False
