@@ -1,8 +1,14 @@
 ' Stand-in for the ReportViewer control (Microsoft.Reporting.WinForms): not available here. The viewer shows a plain
 ' text rendering of its local report's parameters and data sources in a read-only text box; Render gives the same
-' rendering as PDF, as an xls workbook (EXCEL), as a PNG picture (Image) or as text.
+' rendering as PDF, as an xls workbook (EXCEL), as a PNG picture (Image) or as text. When the embedded .rdlc named by
+' ReportEmbeddedResource is found in the calling assembly, its parameters and data sets (with their fields) decide what
+' is shown, as in the real viewer: parameters it does not declare are refused, data sources it does not name are left
+' out and a data set with no data source says so.
 Imports System.Collections.ObjectModel
 Imports System.Drawing.Printing
+Imports System.Reflection
+Imports System.Runtime.CompilerServices
+Imports System.Xml.Linq
 Imports StandIns
 
 Namespace Microsoft.Reporting.WinForms
@@ -68,16 +74,70 @@ Namespace Microsoft.Reporting.WinForms
     Public Class LocalReport
         Private ReadOnly m_viewer As ReportViewer
         Private ReadOnly m_parameters As New List(Of ReportParameter)
+        Private m_resource As String = ""
+        Private m_assembly As Assembly
+        Private m_definition As XElement
 
         Friend Sub New(ByVal viewer As ReportViewer)
             m_viewer = viewer
         End Sub
 
         Public ReadOnly Property DataSources As New Collection(Of ReportDataSource)
-        Public Property ReportEmbeddedResource As String = ""
+
+        ''' <summary>The manifest resource name of the .rdlc, looked up in the assembly that sets it.</summary>
+        Public Property ReportEmbeddedResource As String
+            Get
+                Return m_resource
+            End Get
+            <MethodImpl(MethodImplOptions.NoInlining)>
+            Set(ByVal value As String)
+                m_resource = If(value, "")
+                m_assembly = Assembly.GetCallingAssembly()
+                m_definition = Nothing
+            End Set
+        End Property
+
+        ''' <summary>The report definition (the .rdlc's Report element), or Nothing when it can't be found.</summary>
+        Public ReadOnly Property Definition As XElement
+            Get
+                If m_definition Is Nothing AndAlso m_assembly IsNot Nothing AndAlso m_resource <> "" Then
+                    Dim name As String = m_assembly.GetManifestResourceNames().FirstOrDefault(
+                        Function(n) n = m_resource OrElse n.EndsWith("." & m_resource, StringComparison.Ordinal))
+                    If name IsNot Nothing Then
+                        Using stream As System.IO.Stream = m_assembly.GetManifestResourceStream(name)
+                            m_definition = XDocument.Load(stream).Root
+                        End Using
+                    End If
+                End If
+                Return m_definition
+            End Get
+        End Property
+
+        ''' <summary>The names of the parameters the definition declares.</summary>
+        Public Function GetParameterNames() As List(Of String)
+            If Definition Is Nothing Then Return New List(Of String)
+            Return (From e In Definition.Descendants() Where e.Name.LocalName = "ReportParameter" Select CStr(e.Attribute("Name"))).ToList()
+        End Function
+
+        ''' <summary>The definition's data sets: name, then the (field name, data field) pairs.</summary>
+        Public Function GetDataSets() As List(Of KeyValuePair(Of String, List(Of KeyValuePair(Of String, String))))
+            Dim sets As New List(Of KeyValuePair(Of String, List(Of KeyValuePair(Of String, String))))
+            If Definition Is Nothing Then Return sets
+            For Each ds As XElement In Definition.Descendants().Where(Function(e) e.Name.LocalName = "DataSet")
+                Dim fields = (From f In ds.Descendants() Where f.Name.LocalName = "Field"
+                              Let data = f.Elements().FirstOrDefault(Function(e) e.Name.LocalName = "DataField")
+                              Select New KeyValuePair(Of String, String)(CStr(f.Attribute("Name")), If(data Is Nothing, CStr(f.Attribute("Name")), data.Value))).ToList()
+                sets.Add(New KeyValuePair(Of String, List(Of KeyValuePair(Of String, String)))(CStr(ds.Attribute("Name")), fields))
+            Next
+            Return sets
+        End Function
 
         Public Sub SetParameters(ByVal parameters As IEnumerable(Of ReportParameter))
+            Dim declared As List(Of String) = GetParameterNames()
             For Each p As ReportParameter In parameters
+                If Definition IsNot Nothing AndAlso Not declared.Contains(p.Name) Then
+                    Throw New InvalidOperationException("An attempt was made to set a report parameter '" & p.Name & "' that is not defined in this report.")
+                End If
                 m_parameters.RemoveAll(Function(old) old.Name = p.Name)
                 m_parameters.Add(p)
             Next
@@ -94,16 +154,52 @@ Namespace Microsoft.Reporting.WinForms
             Return New ReportPageSettings(New PaperSize("A4", 827, 1169), New Margins(50, 50, 50, 50))
         End Function
 
-        ''' <summary>The plain rendering: report name, parameters, then each data source's rows.</summary>
+        ''' <summary>The plain rendering: report name, parameters, then each data set's rows (each data source's
+        ''' rows when there is no definition).</summary>
         Public Function ToText() As List(Of String)
             Dim lines As New List(Of String) From {"Report: " & ReportEmbeddedResource}
+            If ReportEmbeddedResource <> "" AndAlso Definition Is Nothing Then lines.Add("(report definition not found)")
             lines.AddRange(m_parameters.Select(Function(p) p.Name & " = " & p.Value))
-            For Each source As ReportDataSource In DataSources
+            For Each pair In Tables()
                 lines.Add("")
-                lines.Add("[" & source.Name & "]")
-                lines.AddRange(PlainOutput.TableLines(PlainOutput.ToTable(source.Value)))
+                lines.Add("[" & pair.Key & "]")
+                If pair.Value Is Nothing Then
+                    lines.Add("A data source instance has not been supplied for the data source '" & pair.Key & "'.")
+                Else
+                    lines.AddRange(PlainOutput.TableLines(pair.Value))
+                End If
             Next
             Return lines
+        End Function
+
+        ''' <summary>Each data set with its rows in the definition's fields (Nothing when no data source of that name was
+        ''' added); without a definition, each data source as it is.</summary>
+        Private Function Tables() As List(Of KeyValuePair(Of String, DataTable))
+            Dim result As New List(Of KeyValuePair(Of String, DataTable))
+            If Definition Is Nothing Then
+                For Each source As ReportDataSource In DataSources
+                    result.Add(New KeyValuePair(Of String, DataTable)(source.Name, PlainOutput.ToTable(source.Value)))
+                Next
+                Return result
+            End If
+            For Each ds In GetDataSets()
+                Dim source As ReportDataSource = DataSources.LastOrDefault(Function(d) d.Name = ds.Key)
+                If source Is Nothing Then
+                    result.Add(New KeyValuePair(Of String, DataTable)(ds.Key, Nothing))
+                    Continue For
+                End If
+                Dim data As DataTable = PlainOutput.ToTable(source.Value)
+                Dim table As New DataTable(ds.Key)
+                For Each field In ds.Value
+                    table.Columns.Add(field.Key, GetType(Object))
+                Next
+                For Each row As DataRow In data.Rows
+                    If row.RowState = DataRowState.Deleted Then Continue For
+                    table.Rows.Add(ds.Value.Select(Function(f) If(data.Columns.Contains(f.Value), row(f.Value), Nothing)).ToArray())
+                Next
+                result.Add(New KeyValuePair(Of String, DataTable)(ds.Key, table))
+            Next
+            Return result
         End Function
 
         ''' <summary>Renders "PDF", "EXCEL" (an xls workbook), "Image" (PNG) or anything else as UTF-8 text.</summary>
@@ -125,9 +221,9 @@ Namespace Microsoft.Reporting.WinForms
                         NpoiBooks.SetValue(NpoiBooks.GetCell(sheet, row, 0), p.Name)
                         NpoiBooks.SetValue(NpoiBooks.GetCell(sheet, row, 1), p.Value)
                     Next
-                    For Each source As ReportDataSource In DataSources
-                        NpoiBooks.SetValue(NpoiBooks.GetCell(sheet, row + 2, 0), source.Name)
-                        row = NpoiBooks.WriteTable(sheet, row + 3, PlainOutput.ToTable(source.Value))
+                    For Each pair In Tables()
+                        NpoiBooks.SetValue(NpoiBooks.GetCell(sheet, row + 2, 0), pair.Key)
+                        row = NpoiBooks.WriteTable(sheet, row + 3, If(pair.Value, New DataTable()))
                     Next
                     Return NpoiBooks.BookBytes(book)
                 Case "IMAGE"
