@@ -296,8 +296,9 @@ Namespace Common
 
         ''' <summary>
         ''' True when the country belongs to the group.
-        ''' NoAmount: countries where an operation made from a report result gets no amount
-        ''' (Russia, Ukraine, Kazakhstan, Kyrgyzstan, Belarus, Armenia, Moldova).
+        ''' NoAmount: countries whose report window offers to create only stock operations (no
+        ''' sales, proformas, consignments, notes or refunds): Russia, Ukraine, Kazakhstan,
+        ''' Kyrgyzstan, Belarus, Armenia, Moldova.
         ''' </summary>
         Public Function CountryGroup(ByVal country As TCountry, ByVal group As TCountryGroups) As Boolean
             Select Case group
