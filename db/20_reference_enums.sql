@@ -1,6 +1,6 @@
--- Reference rows whose IDs follow the framework's enums (000_Telbebex/src/Common/CommonModule.Enums.vb,
--- Misc/Constants.vb): operation types (operationtype.ID = TOperType / Constants.OperationTypes number) and
--- payment types. EN, BG, RU and DE hold their own texts; TR, SR, RO, GR and SQ hold the English text.
+-- Reference rows whose IDs follow the framework's enums (000_Telbebex/src/Common/CommonModule.Enums.vb):
+-- operation types (operationtype.ID = TOperType number) and payment types. EN, BG, RU and DE hold their own
+-- texts; TR, SR, RO, GR and SQ hold the English text.
 SET NAMES utf8mb4;
 
 INSERT INTO operationtype (ID, EN, BG, RU, DE, TR, SR, RO, GR, SQ) VALUES
@@ -53,25 +53,6 @@ INSERT INTO operationtype (ID, EN, BG, RU, DE, TR, SR, RO, GR, SQ) VALUES
   (55, 'Business payment', 'Служебно плащане', 'Хозяйственный платёж', 'Geschäftszahlung', 'Business payment', 'Business payment', 'Business payment', 'Business payment', 'Business payment'),
   (56, 'Transformation', 'Трансформация', 'Трансформация', 'Umwandlung', 'Transformation', 'Transformation', 'Transformation', 'Transformation', 'Transformation'),
   (57, 'Leasing payment', 'Лизингово плащане', 'Лизинговый платёж', 'Leasingzahlung', 'Leasing payment', 'Leasing payment', 'Leasing payment', 'Leasing payment', 'Leasing payment'),
-  (60, 'Invoice - goods unloaded', 'Фактура - разтоварени стоки', 'Счёт - отгруженный товар', 'Rechnung - Ware entladen', 'Invoice - goods unloaded', 'Invoice - goods unloaded', 'Invoice - goods unloaded', 'Invoice - goods unloaded', 'Invoice - goods unloaded'),
-  (61, 'Invoice - goods loaded', 'Фактура - натоварени стоки', 'Счёт - загруженный товар', 'Rechnung - Ware geladen', 'Invoice - goods loaded', 'Invoice - goods loaded', 'Invoice - goods loaded', 'Invoice - goods loaded', 'Invoice - goods loaded'),
-  (62, 'Invoice - rest loaded', 'Фактура - остатък натоварени', 'Счёт - остаток загружен', 'Rechnung - Rest geladen', 'Invoice - rest loaded', 'Invoice - rest loaded', 'Invoice - rest loaded', 'Invoice - rest loaded', 'Invoice - rest loaded'),
-  (63, 'Pre-invoice', 'Предварителна фактура', 'Предварительный счёт', 'Vorrechnung', 'Pre-invoice', 'Pre-invoice', 'Pre-invoice', 'Pre-invoice', 'Pre-invoice'),
-  (64, 'Delivery notice', 'Стокова разписка', 'Товарная накладная', 'Lieferschein', 'Delivery notice', 'Delivery notice', 'Delivery notice', 'Delivery notice', 'Delivery notice'),
-  (65, 'Return invoice', 'Фактура за връщане', 'Счёт на возврат', 'Rücknahmerechnung', 'Return invoice', 'Return invoice', 'Return invoice', 'Return invoice', 'Return invoice'),
-  (66, 'Return pre-invoice', 'Предварителна фактура за връщане', 'Предварительный счёт на возврат', 'Rücknahme-Vorrechnung', 'Return pre-invoice', 'Return pre-invoice', 'Return pre-invoice', 'Return pre-invoice', 'Return pre-invoice'),
-  (67, 'Return notice', 'Разписка за връщане', 'Накладная на возврат', 'Rücknahmeschein', 'Return notice', 'Return notice', 'Return notice', 'Return notice', 'Return notice'),
-  (68, 'Incoming invoice', 'Входяща фактура', 'Входящий счёт', 'Eingangsrechnung', 'Incoming invoice', 'Incoming invoice', 'Incoming invoice', 'Incoming invoice', 'Incoming invoice'),
-  (69, 'Incoming invoice (calculation)', 'Входяща фактура (калкулация)', 'Входящий счёт (калькуляция)', 'Eingangsrechnung (Kalkulation)', 'Incoming invoice (calculation)', 'Incoming invoice (calculation)', 'Incoming invoice (calculation)', 'Incoming invoice (calculation)', 'Incoming invoice (calculation)'),
-  (70, 'Incoming invoice correction', 'Корекция на входяща фактура', 'Корректировка входящего счёта', 'Korrektur der Eingangsrechnung', 'Incoming invoice correction', 'Incoming invoice correction', 'Incoming invoice correction', 'Incoming invoice correction', 'Incoming invoice correction'),
-  (71, 'Incoming pre-invoice', 'Входяща предварителна фактура', 'Входящий предварительный счёт', 'Eingangsvorrechnung', 'Incoming pre-invoice', 'Incoming pre-invoice', 'Incoming pre-invoice', 'Incoming pre-invoice', 'Incoming pre-invoice'),
-  (72, 'Incoming notice', 'Входяща стокова разписка', 'Входящая накладная', 'Eingangslieferschein', 'Incoming notice', 'Incoming notice', 'Incoming notice', 'Incoming notice', 'Incoming notice'),
-  (73, 'Return of incoming invoice', 'Връщане по входяща фактура', 'Возврат по входящему счёту', 'Rückgabe zur Eingangsrechnung', 'Return of incoming invoice', 'Return of incoming invoice', 'Return of incoming invoice', 'Return of incoming invoice', 'Return of incoming invoice'),
-  (74, 'Return of incoming pre-invoice', 'Връщане по входяща предварителна фактура', 'Возврат по входящему предварительному счёту', 'Rückgabe zur Eingangsvorrechnung', 'Return of incoming pre-invoice', 'Return of incoming pre-invoice', 'Return of incoming pre-invoice', 'Return of incoming pre-invoice', 'Return of incoming pre-invoice'),
-  (75, 'Return of incoming notice', 'Връщане по входяща разписка', 'Возврат по входящей накладной', 'Rückgabe zum Eingangslieferschein', 'Return of incoming notice', 'Return of incoming notice', 'Return of incoming notice', 'Return of incoming notice', 'Return of incoming notice'),
-  (76, 'Defective goods', 'Дефектни стоки', 'Дефектный товар', 'Mangelhafte Ware', 'Defective goods', 'Defective goods', 'Defective goods', 'Defective goods', 'Defective goods'),
-  (77, 'Inventory correction', 'Корекция на наличност', 'Корректировка остатков', 'Bestandskorrektur', 'Inventory correction', 'Inventory correction', 'Inventory correction', 'Inventory correction', 'Inventory correction'),
-  (78, 'Self-supply', 'Собствена доставка', 'Собственная поставка', 'Eigenversorgung', 'Self-supply', 'Self-supply', 'Self-supply', 'Self-supply', 'Self-supply'),
   (100, 'Price change', 'Промяна на цени', 'Изменение цен', 'Preisänderung', 'Price change', 'Price change', 'Price change', 'Price change', 'Price change');
 
 -- Payment types: PaymentMethod 1 cash, 2 bank, 3 card/POS, 4 and 5 other (PaymentsReport_PaymentsByDocuments_DBL).

@@ -1,32 +1,37 @@
+Imports Telbebex.Common.CommonModule
+
 ''' <summary>
 ''' Constants of the program.
 ''' </summary>
 Public NotInheritable Class Constants
 
     ''' <summary>
-    ''' The invoice and notice documents of the general operations reports: operation types of their
-    ''' own (60-78), with operationtype rows in db/20_reference_enums.sql.
+    ''' The operations of the general goods operations report under its own names. Its operation box
+    ''' (GeneralOperationsReport_Form) lists sale, delivery, waste, revision, transfer, write-off,
+    ''' request, offer, proforma, the three client and the three supplier consignment operations,
+    ''' order, debit note, credit note and refund, and the data layer picks the n-th of these names
+    ''' for the n-th entry, so each is that operation's TOperType number.
     ''' </summary>
     Public Enum OperationTypes As Integer
-        UnloadedInvoice = 60
-        LoadedInvoice = 61
-        RestLoadedInvoice = 62
-        Preinvoice = 63
-        Notice = 64
-        BackInvoice = 65
-        BackPreinvoice = 66
-        BackNotice = 67
-        InputInvoice = 68
-        KulInputInvoice = 69
-        InputInvoiceCorrection = 70
-        InputPreinvoice = 71
-        InputNotice = 72
-        BackInputInvoice = 73
-        BackInputPreinvoice = 74
-        BackInputNotice = 75
-        Defectives = 76
-        InventoryCorrection = 77
-        SelfSupply = 78
+        UnloadedInvoice = TOperType.Sale
+        LoadedInvoice = TOperType.Delivery
+        RestLoadedInvoice = TOperType.Waste
+        Preinvoice = TOperType.Revision
+        Notice = TOperType.StoreTransfer
+        BackInvoice = TOperType.WriteOut
+        BackPreinvoice = TOperType.Request
+        BackNotice = TOperType.Offer
+        InputInvoice = TOperType.ProformaInvoice
+        KulInputInvoice = TOperType.Consignation
+        InputInvoiceCorrection = TOperType.ConsignationAccounting
+        InputPreinvoice = TOperType.ReturnConsignation
+        InputNotice = TOperType.ConsignationBySupplier
+        BackInputInvoice = TOperType.ReceiveConsignationBySupplier
+        BackInputPreinvoice = TOperType.ReceiveConsignationReturnBySupplier
+        BackInputNotice = TOperType.Order
+        Defectives = TOperType.DebitNote
+        InventoryCorrection = TOperType.CreditNote
+        SelfSupply = TOperType.Refund
     End Enum
 
     Private Sub New()
