@@ -448,7 +448,6 @@ Public Class RaportDeGestiune
             8, 8, 8, 8,
             8, 8,
             Telbebex.Nomenclatures.Revaluation.RevaluationKey, supportedItemTypes),
-            "OperationData",
             Me.baseData(0).ObjectId, Me.baseData(0).ReportDate.Date, Me.baseData(0).ObjectId)
                 If operationData.Tables.Count > 0 Then
                     Dim dataArgument As OperationModel
