@@ -257,7 +257,7 @@ Public Class MetaDocument
             LoadDocument(fileName)
 
             Me.Clear()
-        Catch se As Security.SecurityException
+        Catch se As System.Security.SecurityException
             MIMessageBox.Show(String.Format(Dictionary.GetResource("strUserReportRestriction"), Author),
                               Dictionary.GetResource("strError"),
                               MIMessageBox.MIMessageBoxButtons.OK,
@@ -289,7 +289,7 @@ Public Class MetaDocument
             userNumberRestriction = dsDocument.Tables("Report").Rows(0)("UNRestrictionList")
             If Not String.IsNullOrEmpty(userNumberRestriction) Then
                 If Not ChechForUserNumberCompability(userNumberRestriction) Then
-                    Throw New Security.SecurityException(fileName + " access denied.")
+                    Throw New System.Security.SecurityException(fileName + " access denied.")
                 End If
             End If
         End If
