@@ -46,11 +46,15 @@ Public Enum OperationType
     op_LackOfGoodsWarranty = TOperType.Revision
     op_Repair = TOperType.Revision
     op_RepairWarranty = TOperType.Revision
-    ''' <summary>Production: the products coming in (6) and the materials going out (5).</summary>
-    ProduceIN = TOperType.Production
-    toProductionIn = TOperType.Production
-    ProduceOut = TOperType.Materials
-    toProductionOut = TOperType.Materials
+    ''' <summary>
+    ''' Production "in" is the materials put into production (5), "out" the products (6), as
+    ''' the labels strProductionIn/Out and the documents list (which prices the product side) read
+    ''' them; likewise complex production 24 in, 25 out. The goods-status filter looks at the product.
+    ''' </summary>
+    ProduceIN = TOperType.Materials
+    toProductionIn = TOperType.Materials
+    ProduceOut = TOperType.Production
+    toProductionOut = TOperType.Production
     toPriceCalc = TOperType.Production
     TransferOut = TOperType.StoreTransfer
     TransferIn = TOperType.StoreReceipt
@@ -58,8 +62,8 @@ Public Enum OperationType
     AcctOnTrust = TOperType.ConsignationAccounting
     ReturnByCustomer = TOperType.ReturnConsignation
     WriteOut = TOperType.WriteOut
-    ComplexProduceIN = TOperType.ProductionProducts
-    ComplexProduceOUT = TOperType.ProductionMaterials
+    ComplexProduceIN = TOperType.ProductionMaterials
+    ComplexProduceOUT = TOperType.ProductionProducts
     DebitGoods = TOperType.DebitNote
     CreditGoods = TOperType.CreditNote
     GiveBySupplier = TOperType.ConsignationBySupplier
