@@ -227,12 +227,23 @@ Namespace Microsoft.Reporting.WinForms
                     Next
                     Return NpoiBooks.BookBytes(book)
                 Case "IMAGE"
+                    ' A page picture in the device info's page size at 100 dots an inch (A4 across when not given).
                     mimeType = "image/png" : fileNameExtension = "png"
-                    Return PlainOutput.PngBytes(ToText(), 1170, 827)
+                    Return PlainOutput.PngBytes(ToText(), DeviceSize(deviceInfo, "PageWidth", 1170), DeviceSize(deviceInfo, "PageHeight", 827))
                 Case Else
                     mimeType = "text/plain" : fileNameExtension = "txt" : encoding = "utf-8"
                     Return System.Text.Encoding.UTF8.GetBytes(String.Join(vbCrLf, ToText()))
             End Select
+        End Function
+
+        ''' <summary>A size of the device info ("8.27in") in hundredths of an inch, else the default.</summary>
+        Private Shared Function DeviceSize(ByVal deviceInfo As String, ByVal element As String, ByVal defaultValue As Integer) As Integer
+            Dim m As Text.RegularExpressions.Match = Text.RegularExpressions.Regex.Match(If(deviceInfo, ""), "<" & element & ">\s*([0-9.]+)\s*in\s*</" & element & ">")
+            Dim inches As Double
+            If m.Success AndAlso Double.TryParse(m.Groups(1).Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, inches) AndAlso inches > 0 Then
+                Return CInt(inches * 100)
+            End If
+            Return defaultValue
         End Function
     End Class
 
