@@ -4,7 +4,7 @@ Imports Telbebex.Common
 Imports Telbebex.Common.Serialization
 Imports Telbebex.Resources
 Imports Telbebex.Documents.PrintCenter
-Imports Telbebex.Documents.CrystalReportsDocument
+Imports Telbebex.Reports.CrystalReportsDocument
 Imports Telbebex.Documents.ExcelDocument
 
 ''' <summary>
