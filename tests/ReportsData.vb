@@ -81,7 +81,7 @@ Public NotInheritable Class ReportsData
         For Each row As DataRow In table.Select(filter)
             If Not IsDBNull(row(column)) Then total += CDbl(row(column))
         Next
-        Return Math.Round(total, 4)
+        Return Math.Round(total, 6)
     End Function
 
     ' Goods 9001 apple (in 2, out 5), 9002 pear (in 3, out 6), 9003 pie (a recipe, print name of the
