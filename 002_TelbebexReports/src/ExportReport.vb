@@ -252,7 +252,7 @@ Partial Public Class ExportReport
         Try
             CommonModule.Busy(True)
             excelEngine = New xlsgen.CoXlsEngine
-            workbook = excelEngine.New(excelFile)
+            workbook = excelEngine.[New](excelFile)
 
             logicalSortedColumns = New SortedList(m_ExportDataGridView.Columns.GetColumnCount(DataGridViewElementStates.None))
 
@@ -304,7 +304,7 @@ Partial Public Class ExportReport
                         Not workbook Is Nothing And rowIndex > 0 Then
 
                     workbook.Close()
-                    System.Runtime.InteropServices.Marshal.ReleaseComObject(excelEngine)
+                    If System.Runtime.InteropServices.Marshal.IsComObject(excelEngine) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(excelEngine)
                     excelEngine = Nothing
                     excelEngine = New xlsgen.CoXlsEngine
 
@@ -500,7 +500,7 @@ Partial Public Class ExportReport
         Finally
             If Not workbook Is Nothing Then workbook.Close()
             ' The engine is released on every path, failures included.
-            If Not excelEngine Is Nothing Then System.Runtime.InteropServices.Marshal.ReleaseComObject(excelEngine)
+            If Not excelEngine Is Nothing AndAlso System.Runtime.InteropServices.Marshal.IsComObject(excelEngine) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(excelEngine)
             CommonModule.Busy(False)
         End Try
 
@@ -588,7 +588,7 @@ Partial Public Class ExportReport
             Return False
         Finally
             If Not workbook Is Nothing Then workbook.Close()
-            If Not excelEngine Is Nothing Then Runtime.InteropServices.Marshal.ReleaseComObject(excelEngine)
+            If Not excelEngine Is Nothing AndAlso Runtime.InteropServices.Marshal.IsComObject(excelEngine) Then Runtime.InteropServices.Marshal.ReleaseComObject(excelEngine)
             If IO.File.Exists(tempFileName) Then IO.File.Delete(tempFileName)
         End Try
 
