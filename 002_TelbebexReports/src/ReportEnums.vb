@@ -272,39 +272,41 @@ Public NotInheritable Class OperationsReport_Revisions
 End Class
 
 ''' <summary>
-''' Grouping of the visual report's diagrams (BaseReportViewer).
+''' Grouping of the visual report's diagrams: the index of VisualReport's group list (index 7 is its
+''' trailing empty entry, no grouping); BaseReportViewer groups by goods .. users below Date_by_day.
 ''' </summary>
 Public Enum ReportGroupBy
-    [Nothing] = 0
-    Goods = 1
+    Goods = 0
+    Objects = 1
     Partners = 2
-    Objects = 3
-    Users = 4
-    Date_by_day = 5
-    Date_by_week = 6
-    Date_by_month = 7
+    Users = 3
+    Date_by_day = 4
+    Date_by_week = 5
+    Date_by_month = 6
+    [Nothing] = 7
 End Enum
 
 ''' <summary>
-''' What a visual report diagram is about (BaseReportViewer).
+''' What a visual report diagram is about: the index of VisualReport's category list.
 ''' </summary>
 Public Enum ReportCategory
-    Period = 0
-    Goods = 1
-    Partners = 2
-    Objects = 3
-    Users = 4
+    Goods = 0
+    Partners = 1
+    Objects = 2
+    Users = 3
+    Period = 4
 End Enum
 
 ''' <summary>
-''' The data a visual report diagram reads (BaseReportViewer).
+''' The data a visual report diagram reads: the index of VisualReport's theme list (sales,
+''' deliveries, payments, due, profits, expenses, profit).
 ''' </summary>
 Public Enum ReportOperType
-    Goods = 0
-    Payments = 1
-    MasterDetails = 2
-    Closed_Receipts_Payments = 3
-    Opened_Unpaid_Checks_Orders = 4
+    MasterDetails = 0
+    Goods = 1
+    Payments = 2
+    Opened_Unpaid_Checks_Orders = 3
+    Closed_Receipts_Payments = 4
     Returns_Paymetns = 5
     Returns_Payments_ForReceip = 6
 End Enum
