@@ -528,7 +528,7 @@ Partial Public Class ChartReport
                                                        End If
 
                                                        Select Case charts(selectedReportIndex).Charts(downloadingChartIndex).ChartType
-                                                           Case XMLSerializerChartReportType.Pie
+                                                           Case ChartReportType.Pie
                                                                chart.Series.Item(0).Points.DataBindXY(labelsList, valuesList)
                                                                If charts(selectedReportIndex).Charts(downloadingChartIndex).DataVisibility Then
                                                                    chart.Series.Item(0)("PieLabelStyle") =
@@ -561,7 +561,7 @@ Partial Public Class ChartReport
                                                                chart.Series.Item(0).BorderColor = Color.FromArgb(200, 26, 59, 105)
                                                                chart.ChartAreas.Item(0).Area3DStyle.Enable3D = True
                                                                chart.ChartAreas.Item(0).Area3DStyle.Inclination = 25
-                                                           Case XMLSerializerChartReportType.Line, XMLSerializerChartReportType.Spline
+                                                           Case ChartReportType.Line, ChartReportType.Spline
                                                                chart.Series.Item(0).Points.DataBindXY(labelsList, valuesList)
                                                                chart.Series.Item(0).ToolTip = LabelValueType.LabelValue & " (" &
                                                                    LabelValueType.YValue & "{N1})"
@@ -662,7 +662,7 @@ Partial Public Class ChartReport
             ' Row 0 at height 0 is how the whole form tells grid view from enlarged view. In grid
             ' view all four charts are exported as one stacked image.
             If tlpCharts.RowStyles.Item(0).Height = 0 Then
-                ConvertChartsToImage(False, False, 827, 1169).Save(fileDialog.FileName)
+                ConvertChartsToImage(False, False, 827, 1169).Save(fileDialog.FileName, If(cmbFileExtentions.SelectedItem.ToString = "PNG", Imaging.ImageFormat.Png, Imaging.ImageFormat.Jpeg))
             Else
                 Dim easyChart As New DataVisualization.Charting.Chart
                 easyChart.GetClone(increasedChart)
@@ -671,7 +671,7 @@ Partial Public Class ChartReport
                 easyChart.SaveImage(fileDialog.FileName,
                                     (CType(
                                         System.Enum.Parse(GetType(DataVisualization.Charting.ChartImageFormat),
-                                                          cmbFileExtentions.SelectedItem.ToString),
+                                                          cmbFileExtentions.SelectedItem.ToString, True),
                                         DataVisualization.Charting.ChartImageFormat)))
             End If
         End If

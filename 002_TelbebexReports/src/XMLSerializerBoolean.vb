@@ -24,6 +24,10 @@ Public Class XMLSerializerBoolean
         Return xml.value
     End Operator
 
+    Public Shared Operator Not(xml As XMLSerializerBoolean) As Boolean
+        Return Not xml.value
+    End Operator
+
     Private Function IXmlSerializable_GetSchema() As XmlSchema Implements IXmlSerializable.GetSchema
         Return Nothing
     End Function
