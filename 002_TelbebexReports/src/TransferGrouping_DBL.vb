@@ -60,13 +60,13 @@ Public Class TransferGrouping_DBL
         Select Case v
 
             Case 0
-                m_oSQL &= "4"
+                m_oSQL &= "7"
 
             Case 1
-                m_oSQL &= "1"
+                m_oSQL &= "2"
 
             Case 2
-                m_oSQL &= "2"
+                m_oSQL &= "4"
 
         End Select
     End Sub
