@@ -1,6 +1,7 @@
 ' Stand-in for the Excel host program (Microsoft.Office.Interop.Excel): not available here. Workbooks are opened and
 ' saved through NuGet NPOI; macros are not run but recorded; PrintOut prints and ExportAsFixedFormat writes a PDF of
-' the visible sheets' cell values as plain text.
+' the visible sheets' cell values as plain text. What it is asked to do (open, run a macro, print, export, quit) is
+' also written in _Application.Journal, one line a call, for whoever tries it.
 Imports System.IO
 Imports NPOI.SS.UserModel
 Imports StandIns
@@ -26,6 +27,32 @@ Namespace Microsoft.Office.Interop.Excel
         ''' <summary>The macro calls Run was asked for: the macro name, then its arguments.</summary>
         Public ReadOnly Property MacroCalls As New List(Of Object())
 
+        Private Shared ReadOnly s_journal As New List(Of String)
+
+        ''' <summary>
+        ''' The calls of every Excel stand-in of the process, in order: "Open &lt;file&gt;", "Run &lt;macro&gt; &lt;arguments&gt;",
+        ''' "PrintOut &lt;workbook&gt; printer=&lt;name&gt; copies=&lt;n&gt;", "Export &lt;workbook&gt; &lt;file&gt;", "Close &lt;workbook&gt;", "Quit".
+        ''' </summary>
+        Public Shared ReadOnly Property Journal As List(Of String)
+            Get
+                SyncLock s_journal
+                    Return New List(Of String)(s_journal)
+                End SyncLock
+            End Get
+        End Property
+
+        Public Shared Sub ClearJournal()
+            SyncLock s_journal
+                s_journal.Clear()
+            End SyncLock
+        End Sub
+
+        Friend Shared Sub Record(ByVal entry As String)
+            SyncLock s_journal
+                s_journal.Add(entry)
+            End SyncLock
+        End Sub
+
         Public ReadOnly Property ActiveWorkbook As Workbook
             Get
                 Return Workbooks.LastOpened
@@ -41,12 +68,14 @@ Namespace Microsoft.Office.Interop.Excel
         ''' <summary>Records the call; no macro can run here.</summary>
         Public Function Run(ByVal macro As Object, ParamArray args() As Object) As Object
             MacroCalls.Add({macro}.Concat(args).ToArray())
+            Record("Run " & CStr(macro) & String.Concat(args.Select(Function(a) " " & Convert.ToString(a))))
             Return Nothing
         End Function
 
         ''' <summary>Closes every workbook without saving.</summary>
         Public Sub Quit()
             Workbooks.CloseAll()
+            Record("Quit")
         End Sub
     End Class
 
@@ -71,6 +100,7 @@ Namespace Microsoft.Office.Interop.Excel
         Public Function Open(ByVal filename As String) As Workbook
             Dim book As New Workbook(m_app, filename)
             m_books.Add(book)
+            _Application.Record("Open " & filename)
             Return book
         End Function
 
@@ -145,11 +175,19 @@ Namespace Microsoft.Office.Interop.Excel
             End Get
         End Property
 
-        ''' <summary>Prints the visible sheets' cell values as text; From, To and Preview are not used.</summary>
+        ''' <summary>
+        ''' Prints the visible sheets' cell values as text on ActivePrinter (the default printer when empty) when that
+        ''' printer is installed; From, To and Preview are not used.
+        ''' </summary>
         Public Sub PrintOut(Optional ByVal From As Object = Nothing, Optional ByVal [To] As Object = Nothing, Optional ByVal Copies As Object = Nothing,
                             Optional ByVal Preview As Object = Nothing, Optional ByVal ActivePrinter As Object = Nothing)
-            PlainOutput.PrintLines(Name, NpoiBooks.BookLines(Book), TryCast(ActivePrinter, String),
-                                   If(IsNumeric(Copies), CInt(Copies), 1))
+            Dim printer As String = TryCast(ActivePrinter, String)
+            Dim count As Integer = If(IsNumeric(Copies), CInt(Copies), 1)
+            _Application.Record("PrintOut " & Name & " printer=" & printer & " copies=" & count)
+            Dim installed As IEnumerable(Of String) = System.Drawing.Printing.PrinterSettings.InstalledPrinters.Cast(Of String)()
+            If If(String.IsNullOrEmpty(printer), installed.Any(), installed.Contains(printer)) Then
+                PlainOutput.PrintLines(Name, NpoiBooks.BookLines(Book), printer, count)
+            End If
         End Sub
 
         ''' <summary>Writes a PDF of the visible sheets' cell values (plain text lines).</summary>
@@ -157,12 +195,14 @@ Namespace Microsoft.Office.Interop.Excel
                                        Optional ByVal IncludeDocProperties As Object = Nothing, Optional ByVal IgnorePrintAreas As Object = Nothing,
                                        Optional ByVal From As Object = Nothing, Optional ByVal [To] As Object = Nothing, Optional ByVal OpenAfterPublish As Object = Nothing)
             File.WriteAllBytes(CStr(Filename), PlainOutput.PdfBytes(NpoiBooks.BookLines(Book)))
+            _Application.Record("Export " & Name & " " & CStr(Filename))
         End Sub
 
         ''' <summary>Saves to the file it was opened from when SaveChanges is True.</summary>
         Public Sub Close(Optional ByVal SaveChanges As Object = Nothing)
             If SaveChanges IsNot Nothing AndAlso CBool(SaveChanges) Then NpoiBooks.SaveBook(Book, m_path)
             m_app.Workbooks.Remove(CType(Me, Workbook))
+            _Application.Record("Close " & Name)
         End Sub
     End Class
 

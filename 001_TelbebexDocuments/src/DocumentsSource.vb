@@ -480,40 +480,41 @@ Public Class DocumentsSource
     'get statement for calculating revaluation price column
     Private Function GetPriceRevaluationColumn(ByVal targetPrice As String, ByVal sourcePrice As String, _
         ByVal arithOperator As ArithmeticOperators, ByVal revaluationValue As Double) As String
-        ' Returns a SQL expression over g.targetPrice, rounded to DecimalPlacesPrice. With a
+        ' Returns a SQL expression over g.sourcePrice (g.targetPrice when no source is given),
+        ' rounded to DecimalPlacesPrice. With a
         ' price of 12 and a value of 20: Addition gives 32, DivisionPercentPlus gives 12 / 1.2
         ' = 10, DivisionPercentMinus gives 12 / 0.8 = 15, and MultipluPercentPlus gives 12 *
-        ' 1.2 = 14.4. The numbers are written into the text with String.Format, which follows
-        ' the current culture's number format.
+        ' 1.2 = 14.4. The numbers are written into the text with the invariant culture.
         Dim strStatement As String = String.Empty
+        If String.IsNullOrEmpty(sourcePrice) Then sourcePrice = targetPrice
 
         Select Case arithOperator
             Case ArithmeticOperators.Substraction
-                strStatement = String.Format("ROUND(g.{0} - {1}, {2})", _
-                        targetPrice, revaluationValue, config.DecimalPlacesPrice)
+                strStatement = String.Format(CultureInfo.InvariantCulture, "ROUND(g.{0} - {1}, {2})", _
+                        sourcePrice, revaluationValue, config.DecimalPlacesPrice)
             Case ArithmeticOperators.Addition
-                strStatement = String.Format("ROUND(g.{0} + {1}, {2})", _
-                        targetPrice, revaluationValue, config.DecimalPlacesPrice)
+                strStatement = String.Format(CultureInfo.InvariantCulture, "ROUND(g.{0} + {1}, {2})", _
+                        sourcePrice, revaluationValue, config.DecimalPlacesPrice)
             Case ArithmeticOperators.Division
                 ' avoid division by zero
                 If (revaluationValue = 0) Then
                     ' A zero divisor prints a constant 0.0 instead of dividing.
                     strStatement = "0.0"
                 Else
-                    strStatement = String.Format("ROUND(g.{0} / {1}, {2})", targetPrice, _
+                    strStatement = String.Format(CultureInfo.InvariantCulture, "ROUND(g.{0} / {1}, {2})", sourcePrice, _
                         revaluationValue, config.DecimalPlacesPrice)
                 End If
             Case ArithmeticOperators.Multiplication
-                strStatement = String.Format("ROUND(g.{0} * {1}, {2})", targetPrice, _
+                strStatement = String.Format(CultureInfo.InvariantCulture, "ROUND(g.{0} * {1}, {2})", sourcePrice, _
                     revaluationValue, config.DecimalPlacesPrice)
             Case ArithmeticOperators.DivisionPercentPlus
-                strStatement = String.Format("ROUND(g.{0} / {1}, {2})", targetPrice, _
+                strStatement = String.Format(CultureInfo.InvariantCulture, "ROUND(g.{0} / {1}, {2})", sourcePrice, _
                     1 + revaluationValue / 100, config.DecimalPlacesPrice)
             Case ArithmeticOperators.DivisionPercentMinus
-                strStatement = String.Format("ROUND(g.{0} / {1}, {2})", targetPrice, _
+                strStatement = String.Format(CultureInfo.InvariantCulture, "ROUND(g.{0} / {1}, {2})", sourcePrice, _
                     1 - revaluationValue / 100, config.DecimalPlacesPrice)
             Case ArithmeticOperators.MultipluPercentPlus
-                strStatement = String.Format("ROUND(g.{0} * {1}, {2})", targetPrice, _
+                strStatement = String.Format(CultureInfo.InvariantCulture, "ROUND(g.{0} * {1}, {2})", sourcePrice, _
                     1 + revaluationValue / 100, config.DecimalPlacesPrice)
             Case Else
                 strStatement = String.Empty
@@ -928,8 +929,8 @@ Public Class DocumentsSource
                     GetOperationName(operType) & _
                     " AS OperationName," & _
                     " vatgroups.VATValue AS VATPercent, vatgroups.Code AS VATCode" & _
-                    " FROM operations o, goods g, lots l, currencies crn, vatgroups" & _
-                    " WHERE g.TaxGroup = vatgroups.ID AND o.GoodID = g.ID AND o.LotID = l.ID" & _
+                    " FROM operations o LEFT JOIN lots l ON o.LotID = l.ID, goods g, currencies crn, vatgroups" & _
+                    " WHERE g.TaxGroup = vatgroups.ID AND o.GoodID = g.ID" & _
                     " AND o.CurrencyID = crn.ID AND " & GetOperTypeStatement("o", operType, False) & _
                     " AND o.Acct IN (" & parameterStatement & ")" & _
                     " GROUP BY " & calcPrice & _
@@ -979,9 +980,9 @@ Public Class DocumentsSource
                 " o.Note AS [Note], o.OperType AS OperType, " & _
                 GetOperationName(operType) & _
                 " AS OperationName," & _
-                " vatgroups.VATValue AS VATPercent, vatgroups.Code AS VATCode FROM operations o, goods g, lots l," & _
+                " vatgroups.VATValue AS VATPercent, vatgroups.Code AS VATCode FROM operations o LEFT JOIN lots l ON o.LotID = l.ID, goods g," & _
                 " currencies crn, vatgroups WHERE o.SrcDocID IN (0, 1) AND g.TaxGroup = vatgroups.ID" & _
-                " AND o.GoodID = g.ID AND o.LotID = l.ID AND o.CurrencyID = crn.ID AND " & _
+                " AND o.GoodID = g.ID AND o.CurrencyID = crn.ID AND " & _
                 GetOperTypeStatement("o", operType, False) & _
                 " AND o.Acct IN (" & parameterStatement & ") ORDER BY o.ID ASC", afterStartOffset)
         Else
@@ -1003,8 +1004,8 @@ Public Class DocumentsSource
                 "o.Note AS [Note], o.OperType AS OperType, " & _
                 GetOperationName(operType) & _
                 " AS OperationName, " & _
-                "vatgroups.VATValue AS VATPercent, vatgroups.Code AS VATCode FROM operations o, goods g, lots l, currencies crn, vatgroups " & _
-                "WHERE g.TaxGroup = vatgroups.ID AND o.GoodID = g.ID AND o.LotID = l.ID AND o.CurrencyID = crn.ID AND " & _
+                "vatgroups.VATValue AS VATPercent, vatgroups.Code AS VATCode FROM operations o LEFT JOIN lots l ON o.LotID = l.ID, goods g, currencies crn, vatgroups " & _
+                "WHERE g.TaxGroup = vatgroups.ID AND o.GoodID = g.ID AND o.CurrencyID = crn.ID AND " & _
                 GetOperTypeStatement("o", operType, False) & _
                 " AND o.Acct IN (" & parameterStatement & ") ORDER BY o.ID ASC", qttyCriteria)
         End If
@@ -1039,8 +1040,8 @@ Public Class DocumentsSource
             GetOperationName(operType) & _
             " AS OperationName," & _
             " vatgroups.VATValue AS VATPercent, vatgroups.Code AS VATCode " & _
-            "FROM operations o, goods g, lots l, currencies crn, vatgroups WHERE g.TaxGroup = vatgroups.ID " & _
-            "AND o.GoodID = g.ID AND o.LotID = l.ID AND o.CurrencyID = crn.ID " & _
+            "FROM operations o LEFT JOIN lots l ON o.LotID = l.ID, goods g, currencies crn, vatgroups WHERE g.TaxGroup = vatgroups.ID " & _
+            "AND o.GoodID = g.ID AND o.CurrencyID = crn.ID " & _
             "AND " & GetOperTypeStatement("o", operType, False) & " AND o.Acct IN (" & parameterStatement & ") " & _
             "GROUP BY o.PriceIn, o.PriceOut, o.VatOut, o.Discount, l.SerialNo, l.EndDate, " & _
             "l.ProductionDate, l.Location, o.Sign, " & _
@@ -1191,8 +1192,8 @@ Public Class DocumentsSource
         ' get the amount paid for the document
         ' check whether the value returned is valid
         If (paidAmountValue IsNot Nothing) AndAlso (Not String.IsNullOrEmpty(paidAmountValue.ToString())) Then
-            ' Format follows the current culture, and its result is written into the SQL text.
-            strStatement = Format(paidAmountValue, "0.00") & " AS PaidAmount, "
+            ' Written with the invariant culture, as its result goes into the SQL text.
+            strStatement = CDbl(paidAmountValue).ToString("0.00", CultureInfo.InvariantCulture) & " AS PaidAmount, "
         Else
             strStatement = "0.00 AS PaidAmount, "
         End If
@@ -1207,7 +1208,7 @@ Public Class DocumentsSource
         partnerBalance = dbConnection.ExecuteScalar(options, objParamValues)
         If (partnerBalance IsNot Nothing) AndAlso (Not String.IsNullOrEmpty(partnerBalance.ToString())) Then
             ' add the balance string
-            strStatement &= Format(partnerBalance, "0.00") & " AS Balance, "
+            strStatement &= CDbl(partnerBalance).ToString("0.00", CultureInfo.InvariantCulture) & " AS Balance, "
         Else
             strStatement &= "0.00 AS Balance, "
         End If
@@ -1216,7 +1217,7 @@ Public Class DocumentsSource
         " AND Acct IN (" & GetParamsStatement(objNumbers) & ") AND Mode = -1"
         partnerBalance = dbConnection.ExecuteScalar(options, objNumbers)
         If (partnerBalance IsNot Nothing) AndAlso partnerBalance IsNot DBNull.Value Then
-            strStatement &= Format(partnerBalance, "0.00") & " AS AdvancePayment, "
+            strStatement &= CDbl(partnerBalance).ToString("0.00", CultureInfo.InvariantCulture) & " AS AdvancePayment, "
         Else
             strStatement &= "0.00 AS AdvancePayment, "
         End If
@@ -1225,7 +1226,7 @@ Public Class DocumentsSource
             " AND PartnerID IN (" & GetParamsStatement(objPartnerID) & ")"
         partnerBalance = dbConnection.ExecuteScalar(options, objPartnerID)
         If (partnerBalance IsNot Nothing) AndAlso partnerBalance IsNot DBNull.Value Then
-            strStatement &= Format(partnerBalance, "0.00") & " AS PartnerAdvanceBalance, "
+            strStatement &= CDbl(partnerBalance).ToString("0.00", CultureInfo.InvariantCulture) & " AS PartnerAdvanceBalance, "
         Else
             strStatement &= "0.00 AS PartnerAdvanceBalance, "
         End If

@@ -320,14 +320,10 @@ Public Class PrintCenter
     End Sub
 
     ''' <summary>
-    ''' Once a send-only run has switched the mode to None_Exit, every later Print call on this
-    ''' instance returns here without doing anything, because the check comes before the new mode is
-    ''' assigned.
+    ''' Each call starts with its own mode, so a send-only run that ended in None_Exit does not stop
+    ''' later calls on this instance.
     ''' </summary>
     Sub Print(ByVal entryKey As String, Optional ByVal PrintAndSendEmail As Commonmodule.PrintAndSendEmail = Commonmodule.PrintAndSendEmail.None)
-        If m_printAndSendEmail = Commonmodule.PrintAndSendEmail.None_Exit Then
-            Exit Sub
-        End If
         m_printAndSendEmail = PrintAndSendEmail
         ' An unknown key gives -1, which matches no Document rows, so nothing is printed.
         m_entryID = GetEntryID(entryKey)
@@ -695,7 +691,7 @@ Public Class PrintCenter
         Dim missingDocument As Boolean = False
         For Each row As DataRow In dsConfig.Tables("Document").Rows
             If CBool(row("Available")) Then
-                Exit For
+                ' Available: the next row is looked at.
             Else
                 missingDocument = True
                 Exit For
@@ -1230,10 +1226,16 @@ Public Class PrintCenter
 
     Private Function GetOperationAcct() As String
         Dim Opacct As String = String.Empty
+        ' The USA layout has DocumentHeader (DocNumber) in place of OperationHeader.
+        If Not dsSource.Tables.Contains("OperationHeader") OrElse dsSource.Tables("OperationHeader").Rows.Count = 0 Then
+            If dsSource.Tables.Contains("DocumentHeader") AndAlso dsSource.Tables("DocumentHeader").Rows.Count > 0 Then
+                Opacct = dsSource.Tables("DocumentHeader").Rows(0).Item("DocNumber").ToString.Trim
+            End If
+            Return Opacct
+        End If
         Select Case m_entryID
             ' These entries are numbered by invoice, all others by receipt. The result is empty
-            ' when the column is missing or blank. Both branches assume OperationHeader exists and
-            ' has a row 0.
+            ' when the column is missing or blank (row 0 of OperationHeader, checked above).
             Case 19, 20, 21, 26, 30 'print invoice in satic part wrehouse  'print reseve invoice 
                 If dsSource.Tables("OperationHeader").Columns.Contains("InvoiceNo") Then
                     If dsSource.Tables("OperationHeader").Rows(0).Item("InvoiceNo").ToString.Trim <> String.Empty Then
@@ -1252,11 +1254,12 @@ Public Class PrintCenter
 
     Private Sub SetEmailProperties()
         Dim monthCode As String = String.Empty
-        If dsSource.Tables.Contains("OperationHeader") Then
-            ' The account number must convert to a Long. It is padded to ten digits, so "123"
-            ' becomes " 0000000123" and entry 2 then gives "Sale 0000000123.pdf". Without an
-            ' OperationHeader table the suffix is empty and the result is "Sale.pdf".
-            monthCode = " " & Format(CLng(GetOperationAcct()), "0000000000")
+        Dim acct As Long
+        If Long.TryParse(GetOperationAcct(), acct) Then
+            ' The account number is padded to ten digits, so "123" becomes " 0000000123" and
+            ' entry 2 then gives "Sale 0000000123.pdf". Without a numeric document number the
+            ' suffix is empty and the result is "Sale.pdf".
+            monthCode = " " & Format(acct, "0000000000")
         End If
         EmailProperties.IsMessageBox = False
         ' Entry IDs not listed keep whatever file name and subject EmailProperties already held.
@@ -1457,8 +1460,8 @@ Public Class PrintCenter
 
     Private Sub PrintUserReportsDocument(ByVal filePath As String, ByVal printerPath As String, ByVal copiesNumber As Integer)
         Dim document As New UserReportsDocument(filePath, m_config, m_dbApp)
-        ' The current email mode is passed as its number in string form.
-        document.Print(printerPath, copiesNumber, CStr(CInt(m_printAndSendEmail)), Commonmodule.PrintAndSendEmail.None)
+        ' The current email mode is passed by reference, so a sent e-mail switches it as for the other types.
+        document.Print(printerPath, copiesNumber, String.Empty, m_printAndSendEmail)
         If document IsNot Nothing Then
             document.Dispose()
         End If

@@ -108,9 +108,9 @@ Public Class UserReportsDocument
                 ' dynamicly calic labels
                 .TaskPaneResultCommands = metadocument.DinamicCommands
                 .DinamicColumns = metadocument.Columns
-                ' The dialog result is not checked here. Whatever ExecutedSQL holds after the
-                ' dialog closes is run.
-                .ShowDialog()
+                ' As in Preview, the query runs only after OK with SQL to run; otherwise nothing
+                ' is printed.
+                If .ShowDialog() <> DialogResult.OK OrElse CType(.ExecutedSQL, String) = String.Empty Then Exit Sub
             End With
 
             ' Busy is set again after the modal filter dialog closes, before the query runs.
