@@ -1021,7 +1021,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
             Dim positions As New List(Of Rectangle)
             Dim result = area
             If legend.Docking = Docking.Left OrElse legend.Docking = Docking.Right Then
-                Dim w = Math.Min(area.Width \ 3, widths.Max() + 4)
+                Dim w = Math.Min(area.Width * 45 \ 100, widths.Max() + 4)
                 Dim x = If(legend.Docking = Docking.Right, area.Right - w, area.X)
                 Dim rows = Math.Max(1, Math.Min(entries.Count, area.Height \ lineH))
                 Dim y = area.Y + (area.Height - rows * lineH) \ 2
