@@ -1,6 +1,6 @@
 ' Stand-in for the xlsgen spreadsheet engine (COM, not available here): a small working replacement that hands the
-' work to NuGet NPOI (xls and xlsx). The I* names are classes here. Exports: CSV, HTML, PDF (plain text lines) and a
-' flat OpenDocument spreadsheet of the cell values.
+' work to NuGet NPOI (xls and xlsx). The I* names are classes here. Exports: CSV, HTML, PDF (plain text lines) and an
+' OpenDocument spreadsheet (.ods package) of the cell values.
 Imports System.IO
 Imports System.Xml
 Imports NPOI.SS.UserModel
@@ -311,16 +311,17 @@ Namespace xlsgen
             File.WriteAllBytes(filename, PlainOutput.PdfBytes(PlainOutput.Grid(NpoiBooks.SheetRows(m_sheet))))
         End Sub
 
-        ''' <summary>A flat (single XML file) OpenDocument spreadsheet of the cell values.</summary>
+        ''' <summary>An OpenDocument spreadsheet (.ods package: mimetype, manifest and content.xml) of the cell values.</summary>
         Public Sub ExportAsOpenOfficeFormat(ByVal filename As String)
             Const office As String = "urn:oasis:names:tc:opendocument:xmlns:office:1.0"
             Const table As String = "urn:oasis:names:tc:opendocument:xmlns:table:1.0"
-            Using w As XmlWriter = XmlWriter.Create(filename, New XmlWriterSettings())
-                w.WriteStartElement("office", "document", office)
+            Const text As String = "urn:oasis:names:tc:opendocument:xmlns:text:1.0"
+            Dim content As New MemoryStream()
+            Using w As XmlWriter = XmlWriter.Create(content, New XmlWriterSettings() With {.Encoding = New System.Text.UTF8Encoding(False)})
+                w.WriteStartElement("office", "document-content", office)
                 w.WriteAttributeString("xmlns", "table", Nothing, table)
-                w.WriteAttributeString("xmlns", "text", Nothing, "urn:oasis:names:tc:opendocument:xmlns:text:1.0")
+                w.WriteAttributeString("xmlns", "text", Nothing, text)
                 w.WriteAttributeString("office", "version", office, "1.2")
-                w.WriteAttributeString("office", "mimetype", office, "application/vnd.oasis.opendocument.spreadsheet")
                 w.WriteStartElement("office", "body", office)
                 w.WriteStartElement("office", "spreadsheet", office)
                 w.WriteStartElement("table", "table", table)
@@ -337,13 +338,38 @@ Namespace xlsgen
                         ElseIf rows(r)(c) <> "" Then
                             w.WriteAttributeString("office", "value-type", office, "string")
                         End If
-                        If rows(r)(c) <> "" Then w.WriteElementString("text", "p", "urn:oasis:names:tc:opendocument:xmlns:text:1.0", rows(r)(c))
+                        If rows(r)(c) <> "" Then w.WriteElementString("text", "p", text, rows(r)(c))
                         w.WriteEndElement()
                     Next
                     w.WriteEndElement()
                 Next
                 w.WriteEndDocument()
             End Using
+            Dim manifest As String = "<?xml version=""1.0"" encoding=""UTF-8""?>" & vbLf &
+                "<manifest:manifest xmlns:manifest=""urn:oasis:names:tc:opendocument:xmlns:manifest:1.0"" manifest:version=""1.2"">" & vbLf &
+                " <manifest:file-entry manifest:full-path=""/"" manifest:version=""1.2"" manifest:media-type=""application/vnd.oasis.opendocument.spreadsheet""/>" & vbLf &
+                " <manifest:file-entry manifest:full-path=""content.xml"" manifest:media-type=""text/xml""/>" & vbLf &
+                "</manifest:manifest>" & vbLf
+            ' The mimetype entry comes first and is stored uncompressed, as the format asks.
+            Using zip As New ICSharpCode.SharpZipLib.Zip.ZipOutputStream(File.Create(filename))
+                AddEntry(zip, "mimetype", System.Text.Encoding.ASCII.GetBytes("application/vnd.oasis.opendocument.spreadsheet"), True)
+                AddEntry(zip, "META-INF/manifest.xml", System.Text.Encoding.UTF8.GetBytes(manifest), False)
+                AddEntry(zip, "content.xml", content.ToArray(), False)
+            End Using
+        End Sub
+
+        Private Shared Sub AddEntry(ByVal zip As ICSharpCode.SharpZipLib.Zip.ZipOutputStream, ByVal name As String, ByVal data() As Byte, ByVal stored As Boolean)
+            Dim entry As New ICSharpCode.SharpZipLib.Zip.ZipEntry(name) With {.Size = data.Length}
+            If stored Then
+                entry.CompressionMethod = ICSharpCode.SharpZipLib.Zip.CompressionMethod.Stored
+                Dim crc As New ICSharpCode.SharpZipLib.Checksum.Crc32()
+                crc.Update(data)
+                entry.Crc = crc.Value
+                entry.CompressedSize = data.Length
+            End If
+            zip.PutNextEntry(entry)
+            zip.Write(data, 0, data.Length)
+            zip.CloseEntry()
         End Sub
     End Class
 

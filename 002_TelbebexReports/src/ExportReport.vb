@@ -44,7 +44,7 @@ Partial Public Class ExportReport
             ' Counts every column, hidden ones included, in collection order. The Word and text
             ' exports therefore differ from the Excel export, which keeps visible columns in
             ' display order.
-            m_ColCount = m_ExportDataGridView.Columns.GetColumnCount(DataGridViewElementStates.None)
+            m_ColCount = m_ExportDataGridView.Columns.Count
             ReDim m_ColHeaders(0 To m_ColCount - 1)
             m_DataView = CType(m_ExportDataGridView.DataSource, DataView)
             ReDim m_RowContent(0 To m_DataView.Count - 1)
@@ -732,8 +732,6 @@ Partial Public Class ExportReport
             m_DataView.DataViewManager.DataSet.WriteXml(fullpath)
         Catch exc As Exception
             ErrorReport.ShowError(exc, "Export.ExportToXML", "")
-        Finally
-            System.Diagnostics.Process.Start(fullpath)
         End Try
 
 
