@@ -1119,14 +1119,14 @@ Partial Public Class ChartReport
         ' = 8, with halves rounded to even.
         dateFilter.MyCmbPeriod.Location = New Point(dateFilter.LabelPeriod.Width + CInt(spaceOf / 2),
                                                     dateFilter.MyCmbPeriod.Location.Y)
-        dateFilter.MyCmbPeriod.Anchor = AnchorStyles.Right
+        dateFilter.MyCmbPeriod.Anchor = AnchorStyles.Top Or AnchorStyles.Right
 
         'Период 
         dateFilter.LabelDate.Text = Dictionary.GetResource("lbExternalInvoiceDate.Text").ToLower
         dateFilter.LabelDate.Size = New Size(toDateLabel.Width * DpiXRatio, dateFilter.LabelDate.Height)
 
         dateFilter.DateFrom = New Date
-        dateFilter.DateFrom_Object.Anchor = AnchorStyles.Right
+        dateFilter.DateFrom_Object.Anchor = AnchorStyles.Top Or AnchorStyles.Right
         dateFilter.DateFrom_Object.Location = New Point(Math.Max(dateFilter.LabelDate.Width, toDateLabel.Width) + CInt(spaceOf / 2),
                                                         dateFilter.DateFrom_Object.Location.Y)
 
@@ -1138,7 +1138,7 @@ Partial Public Class ChartReport
         'Set DateTo 
         dateFilter.DateTo = New Date
 
-        dateFilter.DateTo_Object.Anchor = AnchorStyles.Right
+        dateFilter.DateTo_Object.Anchor = AnchorStyles.Top Or AnchorStyles.Right
         dateFilter.DateTo_Object.Location = New Point(
             dateFilter.DateFrom_Object.Location.X,
             dateFilter.LabelDate.Location.Y + dateFilter.LabelDate.Height + 3)
