@@ -96,7 +96,7 @@ Public Class BaseReportViewer
         ' Group substitution must run before the category one, because it moves
         ' "{supportingTable}.ID <> 1" onto the group table before {supportingTable} is replaced.
         Select Case groupIndex
-            Case ReportGroupBy.Nothing
+            Case ReportGroupBy.Nothing, -1
                 Sql = Sql.Replace("{groupTable.ID}", "1")
                 Sql = Sql.Replace("{mainTable.groupItemID}", "1")
                 ' These search strings must match the template text exactly, including the brace
@@ -134,8 +134,9 @@ Public Class BaseReportViewer
                 Sql = Sql.Replace("AND {groupTable.ID} = {mainTable.groupItemID} ", "")
             Case ReportGroupBy.Date_by_week
                 ' Weekday counts Sunday as 1, so adding 2 minus it lands on Monday. A Wednesday
-                ' (4) moves back 2 days, and adding 6 more gives the following Sunday.
-                Sql = Sql.Replace(", {groupTable}.Name AS [Group]}", ", CSTR(Format(Max(DateAdd('d', -weekday(mainTable.Date) + 2, mainTable.Date)), 'd.m.yy')) + ' - ' + CSTR(Format(Max(DateAdd('d', -weekday(mainTable.Date) + 2 + 6, mainTable.Date)), 'd.m.yy')) AS [Group]")
+                ' (4) moves back 2 days, and adding 6 more gives the following Sunday. DAYOFWEEK is
+                ' Access's weekday on MariaDB, and CONCAT its "+" between texts.
+                Sql = Sql.Replace(", {groupTable}.Name AS [Group]}", ", CONCAT(CSTR(Format(Max(DateAdd('d', -DAYOFWEEK(mainTable.Date) + 2, mainTable.Date)), 'd.m.yy')), ' - ', CSTR(Format(Max(DateAdd('d', -DAYOFWEEK(mainTable.Date) + 2 + 6, mainTable.Date)), 'd.m.yy'))) AS [Group]")
                 Sql = Sql.Replace(", {groupTable}", "")
                 If categoryIndex = ReportCategory.Period Then
                     ' There is no leading comma here because the Period case later removes the
@@ -220,6 +221,10 @@ Public Class BaseReportViewer
                 ' below.
                 Sql = Sql.Replace("{?", ",Payments.Acct, COUNT(Payments.Acct) AS [Count]")
                 Sql = Sql.Replace("GROUP BY", "GROUP BY Payments.Acct,")
+                ' Week and month totals wrap the query (see Period above); the outer part passes each
+                ' account and its row count on.
+                Sql = Sql.Replace("AS [Category] FROM (", "AS [Category], m.Acct, SUM(m.Count) AS [Count] FROM (")
+                Sql = Sql.Replace("GROUP BY Payments.Acct, m.Group", "GROUP BY m.Acct, m.Group")
                 Sql = Sql.Replace("mainTable", "Payments")
                 Sql = Sql.Replace("{PriceParam}", "1")
                 params(2) = 2

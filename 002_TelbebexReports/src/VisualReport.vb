@@ -620,7 +620,7 @@ Partial Public Class VisualReport
                     Case "pdf"
                         typeExport = "PDF"
                         exportFormat = "PDF"
-                        Exit Sub
+                        ExportToPdf(saveFileName, exportFormat, typeExport)
                     Case "xls"
                         typeExport = "EXCEL"
                         exportFormat = "EXCEL"
@@ -691,6 +691,22 @@ Partial Public Class VisualReport
                 End Select
             End If
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Export to PDF function.
+    ''' </summary>
+    ''' <param name="fileName">Path to new file.</param>
+    Private Sub ExportToPdf(ByVal fileName As String, ByVal exportFormat As String, ByVal typeExport As String)
+        ' Each diagram renders as a PDF of its own: the first goes to the chosen file and each
+        ' later one beside it, numbered like the Excel sheets, e.g. "sales(1).pdf".
+        For i As Integer = 0 To listDiagrams.Count - 1
+            Dim diagramFileName As String = fileName
+            If i > 0 Then
+                diagramFileName = Path.Combine(Path.GetDirectoryName(fileName), Path.GetFileNameWithoutExtension(fileName) + "(" + CStr(i) + ")" + Path.GetExtension(fileName))
+            End If
+            File.WriteAllBytes(diagramFileName, listDiagrams(i).GetReportBytesArray(exportFormat, typeExport))
+        Next
     End Sub
 
     ''' <summary>

@@ -304,7 +304,7 @@ Namespace Data
                     e = i + word.Length
                     Dim replacement As String = Nothing
                     Select Case word.ToUpperInvariant()
-                        Case "ISNULL", "CONVERT"
+                        Case "ISNULL", "CONVERT", "FORMAT"
                             Dim open As Integer = SkipSpaces(sql, e)
                             If open < sql.Length AndAlso sql(open) = "("c Then
                                 Dim arguments As New List(Of String)
@@ -339,6 +339,12 @@ Namespace Data
         End Function
 
         Private Shared Function AdaptFunction(name As String, arguments As List(Of String)) As String
+            ' Access Format(date, 'd.m.yy') (BaseReportViewer): MariaDB's own FORMAT formats numbers.
+            If name = "FORMAT" AndAlso arguments.Count = 2 AndAlso RegularExpressions.Regex.IsMatch(arguments(1).Trim(), "^'[dmy./\- :]+'$") Then
+                Dim tokens As New Dictionary(Of String, String) From {{"yyyy", "%Y"}, {"yy", "%y"}, {"dd", "%d"}, {"d", "%e"}, {"mm", "%m"}, {"m", "%c"}}
+                Dim pattern As String = arguments(1).Trim().Trim("'"c)
+                Return "DATE_FORMAT(" & AdaptSql(arguments(0)) & ",'" & RegularExpressions.Regex.Replace(pattern, "yyyy|yy|dd|d|mm|m", Function(m) tokens(m.Value)) & "')"
+            End If
             If name = "ISNULL" AndAlso arguments.Count = 2 Then
                 Return "IFNULL(" & AdaptSql(arguments(0)) & "," & AdaptSql(arguments(1)) & ")"
             End If
