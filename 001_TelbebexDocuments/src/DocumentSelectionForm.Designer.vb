@@ -51,6 +51,7 @@ Partial Class DocumentSelectionForm
         'imgList
         '
         Me.imgList.ImageStream = CType(resources.GetObject("imgList.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        If Me.imgList.Images.Count = 0 Then Me.imgList.Images.AddStrip(CType(resources.GetObject("imgList.Images"), System.Drawing.Image))
         Me.imgList.TransparentColor = System.Drawing.Color.Transparent
         Me.imgList.Images.SetKeyName(0, "Closed Folder.ico")
         Me.imgList.Images.SetKeyName(1, "Open Folder.ico")

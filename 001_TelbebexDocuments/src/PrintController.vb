@@ -61,10 +61,6 @@ Public Class PrintController
 
             Common.CommonModule.SetHelpKeyword(Me, Dictionary.GetResource("strHelpPrintController"))
 
-            dgOperations.DataSource = sourceOperations
-            dgDocuments.DataSource = sourceDocuments
-            dgPrinters.DataSource = sourcePrinters
-
             printCenter = New PrintCenter(m_dbApp, m_config)
             ' Loaded and checked for missing documents and printers before any grid is bound, so
             ' the grids show the checked data.
@@ -98,6 +94,14 @@ Public Class PrintController
             DirectCast(dgPrinters.Columns("clnPrinterName"), DataGridViewComboBoxColumn).DataSource = printCenter.InstalledPrintersTable
             DirectCast(dgPrinters.Columns("clnPrinterName"), DataGridViewComboBoxColumn).DisplayMember = "Name"
             DirectCast(dgPrinters.Columns("clnPrinterName"), DataGridViewComboBoxColumn).ValueMember = "ID"
+
+            ' The grids are given their sources once these and the lists of the combo columns hold
+            ' the data: a grid binds its columns when its DataSource is set (under Mono only then),
+            ' in rows tall enough for the font's text (17 pixels cut it off under Mono).
+            dgOperations.RowTemplate.Height = Math.Max(dgOperations.RowTemplate.Height, dgOperations.Font.Height + 9)
+            dgOperations.DataSource = sourceOperations
+            dgDocuments.DataSource = sourceDocuments
+            dgPrinters.DataSource = sourcePrinters
 
             btnApply.Enabled = False
 

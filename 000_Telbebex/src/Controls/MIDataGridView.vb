@@ -105,6 +105,15 @@ Namespace Controls
         Protected Overrides Sub OnCellFormatting(ByVal e As DataGridViewCellFormattingEventArgs)
             MyBase.OnCellFormatting(e)
             If e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Return
+            Dim combo As DataGridViewComboBoxColumn = TryCast(Columns(e.ColumnIndex), DataGridViewComboBoxColumn)
+            If combo IsNot Nothing AndAlso Not e.FormattingApplied Then
+                ' A combo cell bound to a list shows the text of its value's row (Mono's shows the value).
+                Dim listRow As DataRow = ComboListRow(combo, combo.ValueMember, e.Value)
+                If listRow IsNot Nothing Then
+                    e.Value = listRow(combo.DisplayMember)
+                    e.FormattingApplied = True
+                End If
+            End If
             If IsTotalRow(e.RowIndex) Then
                 If m_BoldFont Is Nothing Then m_BoldFont = New Font(Font, FontStyle.Bold)
                 e.CellStyle.Font = m_BoldFont
@@ -114,6 +123,46 @@ Namespace Controls
                 e.CellStyle.Font = m_LinkFont
             End If
         End Sub
+
+        ''' <summary>
+        ''' The text picked in a combo cell bound to a list is replaced by its row's value (Mono's combo cell
+        ''' keeps the text it shows as the value).
+        ''' </summary>
+        Protected Overrides Sub OnCellValueChanged(ByVal e As DataGridViewCellEventArgs)
+            If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 AndAlso e.RowIndex < Rows.Count Then
+                Dim combo As DataGridViewComboBoxColumn = TryCast(Columns(e.ColumnIndex), DataGridViewComboBoxColumn)
+                If combo IsNot Nothing Then
+                    Dim cell As DataGridViewCell = Rows(e.RowIndex).Cells(e.ColumnIndex)
+                    Dim listRow As DataRow = ComboListRow(combo, combo.DisplayMember, cell.Value)
+                    If listRow IsNot Nothing AndAlso ComboListRow(combo, combo.ValueMember, cell.Value) Is Nothing Then
+                        cell.Value = listRow(combo.ValueMember)
+                        Return
+                    End If
+                End If
+            End If
+            MyBase.OnCellValueChanged(e)
+        End Sub
+
+        ''' <summary>The list of a combo cell bound to a list opens on the cell's value (Mono's opens on its first item).</summary>
+        Protected Overrides Sub OnEditingControlShowing(ByVal e As DataGridViewEditingControlShowingEventArgs)
+            MyBase.OnEditingControlShowing(e)
+            Dim box As ComboBox = TryCast(e.Control, ComboBox)
+            If box IsNot Nothing AndAlso box.DataSource IsNot Nothing AndAlso Not String.IsNullOrEmpty(box.ValueMember) AndAlso
+               CurrentCell IsNot Nothing AndAlso CurrentCell.Value IsNot Nothing AndAlso Not IsDBNull(CurrentCell.Value) Then
+                box.SelectedValue = CurrentCell.Value
+            End If
+        End Sub
+
+        ''' <summary>The row of a combo column's DataTable list whose member field holds value, or Nothing.</summary>
+        Private Shared Function ComboListRow(ByVal combo As DataGridViewComboBoxColumn, ByVal member As String, ByVal value As Object) As DataRow
+            Dim list As DataTable = TryCast(combo.DataSource, DataTable)
+            If list Is Nothing OrElse String.IsNullOrEmpty(member) OrElse String.IsNullOrEmpty(combo.DisplayMember) OrElse
+               String.IsNullOrEmpty(combo.ValueMember) OrElse value Is Nothing OrElse IsDBNull(value) Then Return Nothing
+            For Each listRow As DataRow In list.Rows
+                If Convert.ToString(listRow(member)) = Convert.ToString(value) Then Return listRow
+            Next
+            Return Nothing
+        End Function
 
         Protected Overrides Sub OnCellMouseMove(ByVal e As DataGridViewCellMouseEventArgs)
             MyBase.OnCellMouseMove(e)
