@@ -35,6 +35,17 @@ Public Class DocumentDetailsCache : Implements IDisposable
 #End Region
 
 #Region "Properties"
+    ''' <summary>
+    ''' The program folder whose Documents, Templates and UsersReports are catalogued: the configuration's
+    ''' ApplicationPath, where PrintCenter and Conversion take the templates from (the start folder without one).
+    ''' </summary>
+    Private Shared ReadOnly Property ApplicationFolder() As String
+        Get
+            If Telbebex.Setup.Config.Current IsNot Nothing Then Return Telbebex.Setup.Config.Current.ApplicationPath
+            Return Application.StartupPath
+        End Get
+    End Property
+
     Public ReadOnly Property DocumentDetailsCacheFilePath() As String
         Get
             ' The cache file lives in a subfolder named after the serialization index, inside
@@ -164,7 +175,7 @@ Public Class DocumentDetailsCache : Implements IDisposable
         Dim crystalDocumentsRow As DataRow
 
         Try
-            docsFolder = Path.Combine(Application.StartupPath, "Documents")
+            docsFolder = Path.Combine(ApplicationFolder, "Documents")
 
             If Directory.Exists(docsFolder) Then
                 x = New DirectoryInfo(docsFolder)
@@ -248,7 +259,7 @@ Public Class DocumentDetailsCache : Implements IDisposable
         Dim excelDocumentsRow As DataRow
         Dim documentDetailsInstance As PrintCenter.DocumentDetails
 
-        templatesFolder = Path.Combine(Application.StartupPath, "Templates")
+        templatesFolder = Path.Combine(ApplicationFolder, "Templates")
 
         If Directory.Exists(templatesFolder) Then
             x = New DirectoryInfo(templatesFolder)
@@ -288,7 +299,7 @@ Public Class DocumentDetailsCache : Implements IDisposable
         Dim documentInstance As UserReportsDocument
         Dim reportInstance As UserReport
 
-        usersReportFolder = Path.Combine(Application.StartupPath, "UsersReports")
+        usersReportFolder = Path.Combine(ApplicationFolder, "UsersReports")
 
         If Directory.Exists(usersReportFolder) Then
             documentDetailsInstance = New PrintCenter.DocumentDetails
@@ -523,11 +534,11 @@ Public Class DocumentDetailsCache : Implements IDisposable
                 ' to UsersReports.
                 Select Case CStr(Row("DocumentType"))
                     Case "0"
-                        Folder = Path.Combine(Application.StartupPath, "Documents")
+                        Folder = Path.Combine(ApplicationFolder, "Documents")
                     Case "1"
-                        Folder = Path.Combine(Application.StartupPath, "Templates")
+                        Folder = Path.Combine(ApplicationFolder, "Templates")
                     Case "3", "4"
-                        Folder = Path.Combine(Application.StartupPath, "UsersReports")
+                        Folder = Path.Combine(ApplicationFolder, "UsersReports")
                 End Select
 
                 result = Path.Combine(Folder, CStr(Row("Path")))
@@ -558,7 +569,7 @@ Public Class DocumentDetailsCache : Implements IDisposable
 
                 ' Read the first XLS file from the CAche
                 lastChange = String.Empty
-                XLSFolder = IO.Path.Combine(Application.StartupPath, "Templates")
+                XLSFolder = IO.Path.Combine(ApplicationFolder, "Templates")
 
                 For Each Row As DataRow In documentDetailsTable.Rows
                     If CStr(Row("DocumentType")) = "1" Then
