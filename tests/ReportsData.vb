@@ -37,7 +37,6 @@ Public NotInheritable Class ReportsData
         Dim config As New Telbebex.Setup.Configuration(database)
         config.Lot = lot
         config.VATPrice = vatPrice
-        Telbebex.Setup.Config.Current = config
         dbl.Config = config
         dbl.DBApplication = database
         dbl.DBReplication = database
@@ -65,15 +64,22 @@ Public NotInheritable Class ReportsData
     ''' (expression columns of the data layer, post-processor, IsTotal column).
     ''' </summary>
     Public Shared Function Run(dbl As BaseDBLayer, Optional postProcessor As Telbebex.Reports.IDataTablePostProcessor = Nothing) As DataTable
-        Assert.True(dbl.GetSQL(), "no SQL")
-        Dim execution As New ReportExecutionClass(Db(), Db())
-        execution.SQL = dbl.SQL
-        execution.ExpressionColumns = dbl.ExtraColumns
-        execution.PostProcessor = postProcessor
-        Dim table As DataTable = Nothing
-        If Not execution.ExecuteReport(table) Then Db().ExecuteDataset(dbl.SQL) ' throws the server's message
-        Assert.NotNull(table)
-        Return table
+        ' Some data layers read the current configuration (Setup.Config): the data layer's, while it runs.
+        Dim current As Telbebex.Setup.Configuration = Telbebex.Setup.Config.Current
+        Telbebex.Setup.Config.Current = dbl.Config
+        Try
+            Assert.True(dbl.GetSQL(), "no SQL")
+            Dim execution As New ReportExecutionClass(Db(), Db())
+            execution.SQL = dbl.SQL
+            execution.ExpressionColumns = dbl.ExtraColumns
+            execution.PostProcessor = postProcessor
+            Dim table As DataTable = Nothing
+            If Not execution.ExecuteReport(table) Then Db().ExecuteDataset(dbl.SQL) ' throws the server's message
+            Assert.NotNull(table)
+            Return table
+        Finally
+            Telbebex.Setup.Config.Current = current
+        End Try
     End Function
 
     Public Shared Function Sum(table As DataTable, column As String, Optional filter As String = Nothing) As Double
