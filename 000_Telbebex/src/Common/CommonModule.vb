@@ -384,12 +384,17 @@ Namespace Common
                 If preview Then
                     Dim file As String = Path.Combine(GetApplicationDataPath(), "TelbebexReport" & extension)
                     IO.File.WriteAllBytes(file, stream.ToArray())
-                    Process.Start(file)
+                    Try
+                        Process.Start(file)
+                    Catch ex As System.ComponentModel.Win32Exception
+                        ' written, but no program opens it: a warning, as the report export gives
+                        Controls.MIMessageBox.Show(Resources.Dictionary.GetResource("strCannotStartProcess"), Resources.Dictionary.GetResource("strAttention"),
+                                                   Controls.MIMessageBox.MIMessageBoxButtons.OK, Controls.MIMessageBox.MIMessageBoxIcon.Warning)
+                    End Try
                 End If
                 Return True
             Catch ex As Exception
-                WriteError(ex, "CommonModule.ExportToPDFAsStream")
-                MessageBox.Show(ex.Message, "Telbebex", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Controls.ErrorReport.ShowError(ex, "CommonModule.ExportToPDFAsStream")
                 Return False
             End Try
         End Function
