@@ -148,7 +148,7 @@ Public Class UsersReportsFilterForm
         For Each component As Control In componentsLayoutPanel.Controls
             If TypeOf component Is MIPanel Then
                 ' Each panel's Tag name must match a component name in the meta document.
-                LoadComponent(m_MetaDoc.Item(DirectCast(component.Tag, UsersReports.ComponentDetailsClass).Name), DirectCast(component, MIPanel))
+                LoadComponent(m_MetaDoc.Component(DirectCast(component.Tag, UsersReports.ComponentDetailsClass).Name), DirectCast(component, MIPanel))
             End If
         Next
 
@@ -485,8 +485,8 @@ Public Class UsersReportsFilterForm
                         .Name = "tbHourFrom", _
                         .Size = New Size(108 * CommonModule.DpiXRatio, 20 * CommonModule.DpiYRatio), _
                         .Location = New Point(0, 29 * CommonModule.DpiYRatio)}
-                    tbHourFrom.Text = "00:00:00"
                     tbHourFrom.Mask = "00:00:00"
+                    tbHourFrom.Text = "00:00:00"
                     tbHourFrom.PromptChar = "_"c
                     tbHourFrom.TextAlign = HorizontalAlignment.Center
                     ' Time boxes are left out of the tab order; the row's tab slots go to the two
@@ -498,8 +498,8 @@ Public Class UsersReportsFilterForm
                         .Name = "tbHourTo", _
                         .Size = New Size(108 * CommonModule.DpiXRatio, 20 * CommonModule.DpiYRatio), _
                         .Location = New Point(122 * CommonModule.DpiXRatio, 29 * CommonModule.DpiYRatio)}
-                    tbHourTo.Text = "23:59:59"
                     tbHourTo.Mask = "00:00:00"
+                    tbHourTo.Text = "23:59:59"
                     tbHourTo.PromptChar = "_"c
                     tbHourTo.TextAlign = HorizontalAlignment.Center
                     tbHourTo.TabStop = False
@@ -549,8 +549,8 @@ Public Class UsersReportsFilterForm
                         With {.Tag = New UsersReports.ControlDetailsClass(UsersReports.ControlBehavior.SetValue1, Nothing), _
                         .Name = "tbHourFrom", _
                         .Location = New Point(0, 2 * CommonModule.DpiYRatio)}
-                    txtFrom.Text = "00:00:00"
                     txtFrom.Mask = "00:00:00"
+                    txtFrom.Text = "00:00:00"
                     txtFrom.PromptChar = "_"c
                     txtFrom.TextAlign = HorizontalAlignment.Center
                     txtFrom.TabIndex = rowIndex
@@ -558,8 +558,8 @@ Public Class UsersReportsFilterForm
                     Dim txtTo As MIMaskedTextBox = New MIMaskedTextBox() _
                         With {.Tag = New UsersReports.ControlDetailsClass(UsersReports.ControlBehavior.SetValue2, Nothing), _
                         .Name = "tbHourTo"}
-                    txtTo.Text = "23:59:59"
                     txtTo.Mask = "00:00:00"
+                    txtTo.Text = "23:59:59"
                     txtTo.PromptChar = "_"c
                     txtTo.TextAlign = HorizontalAlignment.Center
                     txtTo.TabIndex = rowIndex + 1
@@ -881,7 +881,7 @@ Public Class UsersReportsFilterForm
                             UsersReports.TItemType.GoodsCode, UsersReports.TItemType.GoodsName, _
                             UsersReports.TItemType.PartnerCode, UsersReports.TItemType.PartnerCompany, _
                             UsersReports.TItemType.PartnerMOL, UsersReports.TItemType.UserCode, _
-                            UsersReports.TItemType.UserName, UsersReports.TItemType.ObjectsName
+                            UsersReports.TItemType.UserName, UsersReports.TItemType.ObjectsName, UsersReports.TItemType.ObjectsCode
 
                             LoadValue(mcmpX, cntDetails, QualifySQL(ctrl.Text.Trim()))
 
@@ -945,6 +945,10 @@ Public Class UsersReportsFilterForm
                             Else
                                 mcmpX.Value1 = ""
                             End If
+
+                        Case UsersReports.TItemType.TimeRestrict
+                            ' The times go quoted ('HH:mm:ss'), as the dates do.
+                            LoadValue(mcmpX, cntDetails, "'" & ctrl.Text.Trim() & "'")
 
                         Case UsersReports.TItemType.YearsCombo
                             LoadValue(mcmpX, cntDetails, DirectCast(ctrl, MIComboBox).SelectedItem.ToString())
