@@ -87,8 +87,42 @@ Namespace Controls
             Return value IsNot Nothing AndAlso Not IsDBNull(value) AndAlso Convert.ToInt32(value) = 1
         End Function
 
+        ''' <summary>
+        ''' Under Mono a printer's graphics (libgdiplus on CUPS) misplace text and leave out text drawn
+        ''' in a rectangle, so there the page is drawn on a picture of 200 dots an inch, which is then
+        ''' printed (and previewed) as the page; elsewhere the page is drawn on the graphics given.
+        ''' </summary>
         Protected Overrides Sub OnPrintPage(ByVal e As PrintPageEventArgs)
             MyBase.OnPrintPage(e)
+            If Type.GetType("Mono.Runtime") Is Nothing Then
+                DrawPage(e)
+                Return
+            End If
+            ' (Mono gives PageBounds unturned for landscape, so the page comes from the paper size.)
+            Dim paper As PaperSize = e.PageSettings.PaperSize
+            Dim page As New Rectangle(0, 0, If(e.PageSettings.Landscape, paper.Height, paper.Width), If(e.PageSettings.Landscape, paper.Width, paper.Height))
+            Using picture As New Bitmap(page.Width * 2, page.Height * 2)
+                ' 100 dots an inch to the drawing (a unit is 1/100 inch, as on the printer), 200 on the paper
+                picture.SetResolution(100, 100)
+                Using pictureGraphics As Graphics = Graphics.FromImage(picture)
+                    pictureGraphics.Clear(Color.White)
+                    pictureGraphics.ScaleTransform(2, 2)
+                    Dim onPicture As New PrintPageEventArgs(pictureGraphics, e.MarginBounds, page, e.PageSettings)
+                    DrawPage(onPicture)
+                    e.HasMorePages = onPicture.HasMorePages
+                End Using
+                ' Mono's preview pages are not turned for landscape either: there the page is shown shrunk to the width.
+                Dim target As Rectangle = page
+                Dim visible As RectangleF = e.Graphics.VisibleClipBounds
+                If visible.Width > 0 AndAlso visible.Width < page.Width Then
+                    target = New Rectangle(0, 0, CInt(visible.Width), CInt(page.Height * visible.Width / page.Width))
+                    e.Graphics.DrawRectangle(Pens.Gray, 0, 0, target.Width - 1, target.Height - 1)
+                End If
+                e.Graphics.DrawImage(picture, target)
+            End Using
+        End Sub
+
+        Private Sub DrawPage(ByVal e As PrintPageEventArgs)
             m_Page += 1
             Dim g As Graphics = e.Graphics
             Dim area As Rectangle = e.MarginBounds
