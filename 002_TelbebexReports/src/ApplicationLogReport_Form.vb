@@ -81,8 +81,10 @@ Public Class ApplicationLogReport_Form
         End If
         ' The sort number is the 1-based position in the sort list, and that list changes with the
         ' check boxes. With User unchecked and Source checked, the list is Date, Message, Source,
-        ' so picking Message sends "2".
-        DBLayer.pSortBy = New BaseClasses.ReportParameterClass((cmbSort.SelectedIndex + 1).ToString, GetType(Integer))
+        ' so picking Message sends "2", which the data layer reads as User: skip the missing User.
+        Dim sortBy As Integer = cmbSort.SelectedIndex + 1
+        If Not chbUser.Checked AndAlso sortBy > 1 Then sortBy += 1
+        DBLayer.pSortBy = New BaseClasses.ReportParameterClass(sortBy.ToString, GetType(Integer))
 
     End Sub
 
@@ -120,7 +122,7 @@ Public Class ApplicationLogReport_Form
 
     Private Sub FillSourceCombo()
 
-        Dim myReader As Data.IDataReader = Nothing
+        Dim myReader As System.Data.IDataReader = Nothing
 
         cmbSource.Items.Clear()
         cmbSource.Items.Add(Resources.Dictionary.GetResource("strAll"))
@@ -147,7 +149,7 @@ Public Class ApplicationLogReport_Form
             myReader.Dispose()
 
         Catch ex As Exception
-            Controls.ErrorReport.ShowError(ex, "ApplicationLogReport_Form.FillSourceCombo()", "")
+            Telbebex.Controls.ErrorReport.ShowError(ex, "ApplicationLogReport_Form.FillSourceCombo()", "")
         Finally
             ' This also closes the reader when reading fails part way.
             If myReader IsNot Nothing Then myReader.Close()

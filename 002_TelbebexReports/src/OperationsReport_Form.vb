@@ -248,6 +248,9 @@ Partial Public Class OperationsReport_Form
         ' The price condition is always switched on, unlike quantity, which follows its check box.
         ' The comparison operator is the selected index of cmbPrice.
         m_dbLayer.pGoodPrice = New ReportParameterRestrictClass(tbPrice.Text, GetType(Double), True, cmbPrice.SelectedIndex)
+        ' The revision data layers also read these two; this form has no boxes for them.
+        m_dbLayer.pExtraRestrict = New ReportParameterRestrictClass(String.Empty, GetType(Double), ">=")
+        m_dbLayer.pExtraRestrict2 = New ReportParameterRestrictClass(String.Empty, GetType(Double), ">=")
         m_dbLayer.pNote = New ReportParameterClass(tbNote.Text, GetType(String), chbNote.Checked)
         m_dbLayer.pManufacturer = New ReportParameterClass(tbManufacturer.Text, GetType(String), chbManufacturer.Checked)
         ' Sort, report variant and status are sent as selected indices. An empty selection gives

@@ -77,6 +77,7 @@ Public Class ReportsLauncher
             repX.SQL = frmReport.ExecutedSQL
             repX.Description = String.Empty
             repX.colExpresion = frmReport.DBLayer.ExtraColumns
+            repX.ТaskPaneResultCommands = ТaskPaneResultCommands
             repX.PostProcessor = PostProcessor
             ' An empty ExecutedSQL means the dialog produced no query, so nothing is recorded.
             If repX.SQL <> String.Empty Then
@@ -119,6 +120,7 @@ Public Class ReportsLauncher
             ' Entries from saved report definitions carry no expression columns and no
             ' post-processor when they are replayed.
             repX.colExpresion = Nothing
+            repX.ТaskPaneResultCommands = xmlDocument.DinamicCommands
             If repX.SQL <> String.Empty Then
                 If m_reportQueue.Count >= MaxElements Then m_reportQueue.Dequeue()
                 m_reportQueue.Enqueue(repX)
@@ -133,7 +135,7 @@ Public Class ReportsLauncher
     Public Sub LaunchReport(ByVal menuIndex As Integer)
 
         Try
-            If menuIndex <= m_reportQueue.Count Then
+            If menuIndex < m_reportQueue.Count Then
                 ' A replay appends the same entry again without removing it, so one report can
                 ' appear twice in the history.
                 Dim repX As ReportElement = m_reportQueue.ToArray.GetValue(menuIndex)
@@ -179,6 +181,7 @@ Public Class ReportsLauncher
         Try
             ' Only an OK result runs the query. A cancel does nothing and adds no history
             ' entry.
+            filterForm.ResultView = ReportResultViewType.MetaFile
             If filterForm.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 CommonModule.Busy(True)
 
@@ -229,6 +232,7 @@ Public Class ReportsLauncher
             execObj.ExpressionColumns = repX.colExpresion
             execObj.PostProcessor = repX.PostProcessor
             Dim frmX As New ReportsResultForm(repX.ID, repX.Name, execObj, m_config)
+            frmX.ExtraTaskPaneCommands = repX.ТaskPaneResultCommands
             frmX.ShowDialog()
             ' ShowDialog has returned by this point. With MakeMDIChild set, the form is shown
             ' again without a modal loop and stays alive, so it must not be disposed.

@@ -986,6 +986,7 @@ Public Class ReportsResultForm
         MIEmailBox.ShowDialog()
         If MIEmailBox.DialogResult = DialogResult.OK Then
             EmailProperties.To = MIEmailBox.ValidatedEmail
+            EmailProperties.Subject = MIEmailBox.SubjectFieldText
             ' Attachment slot 0 always holds the exported report.
             If EmailProperties.Attachments.Count = 0 Then
                 EmailProperties.Attachments.Add(New EmailFields.Attachment())

@@ -1,0 +1,414 @@
+' Report filter dialogs of 002 driven the way the start opens them: New <form>(db, db, config), ReportID and task-pane
+' commands set (as ReportsLauncher.LaunchReport does), ShowDialog, the filter boxes set, OK; the result window
+' (ReportsResultForm) or the text window is read and closed. The rows are those of ReportsData (March 2031).
+Imports System.Data
+Imports System.IO
+Imports System.Linq
+Imports System.Windows.Forms
+Imports Telbebex.Common
+Imports Telbebex.Common.CommonModule
+Imports Telbebex.Controls
+Imports Telbebex.Reports
+Imports Telbebex.Reports.BaseClasses
+Imports Xunit
+
+''' <summary>
+''' Drives a modal filter dialog: a timer sets its boxes and clicks OK once it is shown, then reads and closes the
+''' result window it opens.
+''' </summary>
+Public NotInheritable Class ReportFormDriver
+    Public Shared ReadOnly Commands() As ReportResultsCommands = {ReportResultsCommands.EditOperation, ReportResultsCommands.ReprintOperation}
+
+    ''' <summary>What the result grid held (rows incl. the totals row), or Nothing when no result window opened.</summary>
+    Public Result As DataTable
+    ''' <summary>The text of the text result window (ResultView = TextString).</summary>
+    Public Text As String
+    Public ResultCaption As String
+    Public ResultForm As ReportsResultForm
+
+    Private ReadOnly m_setup As Action(Of Form)
+    Private ReadOnly m_inspect As Action(Of ReportsResultForm)
+    Private m_dialogDone As Boolean
+    Private m_started As Date
+
+    Public Sub New(Optional setup As Action(Of Form) = Nothing, Optional inspect As Action(Of ReportsResultForm) = Nothing)
+        m_setup = setup
+        m_inspect = inspect
+    End Sub
+
+    Public Shared Function NewConfig() As Telbebex.Setup.Configuration
+        Dim config As New Telbebex.Setup.Configuration(ReportsData.Db())
+        ' User 9001 has no location of his own (user 1's configkey47 would lock every dialog to "Main store").
+        config.ActiveUserID = 9001
+        config.Lot = False
+        config.VATPrice = False
+        Telbebex.Setup.Config.Current = config
+        Serialization.SerializationFolder = Path.Combine(Path.GetTempPath(), "telbebex-reportforms-" & Process.GetCurrentProcess().Id)
+        MIMessageBox.Interactive = False
+        ErrorReport.LastError = Nothing
+        Return config
+    End Function
+
+    ''' <summary>A filter box of the dialog by name.</summary>
+    Public Shared Function Box(Of T As Control)(form As Control, name As String) As T
+        Return CType(form.Controls.Find(name, True).First(), T)
+    End Function
+
+    ''' <summary>Sets the March 2031 period in the dialog's date boxes (dates are read from Tag).</summary>
+    Public Shared Sub SetPeriod(form As Control)
+        For Each pair In {({"tbDateFrom", "2031-03-01"}), ({"tbDateTo", "2031-03-31"})}
+            Dim found As Control() = form.Controls.Find(pair(0), True)
+            If found.Length > 0 Then
+                found(0).Text = pair(1)
+                found(0).Tag = pair(1)
+            End If
+        Next
+    End Sub
+
+    ''' <summary>Runs show (a ShowDialog of the filter dialog, directly or through the launcher) with the driver.</summary>
+    Public Sub Run(show As Action)
+        Using timer As New Timer With {.Interval = 50}
+            AddHandler timer.Tick, AddressOf Tick
+            m_started = Date.Now
+            timer.Start()
+            show()
+            timer.Stop()
+        End Using
+    End Sub
+
+    ''' <summary>The usual path: ReportID and commands as the launcher sets them, ShowDialog, then the table.</summary>
+    Public Shared Function RunForm(form As BaseReportsFilterForm, reportId As ReportType, Optional setup As Action(Of Form) = Nothing,
+                                   Optional inspect As Action(Of ReportsResultForm) = Nothing) As ReportFormDriver
+        Dim driver As New ReportFormDriver(setup, inspect)
+        form.ReportID = CStr(CInt(reportId))
+        form.TaskPaneResultCommands = Commands
+        driver.Run(Sub() form.ShowDialog())
+        form.Dispose()
+        Return driver
+    End Function
+
+    Private Sub Tick(sender As Object, e As EventArgs)
+        Dim timer As Timer = CType(sender, Timer)
+        If (Date.Now - m_started).TotalSeconds > 60 Then
+            ' Give up: close whatever is open so the test ends (and fails on the missing result).
+            timer.Stop()
+            For Each open As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                open.Close()
+            Next
+            Return
+        End If
+        For Each open As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If Not open.Visible Then Continue For
+            Dim resultForm As ReportsResultForm = TryCast(open, ReportsResultForm)
+            If resultForm IsNot Nothing Then
+                Dim grid As DataGridView = Box(Of MIDataGridViewer)(resultForm, "MiDataGridViewer1").Grid
+                Dim view As DataView = TryCast(grid.DataSource, DataView)
+                If view IsNot Nothing Then Result = view.ToTable()
+                ResultCaption = resultForm.Text
+                ResultForm = resultForm
+                If m_inspect IsNot Nothing Then m_inspect(resultForm)
+                resultForm.Close()
+                Return
+            End If
+            If open.Name = "TextResultForm" Then
+                Text = Box(Of TextBox)(open, "tbResult").Text
+                open.Close()
+                Return
+            End If
+            Dim dialog As BaseReportsFilterForm = TryCast(open, BaseReportsFilterForm)
+            If dialog IsNot Nothing AndAlso Not m_dialogDone Then
+                m_dialogDone = True
+                SetPeriod(dialog)
+                If m_setup IsNot Nothing Then m_setup(dialog)
+                ' Posted, not called: Mono does not fire a timer again while its Tick handler runs, and OK opens the
+                ' (modal) result window.
+                Dim ok As Button = Box(Of Button)(dialog, "btnOK")
+                dialog.BeginInvoke(New MethodInvoker(AddressOf ok.PerformClick))
+                Return
+            End If
+        Next
+    End Sub
+
+    ''' <summary>Raises Click on a control (task-pane links have no PerformClick).</summary>
+    Public Shared Sub Click(ctrl As Control)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(ctrl, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>A control of the result window's task pane by name.</summary>
+    Public Shared Function PaneControl(Of T As Control)(viewer As MIDataGridViewer, name As String) As T
+        Return CType(viewer.TaskPane.Controls.Find(name, True).First(), T)
+    End Function
+
+    ''' <summary>The data rows (without the totals row).</summary>
+    Public Function Rows() As DataRow()
+        Assert.True(Result IsNot Nothing, "no result window: " & If(ErrorReport.LastError?.ToString(), MIMessageBox.LastText))
+        If Not Result.Columns.Contains("IsTotal") Then Return Result.Select()
+        Return Result.Select("IsTotal = 0")
+    End Function
+
+    ''' <summary>The totals row the result window added.</summary>
+    Public Function Totals() As DataRow
+        Rows()
+        Return Result.Select("IsTotal = 1").Single()
+    End Function
+End Class
+
+<Collection(TestDb.Collection)>
+Public Class ReportFormsTests
+
+    ' §1.2 operations family: sales of March 2031 (OperType 2 and 16), one line per goods row.
+    <Fact>
+    Public Sub OperationsSalesThroughTheDialog()
+        Dim config = ReportFormDriver.NewConfig()
+        Dim run = ReportFormDriver.RunForm(New OperationsReport_Form(ReportsData.Db(), ReportsData.Db(), config), ReportType.dbOperations_Sales)
+        Dim rows = run.Rows()
+        ' 9102 (two lines), 9103 and the consignment accounting 9113 (OperType 16 counts as a sale).
+        Assert.Equal(4, rows.Length)
+        Assert.All(rows, Sub(r) Assert.Contains(CInt(r("OperTypeInvisible")), {2, 16}))
+        Assert.Equal(7.0, ReportsData.Sum(run.Result, "Qtty", "IsTotal = 0"))
+        Assert.Equal(7.0, CDbl(run.Totals()("Qtty")))
+        Assert.Equal(Telbebex.Resources.Dictionary.GetResource("strHelpSell"), run.ResultCaption)
+    End Sub
+
+    ' The revision types of OperationsReport_Form ran into a NullReferenceException (pExtraRestrict/2 never set).
+    <Fact>
+    Public Sub OperationsRevisionsRunFromTheOperationsDialog()
+        Dim config = ReportFormDriver.NewConfig()
+        Dim run = ReportFormDriver.RunForm(New OperationsReport_Form(ReportsData.Db(), ReportsData.Db(), config), ReportType.dbOperations_Revisions)
+        Assert.NotNull(run.Result)
+        Assert.Null(ErrorReport.LastError)
+    End Sub
+
+    ' The document-number filter of the dialog reaches the SQL.
+    <Fact>
+    Public Sub OperationsDeliveriesFilteredByDocumentNumber()
+        Dim config = ReportFormDriver.NewConfig()
+        Dim run = ReportFormDriver.RunForm(New OperationsReport_Form(ReportsData.Db(), ReportsData.Db(), config), ReportType.dbOperations_Deliveries,
+                                           Sub(f)
+                                               ReportFormDriver.Box(Of TextBox)(f, "tbDocFrom").Text = "9101"
+                                               ReportFormDriver.Box(Of TextBox)(f, "tbDocTo").Text = "9101"
+                                           End Sub)
+        Assert.Equal(2, run.Rows().Length)
+        Assert.All(run.Rows(), Sub(r) Assert.Equal(9101, CInt(r("Acct"))))
+    End Sub
+
+    ' §1.3 analysis, §1.4 general operations, §1.5 documents, §1.6: the dialog of each family with one of its types.
+    <Fact>
+    Public Sub AnalysisGoodsByProfit()
+        Dim config = ReportFormDriver.NewConfig()
+        Dim run = ReportFormDriver.RunForm(New AnalysisReport_Form(ReportsData.Db(), ReportsData.Db(), config), ReportType.GoodProfitReport)
+        Assert.NotEmpty(run.Rows())
+    End Sub
+
+    <Fact>
+    Public Sub GeneralOperationsSalesByPartners()
+        Dim config = ReportFormDriver.NewConfig()
+        Dim run = ReportFormDriver.RunForm(New GeneralOperationsReport_Form(ReportsData.Db(), ReportsData.Db(), config), ReportType.GeneralOperationsReportSellsByPartners)
+        Assert.NotEmpty(run.Rows())
+    End Sub
+
+    <Fact>
+    Public Sub DocumentsPublishedInvoices()
+        Dim config = ReportFormDriver.NewConfig()
+        Dim run = ReportFormDriver.RunForm(New DocumentsReport_Form(ReportsData.Db(), ReportsData.Db(), config), ReportType.rtPublishedInvoices)
+        Assert.NotEmpty(run.Rows())
+    End Sub
+
+    <Fact>
+    Public Sub PaymentsByDocuments()
+        Dim config = ReportFormDriver.NewConfig()
+        Dim run = ReportFormDriver.RunForm(New PaymentsReport_Form(ReportsData.Db(), ReportsData.Db(), config), ReportType.PaymentsReport_PaymentsByDocuments)
+        Assert.NotEmpty(run.Rows())
+    End Sub
+
+    ' §1.7 dialogs chosen by a constructor flag.
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub RevisionDialogBothVersions(isOld As Boolean)
+        Dim config = ReportFormDriver.NewConfig()
+        Dim run = ReportFormDriver.RunForm(New RevisionReport_Form(ReportsData.Db(), ReportsData.Db(), config, isOld), ReportType.dbOperations_Revisions)
+        Assert.NotNull(run.Result)
+        Assert.Null(ErrorReport.LastError)
+    End Sub
+
+    <Fact>
+    Public Sub ConsignmentsDue()
+        Dim config = ReportFormDriver.NewConfig()
+        Dim run = ReportFormDriver.RunForm(New ConsignmentDueReport(ReportsData.Db(), ReportsData.Db(), config, False), ReportType.dbOperations_Consignment)
+        Assert.NotNull(run.Result)
+        Assert.Null(ErrorReport.LastError)
+    End Sub
+
+    ' §1.8 single-purpose dialogs: every one opens, runs and shows its grid without an error.
+    <Theory>
+    <InlineData("AdvancePaymentReport")>
+    <InlineData("ApplicationLogReport_Form")>
+    <InlineData("CashBook_Form")>
+    <InlineData("ECRReceiptReport_Form")>
+    <InlineData("GoodsInvoice_Form")>
+    <InlineData("GoodsMovesReport_Form")>
+    <InlineData("GoodsQuantity")>
+    <InlineData("GoodsQuantityOnDate")>
+    <InlineData("GoodsReport")>
+    <InlineData("ObjectsReport")>
+    <InlineData("PartnersReport")>
+    <InlineData("UsersReport")>
+    <InlineData("OperationsGrouping")>
+    <InlineData("OperationsPeriod_Form")>
+    <InlineData("PaymentsDates_Form")>
+    <InlineData("QttyReports_Form")>
+    <InlineData("TransferGrouping")>
+    <InlineData("TransferReport_Form")>
+    <InlineData("TransformationReport_Form")>
+    <InlineData("ConsigmentFlowReport")>
+    <InlineData("DocumentsBySumReport_Form")>
+    <InlineData("QuantityReport_Form")>
+    Public Sub SinglePurposeDialogRuns(formName As String)
+        Dim config = ReportFormDriver.NewConfig()
+        Dim db = ReportsData.Db()
+        Dim type As Type = GetType(ReportsLauncher).Assembly.GetType("Telbebex.Reports." & formName)
+        Dim args As Object() = If(type.GetConstructors().Any(Function(c) c.GetParameters().Length = 4),
+                                  New Object() {db, db, config, False}, New Object() {db, db, config})
+        Dim form As BaseReportsFilterForm = CType(Activator.CreateInstance(type, args), BaseReportsFilterForm)
+        Dim id As ReportType = ReportType.rpt_AllDocuments
+        Select Case formName
+            Case "DocumentsBySumReport_Form" : id = ReportType.SellsBySum
+            Case "QuantityReport_Form" : id = ReportType.GoodsMinQtty
+        End Select
+        Dim run = ReportFormDriver.RunForm(form, id)
+        Assert.True(run.Result IsNot Nothing, formName & ": " & If(ErrorReport.LastError?.ToString(), MIMessageBox.LastText))
+        Assert.Null(ErrorReport.LastError)
+    End Sub
+
+    ' The application log sorted by message with the user column off: the sort list is Date, Message, Source and the
+    ' data layer numbers Date 1, User 2, Message 3 (the dialog sent 2 = user before).
+    <Fact>
+    Public Sub ApplicationLogSortsByTheChosenColumn()
+        Dim config = ReportFormDriver.NewConfig()
+        Dim form As New ApplicationLogReport_Form(ReportsData.Db(), ReportsData.Db(), config)
+        Dim run = ReportFormDriver.RunForm(form, ReportType.rpt_AllDocuments,
+                                           Sub(f)
+                                               ReportFormDriver.Box(Of CheckBox)(f, "chbUser").Checked = False
+                                               ReportFormDriver.Box(Of ComboBox)(f, "cmbSort").SelectedIndex = 1
+                                           End Sub)
+        Assert.Contains("ORDER BY al.Message", form.ExecutedSQL)
+        Dim messages = run.Rows().Select(Function(r) CStr(r("Message"))).Where(Function(m) m.StartsWith("RPT")).ToList()
+        Assert.Equal(messages.OrderBy(Function(m) m, StringComparer.Ordinal).ToList(), messages)
+    End Sub
+
+    ' R82: the nested production dialog gives text, not a grid.
+    <Fact>
+    Public Sub NestedProductionShowsText()
+        Dim config = ReportFormDriver.NewConfig()
+        Dim run = ReportFormDriver.RunForm(New ProductionNestedReport_Form(ReportsData.Db(), config), ReportType.rpt_AllDocuments)
+        Assert.Null(run.Result)
+        Assert.Null(ErrorReport.LastError)
+        Assert.Contains("Production", run.Text)
+    End Sub
+
+    ' Cancel runs nothing and leaves no SQL (so the launcher records no history entry).
+    <Fact>
+    Public Sub CancelRunsNothing()
+        Dim config = ReportFormDriver.NewConfig()
+        Dim form As New OperationsReport_Form(ReportsData.Db(), ReportsData.Db(), config)
+        form.ReportID = CStr(CInt(ReportType.dbOperations_Sales))
+        Dim driver As New ReportFormDriver()
+        Using timer As New Timer With {.Interval = 50}
+            AddHandler timer.Tick, Sub()
+                                       If form.Visible Then timer.Stop() : ReportFormDriver.Box(Of Button)(form, "btnCancel").PerformClick()
+                                   End Sub
+            timer.Start()
+            Assert.Equal(DialogResult.Cancel, form.ShowDialog())
+        End Using
+        Assert.Equal(String.Empty, form.ExecutedSQL)
+        form.Dispose()
+    End Sub
+
+    ' The launcher: the dialog path records the run with its commands, and a replay (menu index) opens the grid again;
+    ' an index one past the end (the old off-by-one) does nothing.
+    <Fact>
+    Public Sub LauncherRecordsAndReplays()
+        Dim config = ReportFormDriver.NewConfig()
+        Dim db = ReportsData.Db()
+        Dim launcher As New ReportsLauncher(db, db, config)
+        Dim first As New ReportFormDriver()
+        first.Run(Sub() launcher.LaunchReport(New OperationsReport_Form(db, db, config), ReportType.dbOperations_Sales, ReportFormDriver.Commands))
+        Assert.Equal(4, first.Rows().Length)
+        Assert.Equal(1, launcher.ReportQueue.Count)
+        Dim entry As ReportElement = CType(launcher.ReportQueue.Peek(), ReportElement)
+        Assert.Equal(ReportFormDriver.Commands, entry.ТaskPaneResultCommands)
+
+        Dim replay As New ReportFormDriver()
+        replay.Run(Sub() launcher.LaunchReport(0))
+        Assert.Equal(4, replay.Rows().Length)
+        Assert.Equal(2, launcher.ReportQueue.Count)
+
+        ErrorReport.LastError = Nothing
+        Dim none As New ReportFormDriver()
+        none.Run(Sub() launcher.LaunchReport(launcher.ReportQueue.Count))
+        Assert.Null(none.Result)
+        Assert.Null(ErrorReport.LastError)
+    End Sub
+
+    ' The result window: quick filter (the totals follow the filtered rows), hide zeros, layout save/restore, refresh.
+    <Fact>
+    Public Sub ResultWindowFilterTotalsAndLayout()
+        Dim config = ReportFormDriver.NewConfig()
+        Dim filtered As DataTable = Nothing
+        Dim hidden As Boolean
+        Dim orderAfterRestore As String = Nothing
+        Dim restoredFirst As Boolean
+        Dim afterRefresh As Integer
+        Dim run = ReportFormDriver.RunForm(New OperationsReport_Form(ReportsData.Db(), ReportsData.Db(), config), ReportType.dbOperations_Sales, Nothing,
+            Sub(resultForm)
+                Dim viewer = ReportFormDriver.Box(Of MIDataGridViewer)(resultForm, "MiDataGridViewer1")
+                ' quick filter on the goods name, all columns
+                ReportFormDriver.PaneControl(Of TextBox)(viewer, "tbFilter").Text = "RPT Pear"
+                Dim filterFrame = ReportFormDriver.PaneControl(Of Control)(viewer, "tfFilter")
+                filterFrame.Controls.OfType(Of Button)().First().PerformClick()
+                filtered = CType(viewer.Grid.DataSource, DataView).ToTable()
+                ' hide zero values
+                ReportFormDriver.PaneControl(Of CheckBox)(viewer, "chbHideZeroValues").Checked = True
+                hidden = viewer.HideZeroValues
+                ' layout: move the first column to the end, then load the saved layout back
+                Dim firstVisible = viewer.Grid.Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).First()
+                Dim firstName = firstVisible.Name
+                firstVisible.DisplayIndex = viewer.Grid.Columns.Count - 1
+                ReportFormDriver.Click(ReportFormDriver.PaneControl(Of Control)(viewer, "llLoadColumnsState"))
+                orderAfterRestore = viewer.Grid.Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).First().Name
+                restoredFirst = (firstName = orderAfterRestore)
+                ' refresh runs the query again
+                ReportFormDriver.Click(ReportFormDriver.PaneControl(Of Control)(viewer, "llRefresh"))
+                afterRefresh = CType(viewer.Grid.DataSource, DataView).Count
+            End Sub)
+        Dim pearRows = filtered.Select("IsTotal = 0")
+        Assert.Single(pearRows)
+        Assert.Equal("RPT Pear", CStr(pearRows(0)("GoodName")))
+        Assert.Equal(1.0, CDbl(filtered.Select("IsTotal = 1").Single()("Qtty")))
+        Assert.True(hidden)
+        Assert.True(restoredFirst, orderAfterRestore)
+        Assert.Equal(5, afterRefresh) ' 4 rows + totals
+    End Sub
+
+    ' ColumnMapping.xml: headers, formats and the hidden technical columns of the result grid.
+    <Fact>
+    Public Sub ResultGridUsesTheColumnMapping()
+        Dim config = ReportFormDriver.NewConfig()
+        Dim columns As New Dictionary(Of String, DataGridViewColumn)(StringComparer.OrdinalIgnoreCase)
+        ReportFormDriver.RunForm(New OperationsReport_Form(ReportsData.Db(), ReportsData.Db(), config), ReportType.dbOperations_Sales, Nothing,
+            Sub(resultForm)
+                For Each column As DataGridViewColumn In ReportFormDriver.Box(Of MIDataGridViewer)(resultForm, "MiDataGridViewer1").Grid.Columns
+                    columns(column.Name) = column
+                Next
+            End Sub)
+        For Each name In {"OperTypeInvisible", "ItemID", "IsTotal", "CodeSort"}
+            If columns.ContainsKey(name) Then Assert.False(columns(name).Visible, name)
+        Next
+        Assert.True(columns("Acct").Visible)
+        Assert.True(columns("GoodName").Visible)
+        Assert.Equal("Item", columns("GoodName").HeaderText)
+        Assert.Equal(DataGridViewContentAlignment.MiddleRight, columns("Qtty").DefaultCellStyle.Alignment)
+    End Sub
+
+End Class
