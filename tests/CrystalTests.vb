@@ -3,6 +3,7 @@
 ' MICrystalViewer, and ReportsLauncher's Crystal overloads. No printer is needed.
 Imports System.IO
 Imports System.Text
+Imports Telbebex.Common
 Imports Telbebex.Controls
 Imports Telbebex.Reports
 Imports Xunit
@@ -190,6 +191,92 @@ Public Class CrystalTests
                 form.Close()
             End Using
         End Using
+    End Sub
+
+    ''' <summary>
+    ''' Runs a call that shows a CrystalReportsForm modally (after a filter dialog, if any: its period is set to March
+    ''' 2031 and OK pressed); returns the preview's caption and viewer text and closes it.
+    ''' </summary>
+    Friend Shared Function PreviewOf(ByVal run As Action, ByRef caption As String) As String
+        Dim shown As String = Nothing
+        Dim shownCaption As String = Nothing
+        Dim dialogDone As Boolean = False
+        Dim started As Date = Date.Now
+        Using timer As New System.Windows.Forms.Timer() With {.Interval = 50}
+            AddHandler timer.Tick, Sub()
+                                       For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                           If Not f.Visible Then Continue For
+                                           If TypeOf f Is CrystalReportsForm Then
+                                               shownCaption = f.Text
+                                               shown = CType(f.Controls.Find("MiCrystalViewer1", True).Single(), MICrystalViewer).ReportText
+                                               f.Close()
+                                               Return
+                                           End If
+                                           If TypeOf f Is BaseClasses.BaseReportsFilterForm AndAlso Not dialogDone Then
+                                               dialogDone = True
+                                               ReportFormDriver.SetPeriod(f)
+                                               Dim ok As Button = ReportFormDriver.Box(Of Button)(f, "btnOK")
+                                               f.BeginInvoke(New MethodInvoker(AddressOf ok.PerformClick))
+                                               Return
+                                           End If
+                                       Next
+                                       If (Date.Now - started).TotalSeconds > 60 Then
+                                           timer.Stop()
+                                           For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                               f.Close()
+                                           Next
+                                       End If
+                                   End Sub
+            timer.Start()
+            run()
+            timer.Stop()
+        End Using
+        caption = shownCaption
+        Return shown
+    End Function
+
+    <Fact>
+    Public Sub LauncherDataSetOverloadOpensThePreview()
+        Dim launcher As New ReportsLauncher(Nothing, Nothing, NewConfig())
+        Dim caption As String = Nothing
+        ' A rooted path is used as given; callers of the library pass "Sales.rpt" (Documents beside the program).
+        Dim text As String = PreviewOf(Sub() launcher.LaunchReport("Sales of the day", SaleData(), Path.Combine(DocumentsFolder, "Sales.rpt")), caption)
+        Assert.True(text IsNot Nothing, "no preview: " & If(ErrorReport.LastError?.ToString(), MIMessageBox.LastText))
+        Assert.Equal("Sales of the day", caption)
+        Assert.Contains("@acct = 1001", text)
+        Assert.Contains("@opertype = 2", text)
+        Assert.Contains("@activeuserid = 7", text)
+        Assert.Matches("Apples +2\.500 +1\.23", text)
+        Assert.Matches("Pears +10\.000 +3\.00", text)
+    End Sub
+
+End Class
+
+<Collection(TestDb.Collection)>
+Public Class CrystalLauncherDbTests
+
+    ' R90: the filter dialog's query (sales of March 2031) on dbApplication, shown in the Crystal preview.
+    <Fact>
+    Public Sub LauncherFilterFormOverloadPreviewsTheDialogsRows()
+        Dim config As Telbebex.Setup.Configuration = ReportFormDriver.NewConfig()
+        Dim db As Telbebex.Data.Database = ReportsData.Db()
+        Dim launcher As New ReportsLauncher(db, db, config)
+        Dim form As New OperationsReport_Form(db, db, config)
+        form.ReportID = CStr(CInt(ReportType.dbOperations_Sales))
+        Dim caption As String = Nothing
+        Dim text As String = CrystalTests.PreviewOf(Sub() launcher.LaunchReport(form, Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Documents", "Sales.rpt")), caption)
+        form.Dispose()
+        Assert.True(text IsNot Nothing, "no preview: " & If(ErrorReport.LastError?.ToString(), MIMessageBox.LastText))
+        Assert.Equal(form.Text, caption)
+        Assert.Contains("@activeuserid = 9001", text)
+        ' The sales of ReportsData: documents 9102 (two lines), 9103 and the consignment accounting 9113.
+        Dim expected As DataTable = db.ExecuteDataset(form.ExecutedSQL).Tables(0)
+        Assert.Equal(4, expected.Rows.Count)
+        For Each acct As String In {"9102", "9103", "9113"}
+            Assert.Matches("(?m)^.*\b" & acct & "\b", text)
+        Next
+        Dim rowLines As Integer = text.Split({vbLf}, StringSplitOptions.None).Count(Function(l) System.Text.RegularExpressions.Regex.IsMatch(l, "\b(9102|9103|9113)\b"))
+        Assert.Equal(4, rowLines)
     End Sub
 
 End Class
