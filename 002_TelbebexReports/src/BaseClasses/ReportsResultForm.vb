@@ -1326,7 +1326,7 @@ Public Class ReportsResultForm
                     With lblConsignation
                         .Name = "lblConsignation"
                         .Text = Dictionary.GetResource("strOpen")
-                        .Size = New System.Drawing.Size(CInt(150 * DpiXRatio), CInt(13 * DpiYRatio))
+                        .Size = New System.Drawing.Size(CInt(150 * DpiXRatio), CInt(17 * DpiYRatio))
                         .Location = New System.Drawing.Point(6, cmbConsignations.Bottom + 4)
                         AddHandler lblConsignation.Click, AddressOf OpenConsignation_Click
                         groupBox.Controls.Add(lblConsignation)
