@@ -128,6 +128,20 @@ Public Class ReportsListsTests
         Assert.Equal(18.0, ReportsData.Sum(table, "DeliverySum"))
     End Sub
 
+    ''' <summary>
+    ''' QttyReports_Form (QttyBalance_DBL, in Nested_Production_Reports_Form.vb): quantities of one operation
+    ''' kind (index 1: sales) against the stock of the goods.
+    ''' </summary>
+    <Fact>
+    Public Sub GoodsBalance()
+        Dim dbl As BaseDBLayer = ReportsData.Prep(New QttyBalance_DBL())
+        dbl.pGoodName = New ReportParameterClass("RPT", GetType(String))
+        ReportsData.SetP(dbl, "pOperationType", "1")
+        Dim table As DataTable = ReportsData.Run(dbl)
+        Assert.Equal(7.0, ReportsData.Sum(table, "Qtty"))
+        Assert.Equal(-4.0, CDbl(table.Select("ItemID = 9001")(0)("Availability")))
+    End Sub
+
     ''' <summary>GoodsQuantityOnDate: stock at one location on a date, at current and recalculated prices.</summary>
     <Theory>
     <InlineData(0, 11.0, 26.0)>
