@@ -97,6 +97,10 @@ Partial Public Class MainForm
             End Sub)
         Next
 
+        AddItem(reports.DropDownItems, "Chart reports", Sub() Call New ChartReport(Me, m_db, Color.FromArgb(177, 179, 200), m_config).Show())
+        AddItem(reports.DropDownItems, "Visual report", Sub() Call New VisualReport(Me, m_db).Show())
+        AddItem(reports.DropDownItems, "Raport de gestiune", Sub() Call New RaportDeGestiuneForm(Me, m_db, m_config).Show())
+
         m_recent = AddItem(reports.DropDownItems, "Recent reports")
         AddHandler m_recent.DropDownOpening, AddressOf FillRecentReports
         m_recent.DropDownItems.Add("-")

@@ -51,6 +51,7 @@ Partial Public Class MainForm
     Private Sub BuildMenu()
         Dim file As ToolStripMenuItem = AddItem(m_menu.Items, "&File")
         AddItem(file.DropDownItems, "E&xit", AddressOf Close)
+        BuildReportsMenu()
     End Sub
 
 End Class

@@ -40,6 +40,7 @@ Namespace Controls
         Inherits MIForm
 
         Private ReadOnly m_Calendar As MICalendar
+        Private ReadOnly m_DateText As MITextBox
         Private ReadOnly m_OK As MIButton
         Private ReadOnly m_Cancel As MIButton
 
@@ -49,6 +50,11 @@ Namespace Controls
             m_Calendar.Name = "MyCalendar"
             m_Calendar.Location = New Point(8, 8)
             AddHandler m_Calendar.DateSelected, AddressOf Calendar_DateSelected
+            ' The day can be typed too (Mono draws no day numbers in a MonthCalendar).
+            m_DateText = New MITextBox()
+            m_DateText.Name = "tbDate"
+            AddHandler m_DateText.TextChanged, AddressOf DateText_TextChanged
+            AddHandler m_Calendar.DateChanged, Sub() If Not m_DateText.Focused Then m_DateText.Text = m_Calendar.Date.ToString("yyyy-MM-dd")
 
             m_OK = New MIButton()
             m_OK.Name = "btnOK"
@@ -60,6 +66,7 @@ Namespace Controls
             m_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
 
             Controls.Add(m_Calendar)
+            Controls.Add(m_DateText)
             Controls.Add(m_OK)
             Controls.Add(m_Cancel)
             AcceptButton = m_OK
@@ -84,7 +91,9 @@ Namespace Controls
 
         Private Sub ArrangeControls()
             Dim calendarSize As Size = m_Calendar.Size
-            Dim y As Integer = m_Calendar.Top + calendarSize.Height + 8
+            m_DateText.SetBounds(m_Calendar.Left, m_Calendar.Top + calendarSize.Height + 8, calendarSize.Width, m_DateText.Height)
+            m_DateText.Text = m_Calendar.Date.ToString("yyyy-MM-dd")
+            Dim y As Integer = m_DateText.Bottom + 8
             m_Cancel.Location = New Point(m_Calendar.Left + calendarSize.Width - m_Cancel.Width, y)
             m_OK.Location = New Point(m_Cancel.Left - m_OK.Width - 6, y)
             ClientSize = New Size(calendarSize.Width + 16, y + m_OK.Height + 8)
@@ -93,6 +102,11 @@ Namespace Controls
         Protected Overrides Sub OnLoad(ByVal e As EventArgs)
             MyBase.OnLoad(e)
             ArrangeControls()
+        End Sub
+
+        Private Sub DateText_TextChanged(ByVal sender As Object, ByVal e As EventArgs)
+            Dim typed As Date
+            If m_DateText.Focused AndAlso Date.TryParse(m_DateText.Text, typed) Then m_Calendar.Date = typed
         End Sub
 
         Private Sub Calendar_DateSelected(ByVal sender As Object, ByVal e As DateRangeEventArgs)

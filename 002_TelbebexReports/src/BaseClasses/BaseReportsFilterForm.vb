@@ -181,6 +181,24 @@ Public Class BaseReportsFilterForm
 #End Region
 
 #Region "Running the report"
+    ''' <summary>
+    ''' Mono scales the inherited buttons once more at each designer level, which can push them past
+    ''' the right edge: they get their designed size and place again, scaled once.
+    ''' </summary>
+    Protected Overrides Sub OnLoad(ByVal e As EventArgs)
+        MyBase.OnLoad(e)
+        Dim scaleX As Single = CurrentAutoScaleDimensions.Width / AutoScaleDimensions.Width
+        Dim scaleY As Single = CurrentAutoScaleDimensions.Height / AutoScaleDimensions.Height
+        Dim top As Integer = 6
+        For Each button As Control In New Control() {btnOK, btnCancel, btnClear}
+            If button.Right > ClientSize.Width Then
+                button.Size = New Size(CInt(75 * scaleX), CInt(23 * scaleY))
+                button.Location = New Point(ClientSize.Width - button.Width - 6, CInt(top * scaleY))
+            End If
+            top += 30
+        Next
+    End Sub
+
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
         m_SQL = String.Empty
         If VadidateReport() Then
