@@ -322,6 +322,20 @@ Public Class UserReportsTests
         Assert.Null(ErrorReport.LastError)
     End Sub
 
+    ' A value holding "$" goes into the SQL as typed (the substitution does not take it for a component).
+    <Fact>
+    Public Sub ValuesMayHoldADollarSign()
+        Dim config = UserReportsData.NewConfig()
+        Dim document As New MetaDocument(UserReportsData.Definition("SalesFiltered.xml"), config)
+        document.Component("Note").Value1 = "$5 off"
+        document.Component("Partner").Value1 = "$Partner"
+        Assert.True(document.GenerateSQL())
+        Assert.Contains("AND (o.Note LIKE '$5 off')", document.FinalSQL)
+        Assert.Contains("AND (p.Company LIKE '$Partner')", document.FinalSQL)
+        Assert.Equal(0, UserReportsData.Db().ExecuteDataset(document.FinalSQL).Tables(0).Rows.Count)
+        Assert.Null(ErrorReport.LastError)
+    End Sub
+
     ' R88: noFilters runs at once, with no dialog and no filter: every sale of the UR goods.
     <Fact>
     Public Sub WithoutFiltersRunsAtOnce()

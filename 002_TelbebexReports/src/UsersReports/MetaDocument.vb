@@ -653,6 +653,8 @@ Public Class MetaDocument
         Dim strKey As String
         Dim i1 As Integer
         Dim i2 As Integer
+        ' A value may hold a "$" itself: the search goes on after what was put in.
+        Dim searchFrom As Integer = 0
 
         strSQL = m_sSQL
 
@@ -660,7 +662,7 @@ Public Class MetaDocument
             ' парсим
             Do
 
-                i1 = strSQL.IndexOf("$")
+                i1 = strSQL.IndexOf("$", searchFrom)
 
                 If i1 > 0 Then
                     i2 = strSQL.Substring(i1).IndexOf(" ")
@@ -671,7 +673,9 @@ Public Class MetaDocument
                         strKey = strSQL.Substring(i1).Trim.Substring(1)
                     End If
                     Dim retrievedValue As String = RetrieveValue(strKey)
+                    Dim previousSQL As String = strSQL
                     strSQL = CaseInsensitiveReplace(strSQL, "$" + strKey, retrievedValue)
+                    searchFrom = Math.Min(If(strSQL = previousSQL, i1 + 1, i1 + retrievedValue.Length), strSQL.Length)
                 End If
 
             Loop While i1 >= 0
