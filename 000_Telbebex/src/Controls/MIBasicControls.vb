@@ -189,11 +189,28 @@ Namespace Controls
 
         Public Sub New()
             MyBase.New()
+            ' Mono's preview dialog does not print from its Print button (it only writes "do print
+            ' here"), so there the button prints the document on the default printer, as it does elsewhere.
+            If Type.GetType("Mono.Runtime") IsNot Nothing Then
+                For Each child As Control In Controls
+                    If TypeOf child Is ToolBar Then AddHandler CType(child, ToolBar).ButtonClick, AddressOf ToolBar_ButtonClick
+                Next
+            End If
         End Sub
 
         Public Sub New(ByVal container As IContainer)
             Me.New()
             If container IsNot Nothing Then container.Add(Me)
+        End Sub
+
+        Private Sub ToolBar_ButtonClick(ByVal sender As Object, ByVal e As ToolBarButtonClickEventArgs)
+            If Document Is Nothing OrElse CType(sender, ToolBar).Buttons.IndexOf(e.Button) <> 0 Then Return
+            Try
+                Document.PrintController = New System.Drawing.Printing.StandardPrintController()
+                Document.Print()
+            Catch ex As Exception
+                ErrorReport.ShowError(ex, "MIPrintPreviewDialog.Print")
+            End Try
         End Sub
     End Class
 
