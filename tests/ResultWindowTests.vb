@@ -239,6 +239,8 @@ Public Class ResultWindowTests
                              Dim rows As List(Of String()) = ResultExportTests.ReadBack(file)
                              Assert.True(rows.Any(Function(r) r.Contains("Apples")), extension & " has no Apples row")
                              Assert.True(rows.Any(Function(r) r.Contains("Plums")), extension & " has no Plums row")
+                             ' header, three rows, totals: no empty row (Mono's grid shows one more, bound to nothing)
+                             If extension = ".csv" OrElse extension = ".html" OrElse extension = ".ods" Then Assert.Equal(5, rows.Count)
                          Next
                      End Sub)
         Finally
@@ -386,6 +388,7 @@ Public Class ResultWindowTests
                     Dim names As List(Of String) = Enumerable.Range(0, sheet.LastRowNum + 1).Select(Function(r) sheet.GetRow(r)?.GetCell(0)?.ToString()).ToList()
                     Assert.Contains("Apples", names)
                     Assert.Contains("Plums", names)
+                    Assert.Equal(4, sheet.LastRowNum)                       ' header, three rows, totals
                 End Using
             Else
                 Dim pdf As String = Text.Encoding.GetEncoding(28591).GetString(attached(fileName))

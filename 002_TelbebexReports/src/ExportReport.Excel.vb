@@ -37,7 +37,8 @@ Partial Public Class ExportReport
 
             Dim rowIndex As Integer = 1
             For Each gridRow As DataGridViewRow In m_ExportDataGridView.Rows
-                If gridRow.IsNewRow OrElse Not gridRow.Visible Then Continue For
+                ' (Under Mono a bound grid shows one more row, bound to nothing, after a view's pending new row.)
+                If gridRow.IsNewRow OrElse Not gridRow.Visible OrElse (m_ExportDataGridView.DataSource IsNot Nothing AndAlso gridRow.DataBoundItem Is Nothing) Then Continue For
                 rowIndex += 1
                 Dim rowView As DataRowView = TryCast(gridRow.DataBoundItem, DataRowView)
                 Dim isTotal As Boolean = rowView IsNot Nothing AndAlso rowView.DataView.Table.Columns.Contains("IsTotal") AndAlso

@@ -59,7 +59,8 @@ Namespace Common
                 table.Columns.Add(unique, GetType(String))
             Next
             For Each row As DataGridViewRow In grid.Rows
-                If row.IsNewRow Then Continue For
+                ' (a row bound to nothing in a bound grid: Mono shows one after a view's pending new row)
+                If row.IsNewRow OrElse (grid.DataSource IsNot Nothing AndAlso row.DataBoundItem Is Nothing) Then Continue For
                 Dim values(columns.Count - 1) As Object
                 For index As Integer = 0 To columns.Count - 1
                     Dim cell As DataGridViewCell = row.Cells(columns(index).Index)

@@ -177,7 +177,7 @@ Namespace Controls
                 Dim footerTop As Single = area.Bottom - cellFont.GetHeight(g)
                 While m_NextRow < m_Grid.Rows.Count
                     Dim row As DataGridViewRow = m_Grid.Rows(m_NextRow)
-                    If row.IsNewRow OrElse Not row.Visible Then
+                    If Skipped(row) Then
                         m_NextRow += 1
                         Continue While
                     End If
@@ -205,11 +205,19 @@ Namespace Controls
                 g.DrawString(pageText, cellFont, Brushes.Black, area.Left + (area.Width - pageSize.Width) / 2, footerTop)
             End Using
 
-            While m_NextRow < m_Grid.Rows.Count AndAlso (m_Grid.Rows(m_NextRow).IsNewRow OrElse Not m_Grid.Rows(m_NextRow).Visible)
+            While m_NextRow < m_Grid.Rows.Count AndAlso Skipped(m_Grid.Rows(m_NextRow))
                 m_NextRow += 1
             End While
             e.HasMorePages = m_NextRow < m_Grid.Rows.Count
         End Sub
+
+        ''' <summary>
+        ''' Rows not printed: the new row, hidden rows and, in a bound grid, a row bound to nothing (Mono shows
+        ''' one after a view's pending new row, such as the result window's totals row).
+        ''' </summary>
+        Private Function Skipped(ByVal row As DataGridViewRow) As Boolean
+            Return row.IsNewRow OrElse Not row.Visible OrElse (m_Grid.DataSource IsNot Nothing AndAlso row.DataBoundItem Is Nothing)
+        End Function
 
         Private Shared Function AlignmentOf(ByVal column As DataGridViewColumn) As StringAlignment
             Select Case column.DefaultCellStyle.Alignment
