@@ -149,6 +149,8 @@ Namespace Controls
                                               .Location = New Point(317, 316), .Size = New Size(75, 23),
                                               .Anchor = AnchorStyles.Bottom Or AnchorStyles.Right,
                                               .DialogResult = System.Windows.Forms.DialogResult.OK}
+            ' (the size first: under Mono the anchored controls keep their distances to the size they were added at)
+            ClientSize = New Size(400, 347)
             Controls.Add(m_Grid)
             Controls.Add(btnOK)
             AcceptButton = btnOK
@@ -158,7 +160,6 @@ Namespace Controls
             MinimizeBox = False
             ShowInTaskbar = False
             StartPosition = FormStartPosition.CenterParent
-            ClientSize = New Size(400, 347)
         End Sub
 
     End Class
