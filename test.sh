@@ -7,7 +7,7 @@ bash db/server.sh
 bash db/load.sh "${TELBEBEX_TEST_DB:-telbebex_test}"
 runner=$(ls -d "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 set +e
-MONO_IOMAP=all xvfb-run -a mono "$runner" tests/bin/Debug/Tests.dll "$@" | tee /tmp/telbebex-tests.log
+FONTCONFIG_FILE="$PWD/fonts.conf" MONO_IOMAP=all xvfb-run -a mono "$runner" tests/bin/Debug/Tests.dll "$@" | tee /tmp/telbebex-tests.log
 rc=${PIPESTATUS[0]}
 set -e
 line=$(grep -E 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+' /tmp/telbebex-tests.log | tail -1)
