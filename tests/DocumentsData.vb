@@ -113,8 +113,9 @@ Public NotInheritable Class DocumentsData
 End Class
 
 ''' <summary>
-''' Answers the windows a test opens modally: every 50 ms each visible window is handed to the answer (which reads
-''' and closes it); gives up after a minute, closing what is open, so no test waits for a user.
+''' Answers the windows a test opens modally: every 50 ms each newly shown window is handed to the answer (which
+''' reads and closes it; posted to the window, so a window the answer opens in turn is answered too); gives up after
+''' a minute, closing what is open, so no test waits for a user.
 ''' </summary>
 Public NotInheritable Class DocumentsDialogs
     Implements IDisposable
@@ -125,6 +126,7 @@ Public NotInheritable Class DocumentsDialogs
     Private ReadOnly m_timer As New Timer With {.Interval = 50}
     Private ReadOnly m_answer As Action(Of Form)
     Private ReadOnly m_started As Date = Date.Now
+    Private ReadOnly m_answered As New HashSet(Of Form)
 
     Public Sub New(Optional ByVal answer As Action(Of Form) = Nothing)
         m_answer = answer
@@ -139,10 +141,14 @@ Public NotInheritable Class DocumentsDialogs
                 open.Close()
                 Continue For
             End If
+            If Not m_answered.Add(open) Then Continue For
             Dim viewer As Control() = open.Controls.Find("MiCrystalViewer1", True)
             Seen.Add(open.GetType().Name & ": " & open.Text & If(viewer.Length > 0, vbLf & CType(viewer(0), MICrystalViewer).ReportText, ""))
-            If m_answer IsNot Nothing Then m_answer(open)
-            If open.Visible Then open.Close()
+            Dim window As Form = open
+            open.BeginInvoke(New MethodInvoker(Sub()
+                                                   If m_answer IsNot Nothing Then m_answer(window)
+                                                   If window.Visible Then window.Close()
+                                               End Sub))
         Next
     End Sub
 

@@ -32,6 +32,10 @@ Public Class PrintController
     ''' edits.
     ''' </summary>
     Private loadedFlag As Boolean
+    ''' <summary>
+    ''' The factor the form was scaled by to its font.
+    ''' </summary>
+    Private m_scale As New Drawing.SizeF(1, 1)
 
 #End Region
 
@@ -292,6 +296,10 @@ Public Class PrintController
     End Sub
 
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
+        ' The row being edited in a grid is ended first, so its values are in the data (under Mono
+        ' a click on a button does not end it).
+        sourceDocuments.EndEdit()
+        sourcePrinters.EndEdit()
         printCenter.Save()
         ' Cleared before closing so the Closing handler does not warn about losing settings that
         ' were just saved.
@@ -317,6 +325,8 @@ Public Class PrintController
     End Sub
 
     Private Sub btnApply_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnApply.Click
+        sourceDocuments.EndEdit()
+        sourcePrinters.EndEdit()
         printCenter.Save()
         btnApply.Enabled = False
     End Sub
@@ -438,6 +448,20 @@ Public Class PrintController
                 btnPreview.Location = New Drawing.Point(902, 120)
                 btnPrint.Location = New Drawing.Point(902, 147)
         End Select
+
+        ' The places above are in the designer's units; the form has been scaled to its font since
+        ' (AutoScaleMode.Font: a larger font, as under Mono, or more DPI), so the buttons are too.
+        For Each button As Control In New Control() {btnSave, btnCancel, btnApply, btnDefault, btnPreview, btnPrint}
+            button.Scale(m_scale)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Keeps the factor the form was scaled by (LocalizeControlsByLanguage places buttons in designer units).
+    ''' </summary>
+    Protected Overrides Sub ScaleControl(ByVal factor As Drawing.SizeF, ByVal specified As BoundsSpecified)
+        m_scale = New Drawing.SizeF(m_scale.Width * factor.Width, m_scale.Height * factor.Height)
+        MyBase.ScaleControl(factor, specified)
     End Sub
 
 
@@ -456,13 +480,14 @@ Public Class PrintController
     End Function
 
     ''' <summary>
-    ''' Removes rows with no file path, leaving the grid's new row alone.
+    ''' Removes rows with no file path, leaving the grid's new row alone. The rows are looked at in a
+    ''' copy of the list, and each is taken out of the data (the grid follows), which Mono's grid needs.
     ''' </summary>
     Private Sub ClearEmptyRow()
         ' Почиства празните редове, съответстващи на документи, които не са избрани, ако има такива.
-        For Each row As DataGridViewRow In dgDocuments.Rows
+        For Each row As DataGridViewRow In dgDocuments.Rows.Cast(Of DataGridViewRow)().ToList()
             If Not row.IsNewRow AndAlso row.Cells("clnFilePath").Value Is DBNull.Value Then
-                dgDocuments.Rows.Remove(row)
+                CType(row.DataBoundItem, DataRowView).Delete()
             End If
         Next
     End Sub

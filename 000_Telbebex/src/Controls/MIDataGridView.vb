@@ -143,6 +143,21 @@ Namespace Controls
             MyBase.OnCellValueChanged(e)
         End Sub
 
+        ''' <summary>
+        ''' Under Mono a bound list that has just become empty (a master row without details, a new master
+        ''' row) keeps its old position, and moving the current cell then throws IndexOutOfRangeException
+        ''' from its CurrencyManager; there is no current row to keep in an empty list, so that is let go.
+        ''' </summary>
+        Protected Overrides Function SetCurrentCellAddressCore(ByVal columnIndex As Integer, ByVal rowIndex As Integer, ByVal setAnchorCellAddress As Boolean,
+                                                              ByVal validateCurrentCell As Boolean, ByVal throughMouseClick As Boolean) As Boolean
+            Try
+                Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
+            Catch ex As IndexOutOfRangeException When DataSource IsNot Nothing AndAlso BindingContext IsNot Nothing AndAlso
+                                                        BindingContext(DataSource, DataMember).Count = 0
+                Return False
+            End Try
+        End Function
+
         ''' <summary>The list of a combo cell bound to a list opens on the cell's value (Mono's opens on its first item).</summary>
         Protected Overrides Sub OnEditingControlShowing(ByVal e As DataGridViewEditingControlShowingEventArgs)
             MyBase.OnEditingControlShowing(e)

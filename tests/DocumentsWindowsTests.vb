@@ -1,0 +1,93 @@
+' The print settings window (job D5) and the document selection window (D7) used the way the main menu opens them:
+' an entry point's document set to preview, a second document (an Excel template) added through the selection
+' window with two copies, saved; then the print centre produces that entry point's documents with those settings
+' (both previewed, so nothing goes to a printer).
+Imports System.IO
+Imports System.Reflection
+Imports Telbebex.Common.CommonModule
+Imports Telbebex.Documents
+Imports Xunit
+
+<Collection(TestDb.Collection)>
+Public Class DocumentsWindowsTests
+    Implements IDisposable
+
+    Private ReadOnly m_data As New DocumentsData()
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        m_data.Dispose()
+    End Sub
+
+    Private Shared Function Find(Of T As Control)(ByVal parent As Control, ByVal name As String) As T
+        Return CType(parent.Controls.Find(name, True).Single(), T)
+    End Function
+
+    ''' <summary>Picks a value in a combo cell as the user does (the cell's list opened, an item chosen).</summary>
+    Private Shared Sub Choose(ByVal grid As DataGridView, ByVal row As DataGridViewRow, ByVal column As String, ByVal value As String)
+        grid.CurrentCell = row.Cells(column)
+        grid.BeginEdit(True)
+        CType(grid.EditingControl, ComboBox).SelectedValue = value
+        grid.EndEdit()
+    End Sub
+
+    <Fact>
+    Public Sub EntryPointConfiguredInTheSettingsWindowPrintsAsConfigured()
+        Dim shown As New List(Of String)
+        Dim grids As String = Nothing
+        Using dialogs As New DocumentsDialogs(
+            Sub(form)
+                If TypeOf form Is DocumentSelectionForm Then
+                    Dim tree As TreeView = Find(Of TreeView)(form, "tvDocuments")
+                    tree.SelectedNode = tree.Nodes.Cast(Of TreeNode)().First(Function(node) node.Text = "Sale template")
+                    Find(Of Button)(form, "btnLoad").PerformClick()
+                    Return
+                End If
+                If Not TypeOf form Is PrintController Then Return
+                Dim operations As DataGridView = Find(Of DataGridView)(form, "dgOperations")
+                Dim documents As DataGridView = Find(Of DataGridView)(form, "dgDocuments")
+                Dim printers As DataGridView = Find(Of DataGridView)(form, "dgPrinters")
+                operations.CurrentCell = operations.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("clnKey").Value) = "Sale").Cells("clnOperationName")
+                Application.DoEvents()
+                Choose(documents, documents.Rows(0), "clnAction", CStr(CInt(PrintCenter.TDocumentAction.Preview)))
+                ' A double click on the empty row opens the selection window; its pick is added to the operation.
+                Dim newRow As DataGridViewRow = documents.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.IsNewRow)
+                documents.CurrentCell = newRow.Cells("clnDocumentName")
+                GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(documents, {New DataGridViewCellEventArgs(0, newRow.Index)})
+                Dim added As DataGridViewRow = documents.Rows.Cast(Of DataGridViewRow)().Last(Function(r) Not r.IsNewRow)
+                printers.CurrentCell = printers.Rows(0).Cells("clnCopies")
+                printers.BeginEdit(True)
+                printers.EditingControl.Text = "2"
+                printers.EndEdit()
+                grids = String.Join(" | ", documents.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(
+                    Function(r) r.Cells("clnDocumentName").FormattedValue.ToString() & ", " & r.Cells("clnAction").FormattedValue.ToString())) &
+                    " | " & printers.Rows(0).Cells("clnPrinterName").FormattedValue.ToString() & " x " & printers.Rows(0).Cells("clnCopies").Value.ToString()
+                Find(Of Button)(form, "btnSave").PerformClick()
+            End Sub)
+            Using settings As New PrintController(m_data.Db, m_data.Config)
+                settings.ShowDialog()
+            End Using
+            shown.AddRange(dialogs.Seen)
+        End Using
+        Assert.Equal("Goods receipt, Preview | Sale template, Preview | Default x 2", grids)
+        Assert.Equal(2, shown.Count)
+
+        ' The saved settings as the print centre of an operation reads them.
+        Dim saved As New DataSet()
+        saved.ReadXml(Path.Combine(m_data.DataFolder, "PrintCenterConfigBG.xml"))
+        Dim template As DataRow = saved.Tables("Document").Select("FilePath = 'Sale.xls'").Single()
+        Assert.Equal({"2", "1", "1"}, {CStr(template("EntryID")), CStr(template("Type")), CStr(template("Action"))})
+        Assert.Equal("2", CStr(saved.Tables("Printer").Select("Document_Id = " & CStr(template("Document_Id"))).Single()("Copies")))
+        Dim sale As DataSet = New DocumentsSource(m_data.Db, m_data.Config).GetReceiptData(TOperType.Sale, DocumentsData.SaleAcct)
+        Microsoft.Office.Interop.Excel._Application.ClearJournal()
+        Using center As New PrintCenter(sale, m_data.Db, m_data.Config), dialogs As New DocumentsDialogs()
+            center.Print("Sale")
+            Assert.Equal(1, dialogs.Seen.Count)
+            Assert.StartsWith("CrystalReportsForm: Goods receipt", dialogs.Seen(0))
+            Assert.Contains("Doc Apples", dialogs.Seen(0))
+        End Using
+        ' The Excel template's preview: opened, given the sale's number, left open for the user (no PrintOut).
+        Dim journal As List(Of String) = Microsoft.Office.Interop.Excel._Application.Journal
+        Assert.Equal({"Open " & Path.Combine(m_data.AppFolder, "Templates", "Sale.xls"), "Run PassParameter " & DocumentsData.SaleAcct}, journal.ToArray())
+    End Sub
+
+End Class
