@@ -48,6 +48,7 @@ Public Class BaseReportsFilterForm
 
     Private m_taskPaneResultCommands As ReportResultsCommands()
     Private m_dinamicColumns As Collection
+    Private m_groupBoxAnswered As MITextBox
 #End Region
 
 #Region "Constructors"
@@ -313,6 +314,8 @@ Public Class BaseReportsFilterForm
         If TypeOf ctrl Is ComboBox Then
             Dim combo As ComboBox = DirectCast(ctrl, ComboBox)
             Dim index As Integer = combo.FindStringExact(name)
+            ' A combo that lists other things (UsersReportsFilterForm locks its payment types too) stays as it is.
+            If index < 0 AndAlso combo.Items.Count > 0 Then Exit Sub
             If index < 0 Then index = combo.Items.Add(name)
             combo.SelectedIndex = index
         Else
@@ -354,7 +357,7 @@ Public Class BaseReportsFilterForm
     Protected Sub CompleteFields(ByRef sender As MITextBox)
         If sender Is Nothing OrElse Not sender.Enabled Then Exit Sub
         Dim name As String = sender.Name
-        If name.StartsWith("tbDate") OrElse name.StartsWith("tbEndDate") OrElse name.StartsWith("tbProductionDate") Then
+        If name.StartsWith("tbDate") OrElse name.StartsWith("tbEndDate") OrElse name.StartsWith("tbProductionDate") OrElse name.StartsWith("tbPayDate") Then
             Dim calendar As New CalendarForm
             If calendar.ShowDialog() = DialogResult.OK Then
                 Dim selected As Date = calendar.MyCalendar.Date
@@ -415,6 +418,9 @@ Public Class BaseReportsFilterForm
                     sender.Focus()
                 End If
                 picker.Dispose()
+            Case "tbGoodsGroup", "tbGoodGroup", "tbPartnerGroup", "tbPartnersGroup", "tbObjectGroup", "tbObjectsGroup", "tbUserGroup", "tbUsersGroup"
+                ' Several dialogs hand a double-click (or F4) on a group box to CompleteFields.
+                CompleteGroups(sender)
         End Select
     End Sub
 
@@ -425,6 +431,8 @@ Public Class BaseReportsFilterForm
     ''' </summary>
     Protected Sub CompleteGroups(ByRef sender As MITextBox)
         If sender Is Nothing OrElse Not sender.Enabled Then Exit Sub
+        ' One window per key press or double-click: some dialogs hand the same event to CompleteFields and CompleteGroups.
+        If sender Is m_groupBoxAnswered Then Exit Sub
         Dim kind As enNomencGroups
         Select Case sender.Name
             Case "tbGoodsGroup", "tbGoodGroup"
@@ -448,6 +456,10 @@ Public Class BaseReportsFilterForm
             End If
         End If
         picker.Dispose()
+        If IsHandleCreated Then
+            m_groupBoxAnswered = sender
+            BeginInvoke(New MethodInvoker(Sub() m_groupBoxAnswered = Nothing))
+        End If
     End Sub
 
     Protected Sub InitAutoComplete(ByVal ctrl As Control, ByVal source As AutoCompleteStringCollection)

@@ -455,7 +455,14 @@ Public Class ReportsResultForm
         End If
 
         If Security.UserSecurity.Security.GetControlSetting(Security.UserSecurity.Security.ActiveUserID, "mnuEditObjectsbtnEdit") = PermisionType.Enabled Then
-
+            ' The locations' display columns of the data layers (LinkCellClick opens them).
+            For Each pair As String() In {New String() {"LocationID", "Object"}, New String() {"LocationID", "ObjectName"},
+                                          New String() {"LocationFromID", "ObjectFrom"}, New String() {"LocationToID", "ObjectTo"}}
+                If MiDataGridViewer1.Grid.Columns.Contains(pair(0)) AndAlso MiDataGridViewer1.Grid.Columns.Contains(pair(1)) AndAlso
+                    Not MiDataGridViewer1.Grid.LinkColumnsName.ContainsKey(pair(0)) Then
+                    MiDataGridViewer1.Grid.LinkColumnsName.Add(pair(0), pair(1))
+                End If
+            Next
         End If
 
     End Sub
