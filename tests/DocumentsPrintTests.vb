@@ -116,6 +116,46 @@ Public Class DocumentsPrintTests
         Assert.Equal("[" & DocumentsData.InvoiceNumber & "][2][Office printer][1]", DocumentsData.WaitForLine(log).Trim())
     End Sub
 
+    ''' <summary>
+    ''' A user report document in the program's UsersReports folder: the definition SaleLines.xml (the goods lines of
+    ''' the sale, no filter boxes, shown through its template) and the template SaleLines.rpt of the same name.
+    ''' </summary>
+    Private Sub WriteUserReportDocument()
+        Dim folder As String = Path.Combine(m_data.AppFolder, "UsersReports")
+        Directory.CreateDirectory(folder)
+        File.WriteAllText(Path.Combine(folder, "SaleLines.xml"),
+            "<UserReport><Report><Caption>Sale lines</Caption><ReportCaption>Sale lines</ReportCaption><Description>The goods of sale 9501</Description>" &
+            "<Type>Tests</Type><Author>Telbebex tests</Author><DatabaseType>-1</DatabaseType><ResultViewType>3</ResultViewType><UserLevel>0</UserLevel>" &
+            "<SQL>SELECT g.Name AS LineGood, o.Qtty AS LineQtty FROM operations o INNER JOIN goods g ON g.ID = o.GoodID WHERE o.OperType = 2 AND o.Acct = 9501 ORDER BY g.Name</SQL>" &
+            "</Report></UserReport>")
+        File.WriteAllText(Path.Combine(folder, "SaleLines.rpt"),
+            "<Report><Table Name=""SourceTable""/><Section Name=""ReportHeaderSection1""><Text Name=""ReportTitle"" Suppress=""true"">Sale lines</Text>" &
+            "<Text Name=""txtTitle"">SALE LINES</Text></Section><Section Name=""DetailSection1""><Field Name=""LineQtty""/></Section></Report>")
+    End Sub
+
+    ''' <summary>Clicks OK in a user report's filter window.</summary>
+    Private Shared Sub FilterOk(ByVal form As Form)
+        If TypeOf form Is Telbebex.Reports.BaseClasses.UsersReportsFilterForm Then
+            CType(form.Controls.Find("btnOK", True).Single(), Button).PerformClick()
+        End If
+    End Sub
+
+    <Fact>
+    Public Sub UserReportDocumentRunsItsQueryAfterItsFilterWindow()
+        WriteUserReportDocument()
+        Using center As New PrintCenter(InvoiceData(), m_data.Db, m_data.Config), dialogs As New DocumentsDialogs(AddressOf FilterOk)
+            Configure(center, InvoiceEntry, {"SaleLines.xml", "3", "1", "0", "1"})
+            center.Print("Invoice")
+            Assert.Equal(2, dialogs.Seen.Count)
+            Assert.StartsWith("UsersReportsFilterForm", dialogs.Seen(0))
+            Assert.StartsWith("CrystalReportsForm", dialogs.Seen(1))
+            Assert.Contains("SALE LINES", dialogs.Seen(1))
+            Assert.Matches("Doc Apples\s+4", dialogs.Seen(1))
+            Assert.Matches("Doc Pears\s+2", dialogs.Seen(1))
+        End Using
+        Assert.Null(Telbebex.Controls.ErrorReport.LastError)
+    End Sub
+
     <Fact>
     Public Sub StreamsAreOnePdfPerCrystalDocumentAndCopy()
         Using center As New PrintCenter(InvoiceData(), m_data.Db, m_data.Config)
@@ -134,8 +174,10 @@ Public Class DocumentsPrintTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub SendModeQueuesTheDocumentAsPdfToTheSmtpSink()
+    <Theory>
+    <InlineData("Invoice.rpt", "0", 1)>
+    <InlineData("SaleLines.xml", "3", 1)>
+    Public Sub SendModeQueuesTheDocumentAsPdfToTheSmtpSink(ByVal document As String, ByVal type As String, ByVal windows As Integer)
         Dim sink As String = Path.Combine(TestDb.RepositoryRoot, "stubs", "SmtpSink", "bin", "Debug", "SmtpSink.exe")
         Assert.True(File.Exists(sink), sink & " is not built")
         Dim probe As New TcpListener(IPAddress.Loopback, 0)
@@ -152,11 +194,13 @@ Public Class DocumentsPrintTests
                 m_data.Config.EmailSetup.SmtpPort = port
                 m_data.Config.EmailSetup.SenderAddress = "documents@telbebex.test"
                 EmailProperties = New EmailFields With {.To = "client@example.com"}
-                ' A template with parameter fields is shown before its export, so they can be filled in.
-                Using center As New PrintCenter(InvoiceData(), m_data.Db, m_data.Config), dialogs As New DocumentsDialogs()
-                    Configure(center, InvoiceEntry, {"Invoice.rpt", "0", "0", "Test printer", "1"})
+                ' A template with parameter fields is shown before its export, so they can be filled in; a user
+                ' report document asks for its filter.
+                WriteUserReportDocument()
+                Using center As New PrintCenter(InvoiceData(), m_data.Db, m_data.Config), dialogs As New DocumentsDialogs(AddressOf FilterOk)
+                    Configure(center, InvoiceEntry, {document, type, "0", "Test printer", "1"})
                     center.Print("Invoice", PrintAndSendEmail.Send)
-                    Assert.Equal(1, dialogs.Seen.Count)
+                    Assert.Equal(windows, dialogs.Seen.Count)
                 End Using
                 Dim message As String = Nothing
                 Dim started As Date = Date.Now
