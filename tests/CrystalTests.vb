@@ -22,7 +22,10 @@ Public Class CrystalTests
     End Property
 
     Private Shared Function NewConfig() As Telbebex.Setup.Configuration
+        ' The first configuration made becomes Config.Current: keep the one the other tests set (or none).
+        Dim current As Telbebex.Setup.Configuration = Telbebex.Setup.Config.Current
         Dim config As New Telbebex.Setup.Configuration(Nothing)
+        Telbebex.Setup.Config.Current = current
         config.ActiveUserID = 7
         config.DecimalPlacesPrice = 2
         config.DecimalPlacesQuantity = 3
