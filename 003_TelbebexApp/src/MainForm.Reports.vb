@@ -97,6 +97,11 @@ Partial Public Class MainForm
             End Sub)
         Next
 
+        AddItem(reports.DropDownItems, "Sales document", Sub()
+            Dim sales As New OperationsReport_Form(m_db, m_db, m_config)
+            sales.ReportID = CStr(CInt(RT.dbOperations_Sales))
+            m_launcher.LaunchReport(sales, "Sales.rpt")
+        End Sub)
         AddItem(reports.DropDownItems, "Chart reports", Sub() Call New ChartReport(Me, m_db, Color.FromArgb(177, 179, 200), m_config).Show())
         AddItem(reports.DropDownItems, "Visual report", Sub() Call New VisualReport(Me, m_db).Show())
         AddItem(reports.DropDownItems, "Raport de gestiune", Sub() Call New RaportDeGestiuneForm(Me, m_db, m_config).Show())

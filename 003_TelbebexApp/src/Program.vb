@@ -32,6 +32,7 @@ Public Module Program
 
         Dim main As New MainForm(db, currentConfig)
         Delegates.GetMDIParent = Function() main
+        Delegates.CreateOperationFromReportResult = Sub(result) Call New OperationWindow(main, CType(result, Telbebex.Reports.ReportsResultStructure)).Show()
         SetMDITempStatusWithColor = AddressOf main.SetStatus
         Application.Run(main)
     End Sub
