@@ -43,6 +43,10 @@ Public NotInheritable Class DocumentsData
     Public ReadOnly AppFolder As String
     Public ReadOnly DataFolder As String
 
+    Private ReadOnly m_savedDataPath As String = CommonModule.ApplicationDataPath
+    Private ReadOnly m_savedStateFolder As String = Serialization.SerializationFolder
+    Private ReadOnly m_savedConfig As Telbebex.Setup.Configuration = Telbebex.Setup.Config.Current
+
     Public Sub New()
         MIMessageBox.Interactive = False
         Db = TestDb.Open()
@@ -105,6 +109,9 @@ Public NotInheritable Class DocumentsData
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Run(Cleanup)
+        CommonModule.ApplicationDataPath = m_savedDataPath
+        Serialization.SerializationFolder = m_savedStateFolder
+        Telbebex.Setup.Config.Current = m_savedConfig
         Try
             Directory.Delete(Path.GetDirectoryName(AppFolder), True)
         Catch ex As IOException
