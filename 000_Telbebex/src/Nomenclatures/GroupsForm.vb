@@ -49,7 +49,8 @@ Namespace Nomenclatures
 
             Me.Name = "GroupsForm"
             Me.Text = MILocalizableForm.TextOf("strGroups", "Groups")
-            Me.StartPosition = FormStartPosition.CenterParent
+            ' CenterScreen: the callers give no owner, and Mono then puts a CenterParent window in the corner.
+            Me.StartPosition = FormStartPosition.CenterScreen
             Me.ShowInTaskbar = False
             Me.MinimizeBox = False
             Me.MaximizeBox = False

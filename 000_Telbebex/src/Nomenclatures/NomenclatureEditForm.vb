@@ -41,7 +41,8 @@ Namespace Nomenclatures
             m_numberColumns = numberColumns
 
             Me.Name = Me.GetType().Name
-            Me.StartPosition = FormStartPosition.CenterParent
+            ' CenterScreen: the callers give no owner, and Mono then puts a CenterParent window in the corner.
+            Me.StartPosition = FormStartPosition.CenterScreen
             Me.ShowInTaskbar = False
             Me.MinimizeBox = False
             Me.MaximizeBox = False
