@@ -185,7 +185,7 @@ Public Class NomenclatureTests
         form.ReportID = CStr(CInt(NomenclatureData.ReportFor(formName)))
         Dim completion As Completion = CompletionOf(boxName)
         Dim afterCancel As String = Nothing, shownText As String = Nothing, shownTag As Object = Nothing
-        Dim resultShown As Boolean
+        Dim resultShown As Boolean, textResult As Boolean
         Dim isPicker As Func(Of Form, Boolean) = Function(window) completion.PickerType.IsInstanceOfType(window)
         Dim script As New WindowScript()
         script.Then(Of BaseReportsFilterForm)(
@@ -212,6 +212,7 @@ Public Class NomenclatureTests
         script.Then(Of Form)(
             Sub(window)
                 resultShown = True
+                textResult = Not TypeOf window Is ReportsResultForm
                 window.Close()
             End Sub, Function(window) TypeOf window Is ReportsResultForm OrElse window.Name = "TextResultForm")
         script.Run(Sub() form.ShowDialog())
@@ -223,7 +224,8 @@ Public Class NomenclatureTests
         If completion.Tag IsNot Nothing Then Assert.Equal(completion.Tag, CStr(shownTag))
         Assert.True(resultShown)
         Assert.Null(ErrorReport.LastError)
-        If sql.Length > 0 Then Assert.Contains(If(completion.InSql, completion.Text), sql)
+        ' (a text result is made by the dialog itself, without ExecutedSQL)
+        If Not textResult OrElse sql.Length > 0 Then Assert.Contains(If(completion.InSql, completion.Text), sql)
     End Sub
 
 #End Region
