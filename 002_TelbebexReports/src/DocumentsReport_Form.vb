@@ -57,7 +57,7 @@ Public Class DocumentsReport_Form
         End If
     End Sub
 
-    Private Sub TextBoxes_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbGood.DoubleClick, tbGoodCode.DoubleClick, tbDateFrom.DoubleClick, tbDateTo.DoubleClick, tbUser.DoubleClick
+    Private Sub TextBoxes_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbGood.DoubleClick, tbGoodCode.DoubleClick, tbDateFrom.DoubleClick, tbDateTo.DoubleClick, tbUser.DoubleClick, tbPartner.DoubleClick
         ' A double-click acts exactly like pressing F4.
         TextBoxes_KeyDown(sender, New System.Windows.Forms.KeyEventArgs(Keys.F4))
     End Sub

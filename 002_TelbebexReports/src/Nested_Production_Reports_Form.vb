@@ -22,6 +22,10 @@ Public Class ProductionNestedReport_Form
         End If
     End Sub
 
+    Private Sub TextBoxes_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbProductName.DoubleClick, tbGoodGroup.DoubleClick
+        TextBoxes_KeyDown(sender, New KeyEventArgs(Keys.F4))
+    End Sub
+
     Private Sub GroupTextBoxes_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles tbGoodGroup.KeyDown
         If (e.KeyCode = Keys.F4 Or e.KeyCode = Keys.Delete) Then
             If (e.KeyCode = Keys.F4) Then

@@ -44,7 +44,7 @@ Public Class TransferReport_Form
     End Sub
 
     Private Sub TextBoxes_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles tbGood.KeyDown, tbGoodCode.KeyDown, tbDateTo.KeyDown, tbDateFrom.KeyDown, tbUser.KeyDown, cmbFromObject.KeyDown, cmbToObject.KeyDown, tbProductionDateFrom.KeyDown, tbProductionDateTo.KeyDown, tbEndDateFrom.KeyDown, tbEndDateTo.KeyDown
-        If e.KeyCode = Keys.F4 Then CompleteFields(CType(sender, Telbebex.Controls.MITextBox))
+        If e.KeyCode = Keys.F4 AndAlso TypeOf sender Is Telbebex.Controls.MITextBox Then CompleteFields(CType(sender, Telbebex.Controls.MITextBox))
         If e.KeyCode = Keys.Delete Then
             Select Case CType(sender, Control).Name
                 ' Delete must clear Tag as well as Text. FillDBLayer sends Tag for these dates, so
