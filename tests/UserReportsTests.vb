@@ -93,6 +93,8 @@ Public NotInheritable Class UserReportDriver
 
     Private ReadOnly m_setup As Action(Of UsersReportsFilterForm)
     Private m_started As Date
+    ' Windows already open when the run started (left by other tests) are not this run's.
+    Private m_existing As New List(Of Form)
 
     Public Sub New(Optional setup As Action(Of UsersReportsFilterForm) = Nothing)
         m_setup = setup
@@ -110,6 +112,7 @@ Public NotInheritable Class UserReportDriver
         Using timer As New Timer With {.Interval = 50}
             AddHandler timer.Tick, AddressOf Tick
             m_started = Date.Now
+            m_existing = Application.OpenForms.Cast(Of Form)().ToList()
             timer.Start()
             show()
             timer.Stop()
@@ -120,12 +123,12 @@ Public NotInheritable Class UserReportDriver
         If (Date.Now - m_started).TotalSeconds > 60 Then
             ' Give up: close whatever is open so the test ends (and fails on the missing result).
             CType(sender, Timer).Stop()
-            For Each open As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            For Each open As Form In Application.OpenForms.Cast(Of Form)().Except(m_existing).ToList()
                 open.Close()
             Next
             Return
         End If
-        For Each open As Form In Application.OpenForms.Cast(Of Form)().ToList()
+        For Each open As Form In Application.OpenForms.Cast(Of Form)().Except(m_existing).ToList()
             If Not open.Visible Then Continue For
             Dim resultForm As ReportsResultForm = TryCast(open, ReportsResultForm)
             If resultForm IsNot Nothing Then
