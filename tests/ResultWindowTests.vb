@@ -21,7 +21,7 @@ Public Class ResultWindowTests
 
     ''' <summary>Two sales (document 1001 and 1002, invoice 5001 and 5002) and a consignation (1003).</summary>
     Private Const ResultSql As String =
-        "SELECT 'Apples' AS GoodName, 1001 AS acct, 5001 AS InvoiceAcct, 2 AS OperTypeInvisible, 11 AS ItemID, 3 AS PartnerID, 1 AS LocationID, 2.5 AS Qtty, 1.25 AS PriceOut " &
+        "SELECT 'Apples' AS GoodName, 1001 AS Acct, 5001 AS InvoiceAcct, 2 AS OperTypeInvisible, 11 AS ItemID, 3 AS PartnerID, 1 AS LocationID, 2.5 AS Qtty, 1.25 AS PriceOut " &
         "UNION ALL SELECT 'Pears', 1002, 5002, 2, 12, 4, 1, -10, 3 " &
         "UNION ALL SELECT 'Plums', 1003, 0, 15, 13, 4, 1, 7, 2"
 

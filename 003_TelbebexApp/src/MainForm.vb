@@ -52,6 +52,7 @@ Partial Public Class MainForm
         Dim file As ToolStripMenuItem = AddItem(m_menu.Items, "&File")
         AddItem(file.DropDownItems, "E&xit", AddressOf Close)
         BuildReportsMenu()
+        BuildDocumentsMenu()
     End Sub
 
 End Class

@@ -1525,7 +1525,7 @@ Public Class ReportsResultForm
     Private Sub EditOperation_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         If dvResultData.Table.Rows.Count = 0 Then Exit Sub
         If dvResultData.Table.Columns.Contains("IsTotal") AndAlso CInt(CType(MiDataGridViewer1.Grid.SelectedRows(0).DataBoundItem, DataRowView)("IsTotal")) = 1 Then Exit Sub
-        If MiDataGridViewer1.Grid.SelectedRows.Count < 1 OrElse Not MiDataGridViewer1.Grid.Columns.Contains("acct") OrElse Not dvResultData.Table.Columns.Contains("OperTypeInvisible") Then Exit Sub
+        If MiDataGridViewer1.Grid.SelectedRows.Count < 1 OrElse Not MiDataGridViewer1.Grid.Columns.Contains("Acct") OrElse Not dvResultData.Table.Columns.Contains("OperTypeInvisible") Then Exit Sub
 
         ' A stand-alone window is closed before the documents open, while an MDI child stays open.
         If Not Me.IsMdiChild Then Me.Close()
@@ -1563,7 +1563,7 @@ Public Class ReportsResultForm
         If dvResultData.Table.Rows.Count = 0 Then Exit Sub
         If dvResultData.Table.Columns.Contains("IsTotal") AndAlso CInt(CType(MiDataGridViewer1.Grid.SelectedRows(0).DataBoundItem, DataRowView)("IsTotal")) = 1 Then Exit Sub
 
-        If MiDataGridViewer1.Grid.SelectedRows.Count < 1 OrElse Not MiDataGridViewer1.Grid.Columns.Contains("acct") OrElse Not dvResultData.Table.Columns.Contains("OperTypeInvisible") Then Exit Sub
+        If MiDataGridViewer1.Grid.SelectedRows.Count < 1 OrElse Not MiDataGridViewer1.Grid.Columns.Contains("Acct") OrElse Not dvResultData.Table.Columns.Contains("OperTypeInvisible") Then Exit Sub
 
         Dim listOpers As New Dictionary(Of TOperType, List(Of Integer))
         For Each row As DataGridViewRow In MiDataGridViewer1.Grid.SelectedRows
@@ -1775,7 +1775,7 @@ Public Class ReportsResultForm
 
     Private Sub OpenConsignation_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         If dvResultData.Table.Columns.Contains("IsTotal") AndAlso CInt(CType(MiDataGridViewer1.Grid.SelectedRows(0).DataBoundItem, DataRowView)("IsTotal")) = 1 Then Exit Sub
-        If MiDataGridViewer1.Grid.SelectedRows.Count < 1 OrElse Not MiDataGridViewer1.Grid.Columns.Contains("acct") OrElse Not dvResultData.Table.Columns.Contains("OperTypeInvisible") Then Exit Sub
+        If MiDataGridViewer1.Grid.SelectedRows.Count < 1 OrElse Not MiDataGridViewer1.Grid.Columns.Contains("Acct") OrElse Not dvResultData.Table.Columns.Contains("OperTypeInvisible") Then Exit Sub
 
         ' Only the first selected row is used, and only when it is a consignation or a
         ' consignation by supplier.
@@ -1811,7 +1811,7 @@ Public Class ReportsResultForm
         If row.Row.Table.Columns.Contains("IsTotal") AndAlso CInt(row("IsTotal")) = 1 Then Exit Sub
         ' The value stays -1 when the grid has no acct column.
         Dim intAcct As Integer = -1
-        If MiDataGridViewer1.Grid.Columns.Contains("acct") Then
+        If MiDataGridViewer1.Grid.Columns.Contains("Acct") Then
             intAcct = CInt(MiDataGridViewer1.Grid.SelectedRows(0).Cells("acct").Value)
         End If
 
