@@ -11,6 +11,7 @@ Partial Public Class MainForm
 
     Private m_launcher As ReportsLauncher
     Private m_recent As ToolStripMenuItem
+    Private m_userReports As ToolStripMenuItem
 
     Private Shared ReadOnly NoCommands() As RC = {RC.empty}
     Private Shared ReadOnly OperationCommands() As RC = {RC.EditOperation, RC.ReprintOperation, RC.CreateOperation, RC.CreatePayment}
@@ -106,6 +107,10 @@ Partial Public Class MainForm
         AddItem(reports.DropDownItems, "Visual report", Sub() Call New VisualReport(Me, m_db).Show())
         AddItem(reports.DropDownItems, "Raport de gestiune", Sub() Call New RaportDeGestiuneForm(Me, m_db, m_config).Show())
 
+        m_userReports = AddItem(reports.DropDownItems, "User reports")
+        AddHandler m_userReports.DropDownOpening, AddressOf FillUserReports
+        m_userReports.DropDownItems.Add("-")
+
         m_recent = AddItem(reports.DropDownItems, "Recent reports")
         AddHandler m_recent.DropDownOpening, AddressOf FillRecentReports
         m_recent.DropDownItems.Add("-")
@@ -127,6 +132,27 @@ Partial Public Class MainForm
         dbl.DBApplication = m_db
         dbl.DBReplication = m_db
         m_launcher.LaunchReport(CType(reportID, RT), name, dbl, NoCommands, postProcessor)
+    End Sub
+
+    ''' <summary>
+    ''' The report definitions of the user-reports folder, each run with its filter dialog or at once.
+    ''' </summary>
+    Private Sub FillUserReports(ByVal sender As Object, ByVal e As EventArgs)
+        m_userReports.DropDownItems.Clear()
+        Dim folder As String = IO.Path.Combine(m_config.ApplicationPath, "UsersReports")
+        Dim files As New List(Of String)
+        If IO.Directory.Exists(folder) Then
+            files.AddRange(IO.Directory.GetFiles(folder, "*.xml"))
+            files.AddRange(IO.Directory.GetFiles(folder, "*.mur"))
+            files.Sort()
+        End If
+        For Each file As String In files
+            Dim path As String = file
+            Dim definition As ToolStripMenuItem = AddItem(m_userReports.DropDownItems, IO.Path.GetFileNameWithoutExtension(path))
+            AddItem(definition.DropDownItems, "With filters", Sub() m_launcher.LaunchReport(New UsersReports.MetaDocument(path, m_config), path))
+            AddItem(definition.DropDownItems, "Without filters", Sub() m_launcher.LaunchReport(New UsersReports.MetaDocument(path, m_config), path, True))
+        Next
+        If files.Count = 0 Then m_userReports.DropDownItems.Add("-")
     End Sub
 
     ''' <summary>The launcher's history, oldest first; a click runs the report again.</summary>
