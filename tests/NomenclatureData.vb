@@ -26,9 +26,7 @@ Public NotInheritable Class NomenclatureData
         Dim database As Telbebex.Data.Database = ReportsData.Db()
         SyncLock s_lock
             If Not s_loaded Then
-                For Each statement As String In Rows.Split({";" & vbLf}, StringSplitOptions.RemoveEmptyEntries)
-                    If statement.Trim().Length > 0 Then database.ExecuteNonQuery(statement)
-                Next
+                TestDb.ExecuteScript(database, Rows)
                 s_loaded = True
             End If
         End SyncLock

@@ -54,6 +54,13 @@ Public NotInheritable Class TestDb
         End Using
     End Sub
 
+    ''' <summary>Runs the statements of a script (separated by ";" at a line end) on the database.</summary>
+    Public Shared Sub ExecuteScript(database As Telbebex.Data.Database, script As String)
+        For Each statement As String In script.Split({";" & vbLf}, StringSplitOptions.RemoveEmptyEntries)
+            If statement.Trim().Length > 0 Then database.ExecuteNonQuery(statement)
+        Next
+    End Sub
+
     Private Shared Function Setting(variable As String, defaultValue As String) As String
         Dim value As String = Environment.GetEnvironmentVariable(variable)
         Return If(String.IsNullOrEmpty(value), defaultValue, value)
