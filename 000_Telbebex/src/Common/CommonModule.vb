@@ -48,9 +48,10 @@ Namespace Common
 
         ''' <summary>
         ''' The user number of this installation, checked against the user number lists of
-        ''' user report files (ChechForUserNumberCompability). 0: none.
+        ''' user report files (ChechForUserNumberCompability). It comes with the installation's licence,
+        ''' which can't be had here: 0, none, so a restricted report file is refused.
         ''' </summary>
-        Public UserNumber As Integer
+        Public ReadOnly UserNumber As Integer
 
         Private m_ApplicationDataPath As String
         Private m_DpiX As Single
