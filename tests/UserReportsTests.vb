@@ -24,9 +24,7 @@ Public NotInheritable Class UserReportsData
         Dim database As Telbebex.Data.Database = TestDb.Open()
         SyncLock s_lock
             If Not s_loaded Then
-                For Each statement As String In Rows.Split({";" & vbLf}, StringSplitOptions.RemoveEmptyEntries)
-                    If statement.Trim().Length > 0 Then database.ExecuteNonQuery(statement)
-                Next
+                TestDb.ExecuteScript(database, Rows)
                 s_loaded = True
             End If
         End SyncLock
