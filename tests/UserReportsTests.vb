@@ -439,9 +439,12 @@ Public Class UserReportsTests
         Dim run = UserReportDriver.Launch(launcher, config, path)
         Assert.Null(run.Result)
         Assert.Equal(0, launcher.ReportQueue.Count)
+        ErrorReport.LastError = Nothing
         run = UserReportDriver.Launch(launcher, config, path, noFilters:=True)
         Assert.Null(run.Result)
         Assert.Equal(0, launcher.ReportQueue.Count)
+        ' The empty document makes no query, and no error either.
+        Assert.Null(ErrorReport.LastError)
     End Sub
 
     ' §5: an encrypted *.mur definition can't be read here (its cipher is not in the code): opening it says so.

@@ -726,7 +726,7 @@ Public Class MetaDocument
     Private Function ClearAND(ByRef sSQL As String) As Boolean
         Dim i1 As Integer
         i1 = sSQL.IndexOf("where") + 5
-        If i1 > -1 Then
+        If i1 > 4 Then ' "where" found (IndexOf gives -1 + 5 when it is not)
             If (sSQL.ToLower.Trim.EndsWith("where") Or _
              sSQL.ToLower.Substring(i1).Trim.StartsWith("order") Or _
              sSQL.ToLower.Substring(i1).Trim.StartsWith("group") Or _
