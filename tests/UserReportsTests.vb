@@ -88,6 +88,8 @@ Public NotInheritable Class UserReportDriver
     Public PaneLinks As New List(Of String)
     Public DialogShown As Boolean
     Public DialogText As String
+    ''' <summary>The dialog's button the driver clicks after the setup.</summary>
+    Public CloseWith As String = "btnOK"
 
     Private ReadOnly m_setup As Action(Of UsersReportsFilterForm)
     Private m_started As Date
@@ -100,8 +102,9 @@ Public NotInheritable Class UserReportDriver
 
     ''' <summary>Opens the definition as the start's menu does and runs it, with the dialog or without (noFilters).</summary>
     Public Shared Function Launch(launcher As ReportsLauncher, config As Telbebex.Setup.Configuration, path As String,
-                                  Optional noFilters As Boolean = False, Optional setup As Action(Of UsersReportsFilterForm) = Nothing) As UserReportDriver
-        Dim driver As New UserReportDriver(setup)
+                                  Optional noFilters As Boolean = False, Optional setup As Action(Of UsersReportsFilterForm) = Nothing,
+                                  Optional closeWith As String = "btnOK") As UserReportDriver
+        Dim driver As New UserReportDriver(setup) With {.CloseWith = closeWith}
         driver.Run(Sub() launcher.LaunchReport(New MetaDocument(path, config), path, noFilters))
         Return driver
     End Function
@@ -150,7 +153,7 @@ Public NotInheritable Class UserReportDriver
                 If m_setup IsNot Nothing Then m_setup(dialog)
                 ' Clicked after this tick has returned: the timer does not tick again (into the result window's
                 ' modal loop) while a tick of it runs.
-                Dim ok As Button = CType(dialog.Controls.Find("btnOK", True).First(), Button)
+                Dim ok As Button = CType(dialog.Controls.Find(CloseWith, True).First(), Button)
                 dialog.BeginInvoke(New Action(AddressOf ok.PerformClick))
                 Return
             End If
@@ -436,7 +439,8 @@ Public Class UserReportsTests
         Assert.False(ChechForUserNumberCompability("12345, 20000-20010"))
 
         Dim launcher As New ReportsLauncher(db, db, config)
-        Dim run = UserReportDriver.Launch(launcher, config, path)
+        ' (Should the launcher still show a dialog for the unread definition, it has nothing to ask: Cancel.)
+        Dim run = UserReportDriver.Launch(launcher, config, path, closeWith:="btnCancel")
         Assert.Null(run.Result)
         Assert.Equal(0, launcher.ReportQueue.Count)
         ErrorReport.LastError = Nothing
@@ -459,7 +463,8 @@ Public Class UserReportsTests
         Assert.Contains("can't be read", ErrorReport.LastError.Message)
 
         Dim launcher As New ReportsLauncher(db, db, config)
-        Dim run = UserReportDriver.Launch(launcher, config, path)
+        ' (Should the launcher still show a dialog for the unread definition, it has nothing to ask: Cancel.)
+        Dim run = UserReportDriver.Launch(launcher, config, path, closeWith:="btnCancel")
         Assert.Null(run.Result)
         Assert.Equal(0, launcher.ReportQueue.Count)
     End Sub
