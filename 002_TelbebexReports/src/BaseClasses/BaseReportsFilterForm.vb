@@ -220,6 +220,8 @@ Public Class BaseReportsFilterForm
         Try
             m_resultDataSet = Nothing
             GenerateSQL()
+            ' A text result with no data set of its own (a user report) is read from its SQL, as the grid is.
+            If m_resultViewType = ReportResultViewType.TextString AndAlso m_resultDataSet Is Nothing AndAlso Not String.IsNullOrEmpty(m_SQL) Then m_resultDataSet = m_dbReplication.ExecuteDataset(m_SQL)
         Catch ex As Exception
             ErrorReport.ShowError(ex, Me.Name & ".GenerateSQL", "")
             Return False
