@@ -12,16 +12,19 @@ Public Module Program
     <STAThread()>
     Public Sub Main()
         Application.EnableVisualStyles()
-        Dim db As New Database(Setting("DbHost", "TELBEBEX_DB_HOST"), CInt(Setting("DbPort", "TELBEBEX_DB_PORT")),
-                               Setting("DbName", "TELBEBEX_DB"), Setting("DbUser", "TELBEBEX_DB_USER"),
-                               Setting("DbPassword", "TELBEBEX_DB_PASSWORD"))
+        Dim server As String = Setting("DbHost", "TELBEBEX_DB_HOST")
+        Dim port As Integer = CInt(Setting("DbPort", "TELBEBEX_DB_PORT"))
+        Dim databaseName As String = Setting("DbName", "TELBEBEX_DB")
+        Dim user As String = Setting("DbUser", "TELBEBEX_DB_USER")
+        Dim password As String = Setting("DbPassword", "TELBEBEX_DB_PASSWORD")
+        Dim db As New Database(server, port, databaseName, user, password)
         Dim currentConfig As New Configuration(db)
         With currentConfig
-            .ServerName = Setting("DbHost", "TELBEBEX_DB_HOST")
-            .Port = CInt(Setting("DbPort", "TELBEBEX_DB_PORT"))
-            .DatabaseName = Setting("DbName", "TELBEBEX_DB")
-            .UserName = Setting("DbUser", "TELBEBEX_DB_USER")
-            .UserPassword = Setting("DbPassword", "TELBEBEX_DB_PASSWORD")
+            .ServerName = server
+            .Port = port
+            .DatabaseName = databaseName
+            .UserName = user
+            .UserPassword = password
             .ActiveUserID = CInt(Setting("ActiveUserID", Nothing))
             .Language = CType([Enum].Parse(GetType(TLanguage), Setting("Language", Nothing)), TLanguage)
             .Country = CType([Enum].Parse(GetType(TCountry), Setting("Country", Nothing)), TCountry)
