@@ -10,7 +10,8 @@
 '       <Text Name="ReportTitle" Suppress="true">Sales</Text>          whose name starts with "Detail" (none: at the end)
 '       <Text Name="txtTotal">strTotal:</Text>      text objects ("str..." texts are translated by the program)
 '       <Line Name="lnPageFooter" Left="0" Right="500"/>
-'       <Field Name="Quantity"/>                    a field object formats the data column of its name
+'       <Field Name="Quantity" DecimalPlaces="3"/>  a field object formats the data column of its name with its decimals
+'                                                   (none: 2), rounded to them, unless the program sets its own
 '     </Section>
 '     <Subreport Name="...">the same elements</Subreport>
 '   </Report>
@@ -78,7 +79,11 @@ Namespace CrystalDecisions.CrystalReports.Engine
                             Select Case item.Name
                                 Case "Text" : reportObject = New TextObject With {.Text = item.InnerText}
                                 Case "Line" : reportObject = New LineObject With {.Left = Number(item, "Left"), .Right = Number(item, "Right"), .Top = Number(item, "Top"), .Bottom = Number(item, "Bottom")}
-                                Case "Field" : reportObject = New FieldObject
+                                Case "Field"
+                                    reportObject = New FieldObject
+                                    Dim numeric As NumericFieldFormat = CType(reportObject, FieldObject).FieldFormat.NumericFormat
+                                    numeric.DecimalPlaces = If(item.HasAttribute("DecimalPlaces"), Number(item, "DecimalPlaces"), 2)
+                                    numeric.RoundingFormat = CType(numeric.DecimalPlaces, RoundingFormat)
                                 Case Else : Continue For
                             End Select
                             reportObject.Name = item.GetAttribute("Name")

@@ -1,5 +1,5 @@
 ' Crystal output (jobs R90-R92) through the plain Crystal stand-in (stubs/CrystalEngine.vb): a plain XML template in
-' an .rpt file, CrystalReportsDocument (data, parameters, translation, details, PDF), CrystalReportsForm and its
+' an .rpt file, CrystalReportsDocument (data, parameters, translation, details, decimals, PDF), CrystalReportsForm and its
 ' MICrystalViewer, and ReportsLauncher's Crystal overloads. No printer is needed.
 Imports System.IO
 Imports System.Text
@@ -124,6 +124,22 @@ Public Class CrystalTests
                 Assert.DoesNotContain("strLicFooter", text)
                 Dim line As CrystalDecisions.CrystalReports.Engine.LineObject = doc.ReportDocument.ReportDefinition.Sections(2).ReportObjects.OfType(Of CrystalDecisions.CrystalReports.Engine.LineObject)().Single()
                 Assert.Equal(line.Left, line.Right)
+            End Using
+        Finally
+            File.Delete(templateFile)
+        End Try
+    End Sub
+
+    ''' <summary>A field the program does not name keeps the template's decimals (none given: 2); the named ones take the configuration's.</summary>
+    <Fact>
+    Public Sub TemplateFieldsKeepTheirDecimals()
+        Dim templateFile As String = WriteTemplate("<Report><Section Name=""DetailSection1""><Field Name=""Price"" DecimalPlaces=""4""/><Field Name=""Sum""/><Field Name=""Share"" DecimalPlaces=""3""/></Section></Report>")
+        Try
+            Dim ds As DataSet = SaleData()
+            ds.Tables("Sales").Columns.Add("Sum", GetType(Decimal), "Quantity * Price")
+            ds.Tables("Sales").Columns.Add("Share", GetType(Decimal), "Price / 10")
+            Using doc As New CrystalReportsDocument(templateFile, ds, NewConfig())
+                Assert.Matches("Apples +2\.5 +1\.23 +3\.09 +0\.123", Rendering(doc))
             End Using
         Finally
             File.Delete(templateFile)
