@@ -191,10 +191,9 @@ Namespace CrystalDecisions.CrystalReports.Engine
             PlainOutput.PrintLines(Path.GetFileName(FileName), ToText(), PrintOptions.PrinterName, nCopies)
         End Sub
 
-        ''' <summary>PDF of the plain rendering, or the text itself (UTF-8) for any other format.</summary>
+        ''' <summary>PDF of the plain rendering.</summary>
         Public Function ExportToStream(ByVal formatType As ExportFormatType) As Stream
-            If formatType = ExportFormatType.PortableDocFormat Then Return New MemoryStream(PlainOutput.PdfBytes(ToText()))
-            Return New MemoryStream(System.Text.Encoding.UTF8.GetBytes(String.Join(vbCrLf, ToText())))
+            Return New MemoryStream(PlainOutput.PdfBytes(ToText()))
         End Function
 
         Public Sub Close()

@@ -4,7 +4,6 @@ Namespace CrystalDecisions.[Shared]
 
     Public Enum ExportFormatType
         PortableDocFormat
-        Text
     End Enum
 
     Public Enum PrinterDuplex
@@ -23,8 +22,6 @@ Namespace CrystalDecisions.[Shared]
 
     Public Enum Alignment
         DefaultAlign
-        LeftAlign
-        RightAlign
     End Enum
 
     Public Class CrystalReportsException

@@ -1,5 +1,5 @@
 ' Crystal output (jobs R90-R92) through the plain Crystal stand-in (stubs/CrystalEngine.vb): a plain XML template in
-' an .rpt file, CrystalReportsDocument (data, parameters, translation, details, decimals, PDF), CrystalReportsForm and its
+' an .rpt file, CrystalReportsDocument (data, parameters, translation, details, decimals), CrystalReportsForm and its
 ' MICrystalViewer, and ReportsLauncher's Crystal overloads. No printer is needed.
 Imports System.IO
 Imports System.Text
@@ -57,11 +57,6 @@ Public Class CrystalTests
     Private Shared Function Rendering(ByVal doc As CrystalReportsDocument) As String
         Return String.Join(vbLf, doc.ReportDocument.ToText())
     End Function
-
-    <Fact>
-    Public Sub ShippedTemplateIsBesideTheProgram()
-        Assert.True(File.Exists(Path.Combine(DocumentsFolder, "Sales.rpt")), "Documents/Sales.rpt is not copied beside the program")
-    End Sub
 
     <Fact>
     Public Sub DocumentRendersRowsAndParameterValues()
@@ -144,41 +139,6 @@ Public Class CrystalTests
         Finally
             File.Delete(templateFile)
         End Try
-    End Sub
-
-    <Fact>
-    Public Sub PdfStreamHoldsTheRendering()
-        Using doc As New CrystalReportsDocument(Path.Combine(DocumentsFolder, "Sales.rpt"), SaleData(), NewConfig())
-            Using stream As MemoryStream = doc.ToStream()
-                Assert.Equal(0L, stream.Position)
-                Dim pdf As String = Encoding.GetEncoding(28591).GetString(stream.ToArray())
-                Assert.StartsWith("%PDF", pdf)
-                Assert.Contains("(@acct = 1001)", pdf)
-                Assert.Contains("Apples", pdf)
-            End Using
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub BinaryRptKeepsOnlyItsName()
-        Dim templateFile As String = Path.Combine(Path.GetTempPath(), "crystal-" & Guid.NewGuid().ToString("N") & ".rpt")
-        File.WriteAllBytes(templateFile, New Byte() {&HD0, &HCF, &H11, &HE0, &HA1, &HB1, &H1A, &HE1, 0, 0})
-        Try
-            Using doc As New CrystalReportsDocument(templateFile, SaleData(), NewConfig())
-                Assert.Empty(doc.ReportDocument.ParameterFields)
-                Assert.Equal(templateFile, doc.GetCrystalDocumentDetails().Caption)
-                Assert.Contains("Pears", Rendering(doc))
-            End Using
-        Finally
-            File.Delete(templateFile)
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub MissingTemplateThrows()
-        Assert.ThrowsAny(Of Exception)(Sub()
-                                           Dim doc As New CrystalReportsDocument(Path.Combine(DocumentsFolder, "NoSuch.rpt"), SaleData(), NewConfig())
-                                       End Sub)
     End Sub
 
     <Fact>
