@@ -200,11 +200,17 @@ Public Class ReportFormsTests
         Assert.NotEmpty(run.Rows())
     End Sub
 
-    <Fact>
-    Public Sub GeneralOperationsSalesByPartners()
+    ' The VAT column of sales and of deliveries: header and total from ColumnMapping.xml.
+    <Theory>
+    <InlineData(ReportType.GeneralOperationsReportSellsByPartners, "VAT1", "VAT sum", 7.2)>
+    <InlineData(ReportType.GeneralOperationsReportDeliveriesByPartners, "VATIn1", "VAT", 8.2)>
+    Public Sub GeneralOperationsByPartners(reportId As ReportType, column As String, header As String, total As Double)
         Dim config = ReportFormDriver.NewConfig()
-        Dim run = ReportFormDriver.RunForm(New GeneralOperationsReport_Form(ReportsData.Db(), ReportsData.Db(), config), ReportType.GeneralOperationsReportSellsByPartners)
-        Assert.NotEmpty(run.Rows())
+        Dim headerText As String = Nothing
+        Dim run = ReportFormDriver.RunForm(New GeneralOperationsReport_Form(ReportsData.Db(), ReportsData.Db(), config), reportId, Nothing,
+            Sub(resultForm) headerText = ReportFormDriver.Box(Of MIDataGridViewer)(resultForm, "MiDataGridViewer1").Grid.Columns(column).HeaderText)
+        Assert.Equal(header, headerText)
+        Assert.Equal(total, CDbl(run.Totals()(column)), 6)
     End Sub
 
     <Fact>
