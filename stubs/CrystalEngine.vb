@@ -10,8 +10,9 @@
 '       <Text Name="ReportTitle" Suppress="true">Sales</Text>          whose name starts with "Detail" (none: at the end)
 '       <Text Name="txtTotal">strTotal:</Text>      text objects ("str..." texts are translated by the program)
 '       <Line Name="lnPageFooter" Left="0" Right="500"/>
-'       <Field Name="Quantity" DecimalPlaces="3"/>  a field object formats the data column of its name with its decimals
-'                                                   (none: 2), rounded to them, unless the program sets its own
+'       <Field Name="Quantity" Column="Qtty" DecimalPlaces="3"/>  a field object formats the data column Column (none:
+'                                                   its name) with its decimals (none: 2), rounded to them, unless the
+'                                                   program sets its own
 '     </Section>
 '     <Subreport Name="...">the same elements</Subreport>
 '   </Report>
@@ -80,7 +81,7 @@ Namespace CrystalDecisions.CrystalReports.Engine
                                 Case "Text" : reportObject = New TextObject With {.Text = item.InnerText}
                                 Case "Line" : reportObject = New LineObject With {.Left = Number(item, "Left"), .Right = Number(item, "Right"), .Top = Number(item, "Top"), .Bottom = Number(item, "Bottom")}
                                 Case "Field"
-                                    reportObject = New FieldObject
+                                    reportObject = New FieldObject With {.Column = If(item.HasAttribute("Column"), item.GetAttribute("Column"), item.GetAttribute("Name"))}
                                     Dim numeric As NumericFieldFormat = CType(reportObject, FieldObject).FieldFormat.NumericFormat
                                     numeric.DecimalPlaces = If(item.HasAttribute("DecimalPlaces"), Number(item, "DecimalPlaces"), 2)
                                     numeric.RoundingFormat = CType(numeric.DecimalPlaces, RoundingFormat)
@@ -161,7 +162,7 @@ Namespace CrystalDecisions.CrystalReports.Engine
             Dim fields As New Dictionary(Of String, FieldObject)(StringComparer.OrdinalIgnoreCase)
             For Each s As Section In ReportDefinition.Sections
                 For Each f As FieldObject In s.ReportObjects.OfType(Of FieldObject)()
-                    If Not f.FieldFormat.CommonFormat.EnableUseSystemDefaults AndAlso Not fields.ContainsKey(f.Name) Then fields.Add(f.Name, f)
+                    If Not f.FieldFormat.CommonFormat.EnableUseSystemDefaults AndAlso Not fields.ContainsKey(f.Column) Then fields.Add(f.Column, f)
                 Next
             Next
             For Each table As DataTable In tables
@@ -282,6 +283,7 @@ Namespace CrystalDecisions.CrystalReports.Engine
     Public Class FieldObject
         Inherits ReportObject
         Public ReadOnly Property FieldFormat As New FieldFormat
+        Friend Property Column As String
     End Class
 
     Public Class FieldFormat

@@ -41,7 +41,7 @@ Public Class CrystalTests
         header.Rows.Add(1001L, 2)
         Dim details As DataTable = ds.Tables.Add("Sales")
         details.Columns.Add("Good", GetType(String))
-        details.Columns.Add("Quantity", GetType(Double))
+        details.Columns.Add("Qtty", GetType(Double))
         details.Columns.Add("Price", GetType(Decimal))
         details.Rows.Add("Apples", 2.5, 1.2345D)
         details.Rows.Add("Pears", 10.0, 3D)
@@ -131,7 +131,7 @@ Public Class CrystalTests
         Dim templateFile As String = WriteTemplate("<Report><Section Name=""DetailSection1""><Field Name=""Price"" DecimalPlaces=""4""/><Field Name=""Sum""/><Field Name=""Share"" DecimalPlaces=""3""/></Section></Report>")
         Try
             Dim ds As DataSet = SaleData()
-            ds.Tables("Sales").Columns.Add("Sum", GetType(Decimal), "Quantity * Price")
+            ds.Tables("Sales").Columns.Add("Sum", GetType(Decimal), "Qtty * Price")
             ds.Tables("Sales").Columns.Add("Share", GetType(Decimal), "Price / 10")
             Using doc As New CrystalReportsDocument(templateFile, ds, NewConfig())
                 Assert.Matches("Apples +2\.5 +1\.23 +3\.09 +0\.123", Rendering(doc))
