@@ -200,11 +200,23 @@ Public Class ReportFormsTests
         Assert.NotEmpty(run.Rows())
     End Sub
 
+    ' The dialog's lists are owner-drawn (OwnerDrawVariable): MIComboBox draws the chosen value's text.
     <Fact>
     Public Sub GeneralOperationsSalesByPartners()
         Dim config = ReportFormDriver.NewConfig()
-        Dim run = ReportFormDriver.RunForm(New GeneralOperationsReport_Form(ReportsData.Db(), ReportsData.Db(), config), ReportType.GeneralOperationsReportSellsByPartners)
+        Dim inked As Boolean
+        Dim run = ReportFormDriver.RunForm(New GeneralOperationsReport_Form(ReportsData.Db(), ReportsData.Db(), config), ReportType.GeneralOperationsReportSellsByPartners,
+                                           Sub(f)
+                                               Dim combo = ReportFormDriver.Box(Of MIComboBox)(f, "cmbOperation")
+                                               Using bmp As New Drawing.Bitmap(combo.Width, combo.ItemHeight), g = Drawing.Graphics.FromImage(bmp)
+                                                   g.Clear(Drawing.Color.White)
+                                                   GetType(ComboBox).GetMethod("OnDrawItem", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(combo,
+                                                       {New DrawItemEventArgs(g, combo.Font, New Drawing.Rectangle(Drawing.Point.Empty, bmp.Size), combo.SelectedIndex, DrawItemState.None)})
+                                                   inked = Enumerable.Range(0, bmp.Width * bmp.Height).Any(Function(i) bmp.GetPixel(i Mod bmp.Width, i \ bmp.Width).R < 128)
+                                               End Using
+                                           End Sub)
         Assert.NotEmpty(run.Rows())
+        Assert.True(inked)
     End Sub
 
     <Fact>

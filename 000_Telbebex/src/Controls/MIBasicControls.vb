@@ -68,6 +68,16 @@ Namespace Controls
             Me.New()
             If container IsNot Nothing Then container.Add(Me)
         End Sub
+
+        ''' <summary>
+        ''' Draws an item, and the chosen value, with the text the list shows when a designer sets an owner draw mode.
+        ''' </summary>
+        Protected Overrides Sub OnDrawItem(ByVal e As DrawItemEventArgs)
+            e.DrawBackground()
+            If e.Index >= 0 Then TextRenderer.DrawText(e.Graphics, GetItemText(Items(e.Index)), e.Font, e.Bounds, e.ForeColor,
+                                                       TextFormatFlags.VerticalCenter Or TextFormatFlags.NoPrefix)
+            MyBase.OnDrawItem(e)
+        End Sub
     End Class
 
     Public Class MIButton
