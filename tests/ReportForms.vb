@@ -200,15 +200,27 @@ Public Class ReportFormsTests
         Assert.NotEmpty(run.Rows())
     End Sub
 
-    ' The VAT column of sales and of deliveries: header and total from ColumnMapping.xml.
+    ' The VAT column of sales and of deliveries: header and total from ColumnMapping.xml. The dialog's lists
+    ' are owner-drawn (OwnerDrawVariable): MIComboBox draws the chosen value's text.
     <Theory>
     <InlineData(ReportType.GeneralOperationsReportSellsByPartners, "VAT1", "VAT sum", 7.2)>
     <InlineData(ReportType.GeneralOperationsReportDeliveriesByPartners, "VATIn1", "VAT", 8.2)>
     Public Sub GeneralOperationsByPartners(reportId As ReportType, column As String, header As String, total As Double)
         Dim config = ReportFormDriver.NewConfig()
         Dim headerText As String = Nothing
-        Dim run = ReportFormDriver.RunForm(New GeneralOperationsReport_Form(ReportsData.Db(), ReportsData.Db(), config), reportId, Nothing,
+        Dim inked As Boolean
+        Dim run = ReportFormDriver.RunForm(New GeneralOperationsReport_Form(ReportsData.Db(), ReportsData.Db(), config), reportId,
+            Sub(f)
+                Dim combo = ReportFormDriver.Box(Of MIComboBox)(f, "cmbOperation")
+                Using bmp As New Drawing.Bitmap(combo.Width, combo.ItemHeight), g = Drawing.Graphics.FromImage(bmp)
+                    g.Clear(Drawing.Color.White)
+                    GetType(ComboBox).GetMethod("OnDrawItem", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(combo,
+                        {New DrawItemEventArgs(g, combo.Font, New Drawing.Rectangle(Drawing.Point.Empty, bmp.Size), combo.SelectedIndex, DrawItemState.None)})
+                    inked = Enumerable.Range(0, bmp.Width * bmp.Height).Any(Function(i) bmp.GetPixel(i Mod bmp.Width, i \ bmp.Width).R < 128)
+                End Using
+            End Sub,
             Sub(resultForm) headerText = ReportFormDriver.Box(Of MIDataGridViewer)(resultForm, "MiDataGridViewer1").Grid.Columns(column).HeaderText)
+        Assert.True(inked)
         Assert.Equal(header, headerText)
         Assert.Equal(total, CDbl(run.Totals()(column)), 6)
     End Sub
