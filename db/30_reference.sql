@@ -1,4 +1,4 @@
--- Reference rows a job needs: own company, admin user 1 with location and company, groups, currencies, VAT groups, the one-row system table.
+-- Reference rows a job needs: own company, admin user 1 with his company, groups, currencies, VAT groups, the one-row system table.
 SET NAMES utf8mb4;
 
 INSERT INTO `system` (ID) VALUES (1);
@@ -20,7 +20,7 @@ VALUES (1, '1', 'Administrator', 'Administrator', 0, 1, 2, '', 0);
 INSERT INTO objects (ID, Code, Name, Name2, PriceGroup, IsVeryUsed, GroupID, Deleted)
 VALUES (1, '1', 'Main store', 'Main store', 0, 0, 1, 0);
 
-INSERT INTO configuration (`Key`, Value, UserID) VALUES ('configkey47', '1', 1), ('configkey49', '1', 1);
+INSERT INTO configuration (`Key`, Value, UserID) VALUES ('configkey49', '1', 1);
 
 INSERT INTO currencies (ID, Currency, `Description`, ExchangeRate) VALUES
   (1, 'BGN', 'Bulgarian lev', 1),

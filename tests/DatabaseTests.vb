@@ -44,7 +44,7 @@ Public Class DatabaseTests
         Assert.Equal("a [b] c's", table.Rows(0)("Text"))
         Assert.Equal("Main store", table.Rows(0)("qttyand'Main store'"))
         Assert.Equal("\[x]", table.Rows(0)("Back"))
-        Assert.Equal("1", db.ExecuteScalar("SELECT configuration.Value FROM configuration WHERE configuration.[Key] = 'configkey47' AND configuration.UserID = ?", 1))
+        Assert.Equal("1", db.ExecuteScalar("SELECT configuration.Value FROM configuration WHERE configuration.[Key] = 'configkey49' AND configuration.UserID = ?", 1))
     End Sub
 
     <Fact>

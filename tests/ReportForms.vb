@@ -38,7 +38,7 @@ Public NotInheritable Class ReportFormDriver
 
     Public Shared Function NewConfig() As Telbebex.Setup.Configuration
         Dim config As New Telbebex.Setup.Configuration(ReportsData.Db())
-        ' User 9001 has no location of his own (user 1's configkey47 would lock every dialog to "Main store").
+        ' User 9001 has no location of his own.
         config.ActiveUserID = 9001
         config.Lot = False
         config.VATPrice = False
@@ -238,6 +238,40 @@ Public Class ReportFormsTests
         Dim run = ReportFormDriver.RunForm(New ConsignmentDueReport(ReportsData.Db(), ReportsData.Db(), config, False), ReportType.dbOperations_Consignment)
         Assert.NotNull(run.Result)
         Assert.Null(ErrorReport.LastError)
+    End Sub
+
+    ' R110 from the start's menu: Consignments given offers OpenConsignation, which hands the selected consignation over.
+    <Fact>
+    Public Sub ConsignmentsGivenFromTheMenuHandTheConsignationOver()
+        Dim handed As New List(Of ReportsResultStructure)
+        Dim saved As Object() = {Delegates.CreateOperationFromReportResult, Delegates.PrintAgainOperation, Delegates.PrintAgainInvoice}
+        Delegates.CreateOperationFromReportResult = Sub(r) handed.Add(CType(r, ReportsResultStructure))
+        Try
+            Using main As New Telbebex.App.MainForm(ReportsData.Db(), ReportFormDriver.NewConfig())
+                Dim item As ToolStripMenuItem = Nothing
+                Dim items As ToolStripItemCollection = main.MainMenuStrip.Items
+                For Each text As String In {"&Reports", "Operations", "Consignments given"}
+                    item = items.OfType(Of ToolStripMenuItem)().First(Function(i) i.Text = text)
+                    items = item.DropDownItems
+                Next
+                Dim driver As New ReportFormDriver(inspect:=Sub(window)
+                                                                Dim viewer = ReportFormDriver.Box(Of MIDataGridViewer)(window, "MiDataGridViewer1")
+                                                                viewer.Grid.ClearSelection()
+                                                                viewer.Grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CInt(CType(r.DataBoundItem, DataRowView)("Acct")) = 9113).Selected = True
+                                                                For Each link As Control In viewer.TaskPane.Controls.Find("lblConsignation", True)
+                                                                    ReportFormDriver.Click(link)
+                                                                Next
+                                                            End Sub)
+                driver.Run(AddressOf item.PerformClick)
+            End Using
+        Finally
+            Delegates.CreateOperationFromReportResult = CType(saved(0), Delegates.CreateOperationFromReportResultHandler)
+            Delegates.PrintAgainOperation = CType(saved(1), Delegates.PrintAgainHandler)
+            Delegates.PrintAgainInvoice = CType(saved(2), Delegates.PrintAgainHandler)
+        End Try
+        Dim result As ReportsResultStructure = Assert.Single(handed)
+        Assert.Equal(ReportResultsCommands.OpenConsignation, result.CommandID)
+        Assert.Equal(9113, result.DocumentNumber)
     End Sub
 
     ' §1.8 single-purpose dialogs: every one opens, runs and shows its grid without an error.

@@ -50,6 +50,7 @@ Public Class VisualRaportDeGestiuneTests
                 Next
                 db.ExecuteNonQuery("INSERT INTO documents (OperType, Acct, InvoiceNumber, InvoiceDate) VALUES (1, 93304, '0000000007', ?)", ReportDay)
                 db.ExecuteNonQuery("INSERT INTO documents (OperType, Acct, InvoiceNumber, InvoiceDate) VALUES (2, 93306, '0000000008', ?)", ReportDay)
+                db.ExecuteNonQuery("INSERT INTO configuration (`Key`, Value, UserID) VALUES ('configkey47', ?, 9331)", obj)
                 s_objectID = obj
             End If
             Return s_objectID
@@ -146,14 +147,14 @@ Public Class VisualRaportDeGestiuneTests
     Public Sub FormShowsTheReportsThroughTheViewer()
         Dim id As Integer = ObjectID()
         Dim db As Telbebex.Data.Database = TestDb.Open()
-        Dim config As New Telbebex.Setup.Configuration(db)
+        Dim config As New Telbebex.Setup.Configuration(db) With {.ActiveUserID = 9331}
         Using form As New RaportDeGestiuneForm(Nothing, db, config)
             form.Show()
             Application.DoEvents()
             Dim objects As ComboBox = Member(Of ComboBox)(form, "mcb_Objects")
-            ' The active user's location (Main store) is preselected; the test picks its own.
-            Assert.Equal("Main store", CType(objects.SelectedItem, ComboItem).Name)
-            objects.SelectedItem = objects.Items.Cast(Of ComboItem)().Single(Function(c) CInt(c.Value) = id)
+            ' The active user's location (configkey47) is preselected and locked.
+            Assert.Equal(id, CInt(CType(objects.SelectedItem, ComboItem).Value))
+            Assert.False(objects.Enabled)
             Member(Of DateTimePicker)(form, "dtp_date").Value = ReportDay
             Member(Of Button)(form, "mbtn_createReport").PerformClick()
             Application.DoEvents()

@@ -15,6 +15,8 @@ Partial Public Class MainForm
 
     Private Shared ReadOnly NoCommands() As RC = {RC.empty}
     Private Shared ReadOnly OperationCommands() As RC = {RC.EditOperation, RC.ReprintOperation, RC.CreateOperation, RC.CreatePayment}
+    Private Shared ReadOnly ConsignmentCommands() As RC = {RC.EditOperation, RC.ReprintOperation, RC.CreateOperation, RC.OpenConsignation, RC.CreatePayment}
+    Private Shared ReadOnly SupplierConsignmentCommands() As RC = {RC.EditOperation, RC.ReprintOperation, RC.CreateOperation, RC.CreateConsignationAccountingFromInvoice, RC.CreatePayment}
 
     Private Sub BuildReportsMenu()
         m_launcher = New ReportsLauncher(m_db, m_db, m_config)
@@ -28,7 +30,8 @@ Partial Public Class MainForm
             {"Revisions (old)", RT.dbOperations_Revisions_Old}, {"Debit notes", RT.dbOperations_DebitNotes},
             {"Credit notes", RT.dbOperations_CreditNotes}, {"Received debit notes", RT.dbOperations_ReceivedDebitNotes},
             {"Received credit notes", RT.dbOperations_ReceivedCreditNotes}, {"All operations", RT.dbOperations_All},
-            {"Consignments given", RT.dbOperations_Consignment}, {"Consignments received", RT.dbOperations_ConsignmentIn},
+            {"Consignments given", RT.dbOperations_Consignment, ConsignmentCommands},
+            {"Consignments received", RT.dbOperations_ConsignmentIn, SupplierConsignmentCommands},
             {"Orders", RT.Document_Orders}, {"Offers", RT.Document_Offers}, {"Proformas", RT.Document_Proforms},
             {"Requests", RT.Document_Inquiries}, {"Guarantee cards", RT.dbOperations_GuaranteeCards},
             {"Documents list", RT.DocumentsList}, {"Input control", RT.dbOperations_InputControl})
@@ -58,10 +61,10 @@ Partial Public Class MainForm
         Dim other As ToolStripMenuItem = AddItem(reports.DropDownItems, "Other reports")
         AddForm(other, "Stock revision", 301, Function() New RevisionReport_Form(m_db, m_db, m_config, False), NoCommands)
         AddForm(other, "Stock revision (old)", 302, Function() New RevisionReport_Form(m_db, m_db, m_config, True), NoCommands)
-        AddForm(other, "Consignment flow", 303, Function() New ConsigmentFlowReport(m_db, m_db, m_config, False), OperationCommands)
-        AddForm(other, "Consignment flow by supplier", 304, Function() New ConsigmentFlowReport(m_db, m_db, m_config, True), OperationCommands)
-        AddForm(other, "Consignments due", 305, Function() New ConsignmentDueReport(m_db, m_db, m_config, False), OperationCommands)
-        AddForm(other, "Consignments due by supplier", 306, Function() New ConsignmentDueReport(m_db, m_db, m_config, True), OperationCommands)
+        AddForm(other, "Consignment flow", 303, Function() New ConsigmentFlowReport(m_db, m_db, m_config, False), ConsignmentCommands)
+        AddForm(other, "Consignment flow by supplier", 304, Function() New ConsigmentFlowReport(m_db, m_db, m_config, True), SupplierConsignmentCommands)
+        AddForm(other, "Consignments due", 305, Function() New ConsignmentDueReport(m_db, m_db, m_config, False), ConsignmentCommands)
+        AddForm(other, "Consignments due by supplier", 306, Function() New ConsignmentDueReport(m_db, m_db, m_config, True), SupplierConsignmentCommands)
         AddForm(other, "Advance payments", 307, Function() New AdvancePaymentReport(m_db, m_db, m_config), NoCommands)
         AddForm(other, "Application log", 308, Function() New ApplicationLogReport_Form(m_db, m_db, m_config), NoCommands)
         AddForm(other, "Cash book", 309, Function() New CashBook_Form(m_db, m_db, m_config), NoCommands)
@@ -116,10 +119,10 @@ Partial Public Class MainForm
         m_recent.DropDownItems.Add("-")
     End Sub
 
-    ''' <summary>A menu item per report type of one filter form.</summary>
+    ''' <summary>A menu item per report type of one filter form; a job's third element, when given, is its own commands.</summary>
     Private Sub AddForms(ByVal parent As ToolStripMenuItem, ByVal create As Func(Of StandartReportsFilterForm), ByVal commands() As RC, ByVal ParamArray jobs()() As Object)
         For Each job() As Object In jobs
-            AddForm(parent, CStr(job(0)), CInt(job(1)), create, commands)
+            AddForm(parent, CStr(job(0)), CInt(job(1)), create, If(job.Length > 2, CType(job(2), RC()), commands))
         Next
     End Sub
 
