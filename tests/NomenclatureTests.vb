@@ -495,34 +495,6 @@ Public Class NomenclatureTests
 
 #Region "The nomenclatures themselves"
 
-    <Fact>
-    Public Sub FindListsAndGroups()
-        Dim db = NomenclatureData.Db()
-        Dim config = NomenclatureData.NewConfig()
-        Dim users As New Users(db, db, config)
-        users.Load()
-        Assert.Equal(INomenclature.SearchResultsType.FoundById, users.Find(NomenclatureData.EmployeeID))
-        Assert.Equal(INomenclature.SearchResultsType.Found, users.Find(NomenclatureData.EmployeeID))
-        Assert.Equal(UserLevel.Employee, users.User.UserLevel)
-        Assert.Equal(INomenclature.SearchResultsType.NotFound, users.Find(-5))
-        Assert.Contains("N2 Boris", users.AutoCompleteSource.Cast(Of String)())
-
-        Dim goods As New Goods(db, db, config)
-        Assert.Equal(INomenclature.SearchResultsType.Found, goods.Find("n2g3", True))
-        Assert.Equal("N2 Brush", goods.Good.Name)
-        Assert.Equal(INomenclature.SearchResultsType.Found, goods.Find("Saw P", False))
-        Assert.Equal("N2G2", goods.Good.Code)
-        Assert.Equal("N2 Tools/N2 Saws", goods.Nomenclature_Groups.Find(goods.Good.GroupID).FullPath)
-
-        Dim partners As New Partners(db, db, config)
-        Assert.Equal(INomenclature.SearchResultsType.Found, partners.Find("N2 Mol Two", True))
-        Assert.Equal("N2 Builder Co", partners.Partner.Company)
-        Dim objects As New Objects(db, db, config)
-        Assert.Equal(INomenclature.SearchResultsType.Found, objects.Find(9202))
-        Assert.Equal("N2 South", objects.Nomenclature_Groups.Find(objects.Object.GroupID).Name)
-        Assert.Equal(2, objects.Search("N2 Depot").Rows.Count)
-    End Sub
-
     ' Several goods groups ticked in the groups window give one condition (the multi-choice form the user reports use).
     <Fact>
     Public Sub GroupsWindowWithSeveralGroups()

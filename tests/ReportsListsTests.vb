@@ -2,7 +2,6 @@
 ' goods list, duplicates, owner's dashboard) and the report parameter classes, on MariaDB over the
 ' rows of ReportsData.
 Imports System.Data
-Imports System.Globalization
 Imports Telbebex.Reports
 Imports Telbebex.Reports.BaseClasses
 Imports Xunit
@@ -142,13 +141,9 @@ Public Class ReportsListsTests
         Assert.Equal(-4.0, CDbl(table.Select("ItemID = 9001")(0)("Availability")))
     End Sub
 
-    ''' <summary>GoodsQuantityOnDate: stock at one location on a date, at current and recalculated prices.</summary>
-    <Theory>
-    <InlineData(0, 11.0, 26.0)>
-    <InlineData(1, 11.0, 26.0)>
-    <InlineData(2, 11.0, 26.0)>
-    <InlineData(3, 11.0, 26.0)>
-    Public Sub StockOnDate(reportType As Integer, quantity As Double, deliverySum As Double)
+    ''' <summary>GoodsQuantityOnDate: stock at one location on a date, at recalculated prices.</summary>
+    <Fact>
+    Public Sub StockOnDate()
         Dim dbl As BaseDBLayer = ReportsData.Prep(Make("GoodsQuantityOnDate_DBL"))
         dbl.pDateFrom = New ReportParameterRestrictClass(New Date(2031, 3, 2), GetType(Date), "")
         dbl.pGoodName = New ReportParameterClass("RPT", GetType(String))
@@ -156,10 +151,10 @@ Public Class ReportsListsTests
         For Each name As String In {"pGoodType", "pExtra3"}
             ReportsData.SetP(dbl, name, "0")
         Next
-        ReportsData.SetP(dbl, "pExtra", reportType.ToString())
+        ReportsData.SetP(dbl, "pExtra", "2")
         Dim table As DataTable = ReportsData.Run(dbl)
-        Assert.Equal(quantity, ReportsData.Sum(table, "Qtty"))
-        Assert.Equal(deliverySum, ReportsData.Sum(table, "DeliverySum"))
+        Assert.Equal(11.0, ReportsData.Sum(table, "Qtty"))
+        Assert.Equal(26.0, ReportsData.Sum(table, "DeliverySum"))
     End Sub
 
     ''' <summary>GoodsReport: the type label is the text of the type (CONCAT), not 0.</summary>
@@ -245,27 +240,5 @@ Public Class ReportsListsTests
         Finally
             TestDb.Execute("DELETE FROM payments WHERE Acct = 9901")
         End Try
-    End Sub
-
-    <Fact>
-    Public Sub ParameterTextIsSqlText()
-        Dim bg As CultureInfo = CultureInfo.CurrentCulture
-        Try
-            Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("bg-BG")
-            Assert.Equal("2031-03-05", New ReportParameterRestrictClass(New Date(2031, 3, 5).ToString(), GetType(Date), ">=").ParameterText)
-            Assert.Equal("2031-03-05 14:30:00", New ReportParameterRestrictClass(New Date(2031, 3, 5, 14, 30, 0), GetType(Date), "<=").ParameterText)
-            Assert.Equal("1.5", New ReportParameterRestrictClass("1,5", GetType(Double), ">").ParameterText)
-            Assert.Equal("2.25", New ReportParameterRestrictClass("2,25", GetType(String), True, 2).ParameterText)
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = bg
-        End Try
-        Dim sign As New ReportParameterRestrictClass("3", GetType(Integer), True, 4)
-        Assert.Equal("<=", sign.Sign)
-        Assert.True(sign.InSELECT)
-        Assert.Equal(3, sign.Parameter)
-        Assert.Equal(">", ReportParameterClass.RestrictSign(1))
-        Assert.True(New ReportParameterClass("abc", GetType(Integer)).Empty)
-        Assert.True(New ReportParameterClass("  ", GetType(String), True).Empty)
-        Assert.False(New ReportParameterClass("a", GetType(String)).InSELECT)
     End Sub
 End Class

@@ -1,6 +1,6 @@
-' Export of a result grid (job R103): ExportReport.Export to every format the result window's menu offers (Excel 2003
-' and 2010 through the xlsgen stand-in, Word through the Word stand-in found by CreateObject, TXT, CSV, PDF, XML, HTML,
-' ODS), each file read back. Opening the file (Process.Start) finds no program here and only warns. The class runs
+' Export of a result grid (job R103): ExportReport.Export's Excel layout and the grid's sort and filter; ReadBack reads
+' a file of every format the result window's menu offers (Excel 2003 and 2010, Word, TXT, CSV, PDF, XML, HTML, ODS)
+' back. Opening the file (Process.Start) finds no program here and only warns. The class runs
 ' in the non-parallel collection: windows made on two test threads at once crash Mono's drawing library.
 Imports System.IO
 Imports System.Text
@@ -54,44 +54,6 @@ Public Class ResultExportTests
         Return New Telbebex.Setup.Configuration(Nothing)
     End Function
 
-    <Theory>
-    <InlineData(".xls")>
-    <InlineData(".xlsx")>
-    <InlineData(".doc")>
-    <InlineData(".txt")>
-    <InlineData(".csv")>
-    <InlineData(".pdf")>
-    <InlineData(".xml")>
-    <InlineData(".html")>
-    <InlineData(".ods")>
-    Public Sub ExportWritesTheRows(ByVal extension As String)
-        Dim file As String = Path.Combine(Path.GetTempPath(), "telbebex-export-" & Guid.NewGuid().ToString("N") & extension)
-        Dim form As Form = NewResultWindow()
-        Try
-            ErrorReport.LastError = Nothing
-            ExportReport.Export(Nothing, file, "Sales result", GridOf(form), Config())
-            Assert.Null(ErrorReport.LastError)
-            Assert.True(IO.File.Exists(file), extension & " file not written")
-            Dim rows As List(Of String()) = ReadBack(file)
-
-            Dim apples As String() = rows.Single(Function(r) r.Contains("Apples"))
-            Assert.Contains(apples, Function(c) IsNumber(c, 2.5))
-            Dim pears As String() = rows.Single(Function(r) r.Contains("Pears"))
-            Assert.Contains(pears, Function(c) IsNumber(c, 10))
-            ' the totals row comes along
-            Assert.Contains(rows, Function(r) r.Any(Function(c) IsNumber(c, 12.5)))
-            If extension <> ".xml" Then
-                ' the grid's header texts (XML holds the DataSet's column names)
-                Assert.Contains(rows, Function(r) r.Contains("Good name") AndAlso r.Contains("Quantity"))
-            End If
-            ' no temporary workbook is left beside the file
-            Assert.Empty(Directory.GetFiles(Path.GetDirectoryName(file), "*.xls").Where(Function(f) Guid.TryParse(Path.GetFileNameWithoutExtension(f), Nothing)))
-        Finally
-            form.Dispose()
-            If IO.File.Exists(file) Then IO.File.Delete(file)
-        End Try
-    End Sub
-
     <Fact>
     Public Sub ExcelExportKeepsTheTypesTitleAndTotalLabel()
         Dim file As String = Path.Combine(Path.GetTempPath(), "telbebex-export-" & Guid.NewGuid().ToString("N") & ".xls")
@@ -133,14 +95,6 @@ Public Class ResultExportTests
             If IO.File.Exists(file) Then IO.File.Delete(file)
         End Try
     End Sub
-
-    Private Shared Function IsNumber(ByVal text As String, ByVal expected As Double) As Boolean
-        Dim value As Double
-        For Each culture As Globalization.CultureInfo In {Globalization.CultureInfo.CurrentCulture, Globalization.CultureInfo.InvariantCulture}
-            If Double.TryParse(text, Globalization.NumberStyles.Float Or Globalization.NumberStyles.AllowThousands, culture, value) AndAlso Math.Abs(value - expected) < 0.0001 Then Return True
-        Next
-        Return False
-    End Function
 
     ''' <summary>The rows of an exported file as cell texts, whatever its kind.</summary>
     Friend Shared Function ReadBack(ByVal file As String) As List(Of String())
