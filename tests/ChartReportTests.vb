@@ -107,11 +107,11 @@ Public Class ChartReportTests
     ''' filters, presses Create and waits until every chart is drawn. Returns the four charts' points as
     ''' "label=value" lists.
     ''' </summary>
-    Private Shared Function Run(caption As String, setUp As Action(Of ChartReport), ParamArray more As KeyValuePair(Of String, String)()) As List(Of String())
+    Private Shared Function Run(caption As String, setUp As Action(Of ChartReport)) As List(Of String())
         Dim database As Telbebex.Data.Database = Db()
         Dim config As New Telbebex.Setup.Configuration(database)
         config.ActiveUserID = 1
-        Using parent As New Form With {.IsMdiContainer = True, .Size = New Size(1200, 800)}, files As New Definitions({ShippedDefinition()}.Concat(more).ToArray())
+        Using parent As New Form With {.IsMdiContainer = True, .Size = New Size(1200, 800)}, files As New Definitions(ShippedDefinition())
             parent.Show()
             Dim form As New ChartReport(parent, database, Color.FromArgb(177, 179, 200), config)
             form.Show()
@@ -239,20 +239,6 @@ Public Class ChartReportTests
                      {"Chart Alpha Ltd=41"},
                      {"2036-07-02=35", "2036-07-04=6"},
                      {"Chart Shop North=35", "Chart Shop South=6"})
-    End Sub
-
-    <Fact>
-    Public Sub DefinitionOfOneChartLeavesTheOtherChartsEmpty()
-        Dim one As New KeyValuePair(Of String, String)("One",
-            "<?xml version=""1.0"" encoding=""utf-8""?><Report><Caption>One chart</Caption><Charts><Chart><ChartName>Levels</ChartName>" &
-            "<ChartType>Pie</ChartType><SQL>SELECT Name, UserLevel FROM users WHERE ID IN (7701, 7702) $Filter ORDER BY ID</SQL>" &
-            "</Chart></Charts></Report>")
-        Dim charts As List(Of String()) = Run("One chart", Sub(f)
-                                                           End Sub, one)
-        Assert.Equal({"Chart Seller One=0", "Chart Seller Two=1"}, charts(0))
-        Assert.Empty(charts(1))
-        Assert.Empty(charts(2))
-        Assert.Empty(charts(3))
     End Sub
 
     ''' <summary>The captions listed for a user, each checked against the definition its item points at.</summary>

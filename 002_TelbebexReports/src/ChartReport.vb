@@ -407,19 +407,7 @@ Partial Public Class ChartReport
                         'Load the data and charts
                         For Each chart In chartControls
                             'If the current chart is null get the next chart 
-                            If Not chart Is Nothing AndAlso downloadingChartIndex >= charts(selectedReportIndex).Charts.Count Then
-                                ' A definition of fewer than four charts leaves the other charts empty.
-                                Invoke(Sub()
-                                           SyncLock locker
-                                               chart.Series.Item(0).Points.Clear()
-                                               downloadingChartIndex += 1
-                                               If downloadingChartIndex > chartControls.Count() - 1 Then
-                                                   If Not downloadVisualizationTokenSource Is Nothing Then downloadVisualizationTokenSource.Cancel()
-                                                   btnCreateReport.Enabled = True
-                                               End If
-                                           End SyncLock
-                                       End Sub)
-                            ElseIf Not chart Is Nothing Then
+                            If Not chart Is Nothing Then
                                 'Clears the lists with labels and values
                                 labelsList.Clear()
                                 valuesList.Clear()
