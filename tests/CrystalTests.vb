@@ -27,8 +27,6 @@ Public Class CrystalTests
         Dim config As New Telbebex.Setup.Configuration(Nothing)
         Telbebex.Setup.Config.Current = current
         config.ActiveUserID = 7
-        config.DecimalPlacesPrice = 2
-        config.DecimalPlacesQuantity = 3
         Return config
     End Function
 
@@ -106,7 +104,7 @@ Public Class CrystalTests
             Dim ds As DataSet = SaleData()
             ds.Tables("OperationHeader").Rows.Clear()
             Dim config As Telbebex.Setup.Configuration = NewConfig()
-            config.HideDocumentFooter = True
+            config.SaveSetting("HideDocumentFooter", "-1")
             Using doc As New CrystalReportsDocument(templateFile, ds, config)
                 Dim lines As List(Of String) = doc.ReportDocument.ToText()
                 Dim text As String = String.Join(vbLf, lines)

@@ -35,7 +35,8 @@ Public NotInheritable Class DocumentsData
         "DELETE FROM payments WHERE Acct IN (9501, 9502);" & vbLf &
         "DELETE FROM store WHERE GoodID IN (9501, 9502);" & vbLf &
         "DELETE FROM goods WHERE ID IN (9501, 9502);" & vbLf &
-        "DELETE FROM partners WHERE ID = 9501"
+        "DELETE FROM partners WHERE ID = 9501;" & vbLf &
+        "DELETE FROM configuration WHERE `Key` IN ('PrintController', 'PrintPreview')"
 
     Public ReadOnly Db As Telbebex.Data.Database
     Public ReadOnly Config As Telbebex.Setup.Configuration
@@ -55,7 +56,6 @@ Public NotInheritable Class DocumentsData
         Config = New Telbebex.Setup.Configuration(Db)
         Config.ActiveUserID = 1
         Config.Country = CommonModule.TCountry.Bulgaria
-        Config.VATPrice = False
         Telbebex.Setup.Config.Current = Config
         Dim root As String = Path.Combine(Path.GetTempPath(), "telbebex-documents-" & Guid.NewGuid().ToString("N"))
         AppFolder = Path.Combine(root, "app")

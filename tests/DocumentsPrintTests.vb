@@ -254,8 +254,8 @@ Public Class DocumentsPrintTests
     <Fact>
     Public Sub OldPrintSettingsAreConvertedOnFirstLoad()
         ' The old setting of operation type 2 (sales): printer OldPrinter with 2 copies, an Excel and a Crystal template.
-        m_data.Config.PrintController = "<1><Sum>0</Sum></1><2><OldPrinter>2</OldPrinter><Value>Sale.xls</Value><CustomRpt>Payment.rpt</CustomRpt></2>"
-        m_data.Config.PrintPreview = True
+        m_data.Config.SaveSetting("PrintController", "<1><Sum>0</Sum></1><2><OldPrinter>2</OldPrinter><Value>Sale.xls</Value><CustomRpt>Payment.rpt</CustomRpt></2>")
+        m_data.Config.SaveSetting("PrintPreview", "-1")
         Dim converter As New Conversion(Nothing, m_data.Config)
         converter.Convert()
         Assert.True(converter.Changed)

@@ -40,8 +40,6 @@ Public NotInheritable Class NomenclatureData
     Public Shared Function NewConfig(Optional userID As Integer = ManagerID) As Telbebex.Setup.Configuration
         Dim config As New Telbebex.Setup.Configuration(Db())
         config.ActiveUserID = userID
-        config.Lot = False
-        config.VATPrice = False
         Telbebex.Setup.Config.Current = config
         Telbebex.Common.Serialization.SerializationFolder = Path.Combine(Path.GetTempPath(), "telbebex-nomenclature-" & Guid.NewGuid().ToString("N"))
         MIMessageBox.Interactive = False

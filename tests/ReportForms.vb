@@ -40,8 +40,6 @@ Public NotInheritable Class ReportFormDriver
         Dim config As New Telbebex.Setup.Configuration(ReportsData.Db())
         ' User 9001 has no location of his own (user 1's configkey47 would lock every dialog to "Main store").
         config.ActiveUserID = 9001
-        config.Lot = False
-        config.VATPrice = False
         Telbebex.Setup.Config.Current = config
         Serialization.SerializationFolder = Path.Combine(Path.GetTempPath(), "telbebex-reportforms-" & Process.GetCurrentProcess().Id)
         MIMessageBox.Interactive = False

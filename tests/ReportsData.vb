@@ -26,15 +26,14 @@ Public NotInheritable Class ReportsData
 
     ''' <summary>
     ''' The data layer with every filter empty and shown (InSELECT), sort 0, the
-    ''' March 2031 date range, a configuration (Lot and VATPrice off unless asked) and the test
-    ''' database: the state a filter form leaves after FillDBLayer with nothing typed.
+    ''' March 2031 date range, a configuration (Lot and VATPrice off unless asked: users 9002 and 9003 have them on)
+    ''' and the test database: the state a filter form leaves after FillDBLayer with nothing typed.
     ''' </summary>
     Public Shared Function Prep(Of T As BaseDBLayer)(dbl As T, Optional inSelect As Boolean = True,
                                                       Optional lot As Boolean = False, Optional vatPrice As Boolean = False) As T
         Dim database As Telbebex.Data.Database = Db()
         Dim config As New Telbebex.Setup.Configuration(database)
-        config.Lot = lot
-        config.VATPrice = vatPrice
+        config.ActiveUserID = If(lot, 9002, If(vatPrice, 9003, 1))
         dbl.Config = config
         dbl.DBApplication = database
         dbl.DBReplication = database
@@ -107,6 +106,7 @@ INSERT INTO partners (ID, Code, Company, Company2, City, Bulstat, TaxNo, GroupID
  (9002, 'RP2', 'RPT Supplier', 'RPT Supplier', 'Varna', '900000002', 'BG900000002', 9001, 'C-9002');
 INSERT INTO objects (ID, Code, Name, Name2, PriceGroup, GroupID) VALUES (9001, 'RO1', 'RPT Store', 'RPT Store', 1, 9001), (9002, 'RO2', 'RPT Shop', 'RPT Shop', 2, 9001);
 INSERT INTO users (ID, Code, Name, Name2, GroupID, UserLevel, CardNumber) VALUES (9001, 'RU1', 'RPT Clerk', 'RPT Clerk', 9001, 1, 'U-9001');
+INSERT INTO configuration (`Key`, Value, UserID) VALUES ('Lot', '-1', 9002), ('VATPrice', '-1', 9003);
 INSERT INTO lots (ID, SerialNo, ProductionDate, EndDate, Location) VALUES (9001, 'SN-9001', '2031-01-01', '2032-01-01', 'A1');
 INSERT INTO operations (OperType, Acct, GoodID, Qtty, Sign, PriceIn, PriceOut, VATIn, VATOut, PartnerID, ObjectID, OperatorID, UserID, `Date`, Lot, LotID, SrcDocID) VALUES
  (1, 9101, 9001, 10, 1, 2, 5, 0.4, 1, 9002, 9001, 9001, 9001, '2031-03-01', 'L1', 9001, 0),

@@ -64,8 +64,6 @@ INSERT INTO operations (OperType, Acct, GoodID, PartnerID, ObjectID, OperatorID,
     Public Shared Function NewConfig() As Telbebex.Setup.Configuration
         Dim config As New Telbebex.Setup.Configuration(Db())
         config.ActiveUserID = 9701
-        config.Lot = False
-        config.VATPrice = False
         Telbebex.Setup.Config.Current = config
         Serialization.SerializationFolder = Path.Combine(Path.GetTempPath(), "telbebex-userreports-" & Guid.NewGuid().ToString("N"))
         MIMessageBox.Interactive = False

@@ -5,9 +5,8 @@ Namespace Resources
 
     ''' <summary>
     ''' The texts of the program by resource key. The English texts ship with the framework as the
-    ''' embedded XML file Dictionary.en.xml (entries &lt;entry key="..."&gt;text&lt;/entry&gt;); Load adds or
-    ''' replaces entries from another file of the same form. A key without an entry gives the key
-    ''' itself.
+    ''' embedded XML file Dictionary.en.xml (entries &lt;entry key="..."&gt;text&lt;/entry&gt;). A key
+    ''' without an entry gives the key itself.
     ''' </summary>
     Public NotInheritable Class Dictionary
 
@@ -30,48 +29,10 @@ Namespace Resources
         End Function
 
         ''' <summary>
-        ''' True when the key has an entry.
-        ''' </summary>
-        Public Shared Function Contains(ByVal key As String) As Boolean
-            Return key IsNot Nothing AndAlso Entries().ContainsKey(key)
-        End Function
-
-        ''' <summary>
         ''' Translates the texts of a form and its controls ("&lt;control name&gt;.Text" keys).
         ''' </summary>
         Public Shared Sub ApplyResources(ByVal form As Control)
             MILocalizableForm.ApplyResources(form)
-        End Sub
-
-        ''' <summary>
-        ''' Adds the entries of an XML file of the same form as Dictionary.en.xml; an entry of an
-        ''' existing key replaces its text.
-        ''' </summary>
-        Public Shared Sub Load(ByVal fileName As String)
-            Using stream As Stream = File.OpenRead(fileName)
-                Load(stream)
-            End Using
-        End Sub
-
-        Public Shared Sub Load(ByVal stream As Stream)
-            Dim existing As System.Collections.Generic.Dictionary(Of String, String) = Entries()
-            Dim added As System.Collections.Generic.Dictionary(Of String, String) = Read(stream)
-            SyncLock m_Lock
-                Dim merged As New System.Collections.Generic.Dictionary(Of String, String)(existing, StringComparer.Ordinal)
-                For Each pair As KeyValuePair(Of String, String) In added
-                    merged(pair.Key) = pair.Value
-                Next
-                m_Entries = merged
-            End SyncLock
-        End Sub
-
-        ''' <summary>
-        ''' Forgets the loaded files: the next call reads the embedded English texts again.
-        ''' </summary>
-        Public Shared Sub Reset()
-            SyncLock m_Lock
-                m_Entries = Nothing
-            End SyncLock
         End Sub
 
         Private Shared Function Entries() As System.Collections.Generic.Dictionary(Of String, String)

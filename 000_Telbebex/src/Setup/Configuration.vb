@@ -11,7 +11,7 @@ Namespace Setup
     ''' everybody, rows of the active user over them; `Key` is the property name, Value its text:
     ''' -1/1/True for Boolean, the number or member name for enums) with the defaults below. The
     ''' location and company of a user are the rows 'configkey47' (objects.ID) and 'configkey49'
-    ''' (registration.ID). Properties set in code win over the database (see ClearOverrides).
+    ''' (registration.ID).
     ''' </summary>
     Public Class Configuration
 
@@ -59,7 +59,6 @@ Namespace Setup
 
         Private ReadOnly m_Database As Data.Database
         Private ReadOnly m_Values As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
-        Private ReadOnly m_Overrides As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
         Private ReadOnly m_GoodTypes As New TGoodTypes()
         Private m_ActiveUserID As Integer = 1
         Private m_Language As TLanguage = TLanguage.English
@@ -84,8 +83,8 @@ Namespace Setup
         End Property
 
         ''' <summary>
-        ''' Reads the configuration rows again (UserID 0 and the active user). Values set in code
-        ''' stay (ClearOverrides drops them). Read errors are logged and leave the defaults.
+        ''' Reads the configuration rows again (UserID 0 and the active user). Read errors are
+        ''' logged and leave the defaults.
         ''' </summary>
         Public Sub Reload()
             m_Values.Clear()
@@ -103,11 +102,6 @@ Namespace Setup
         End Sub
 
 #Region "Settings of the start"
-
-        ''' <summary>Drops the values set in code: the database values (or defaults) apply again.</summary>
-        Public Sub ClearOverrides()
-            m_Overrides.Clear()
-        End Sub
 
         ''' <summary>users.ID of the active user. Setting it reads that user's rows.</summary>
         Public Property ActiveUserID As Integer
@@ -176,99 +170,69 @@ Namespace Setup
 
 #Region "Settings of the database"
 
-        Public Property Lot As Boolean
+        Public ReadOnly Property Lot As Boolean
             Get
                 Return GetBoolean("Lot", False)
             End Get
-            Set(ByVal value As Boolean)
-                m_Overrides("Lot") = value
-            End Set
         End Property
 
         ''' <summary>Prices are entered with VAT.</summary>
-        Public Property VATPrice As Boolean
+        Public ReadOnly Property VATPrice As Boolean
             Get
                 Return GetBoolean("VATPrice", False)
             End Get
-            Set(ByVal value As Boolean)
-                m_Overrides("VATPrice") = value
-            End Set
         End Property
 
         ''' <summary>Goods codes sort as numbers.</summary>
-        Public Property CodeSort As Boolean
+        Public ReadOnly Property CodeSort As Boolean
             Get
                 Return GetBoolean("CodeSort", False)
             End Get
-            Set(ByVal value As Boolean)
-                m_Overrides("CodeSort") = value
-            End Set
         End Property
 
         ''' <summary>The company is registered for VAT.</summary>
-        Public Property VATRegistration As Boolean
+        Public ReadOnly Property VATRegistration As Boolean
             Get
                 Return GetBoolean("VATRegistration", True)
             End Get
-            Set(ByVal value As Boolean)
-                m_Overrides("VATRegistration") = value
-            End Set
         End Property
 
-        Public Property HideDeliveryPrices As Boolean
+        Public ReadOnly Property HideDeliveryPrices As Boolean
             Get
                 Return GetBoolean("HideDeliveryPrices", False)
             End Get
-            Set(ByVal value As Boolean)
-                m_Overrides("HideDeliveryPrices") = value
-            End Set
         End Property
 
-        Public Property HideDocumentFooter As Boolean
+        Public ReadOnly Property HideDocumentFooter As Boolean
             Get
                 Return GetBoolean("HideDocumentFooter", False)
             End Get
-            Set(ByVal value As Boolean)
-                m_Overrides("HideDocumentFooter") = value
-            End Set
         End Property
 
         ''' <summary>Transfers are valued at sale prices.</summary>
-        Public Property TransferPriceOut As Boolean
+        Public ReadOnly Property TransferPriceOut As Boolean
             Get
                 Return GetBoolean("TransferPriceOut", False)
             End Get
-            Set(ByVal value As Boolean)
-                m_Overrides("TransferPriceOut") = value
-            End Set
         End Property
 
         ''' <summary>Write-offs are valued at sale prices.</summary>
-        Public Property WriteOffByPriceOut As Boolean
+        Public ReadOnly Property WriteOffByPriceOut As Boolean
             Get
                 Return GetBoolean("WriteOffByPriceOut", False)
             End Get
-            Set(ByVal value As Boolean)
-                m_Overrides("WriteOffByPriceOut") = value
-            End Set
         End Property
 
-        Public Property isRegulation18 As Boolean
+        Public ReadOnly Property isRegulation18 As Boolean
             Get
                 Return GetBoolean("isRegulation18", False)
             End Get
-            Set(ByVal value As Boolean)
-                m_Overrides("isRegulation18") = value
-            End Set
         End Property
 
-        Public Property PrintPreview As Boolean
+        Public ReadOnly Property PrintPreview As Boolean
             Get
                 Return GetBoolean("PrintPreview", False)
             End Get
-            Set(ByVal value As Boolean)
-                m_Overrides("PrintPreview") = value
-            End Set
         End Property
 
         ''' <summary>Reports print landscape. Setting it stores it for the active user.</summary>
@@ -291,68 +255,47 @@ Namespace Setup
             End Set
         End Property
 
-        Public Property DiscountCalculation As TDiscountMethod
+        Public ReadOnly Property DiscountCalculation As TDiscountMethod
             Get
                 Return CType(GetInteger("DiscountCalculation", GetType(TDiscountMethod), TDiscountMethod.BeforeVAT), TDiscountMethod)
             End Get
-            Set(ByVal value As TDiscountMethod)
-                m_Overrides("DiscountCalculation") = CInt(value)
-            End Set
         End Property
 
-        Public Property RevisionPaymentType As TRevisionPaymentType
+        Public ReadOnly Property RevisionPaymentType As TRevisionPaymentType
             Get
                 Return CType(GetInteger("RevisionPaymentType", GetType(TRevisionPaymentType), TRevisionPaymentType.PurchasePrice), TRevisionPaymentType)
             End Get
-            Set(ByVal value As TRevisionPaymentType)
-                m_Overrides("RevisionPaymentType") = CInt(value)
-            End Set
         End Property
 
-        Public Property DocStyle As TDocStyles
+        Public ReadOnly Property DocStyle As TDocStyles
             Get
                 Return CType(GetInteger("DocStyle", GetType(TDocStyles), TDocStyles.None), TDocStyles)
             End Get
-            Set(ByVal value As TDocStyles)
-                m_Overrides("DocStyle") = CInt(value)
-            End Set
         End Property
 
-        Public Property PriceFormat As TNumericPrecision
+        Public ReadOnly Property PriceFormat As TNumericPrecision
             Get
                 Return CType(GetInteger("PriceFormat", GetType(TNumericPrecision), TNumericPrecision.DEFAULT), TNumericPrecision)
             End Get
-            Set(ByVal value As TNumericPrecision)
-                m_Overrides("PriceFormat") = CInt(value)
-            End Set
         End Property
 
-        Public Property QttyFormat As TNumericPrecision
+        Public ReadOnly Property QttyFormat As TNumericPrecision
             Get
                 Return CType(GetInteger("QttyFormat", GetType(TNumericPrecision), TNumericPrecision.DEFAULT), TNumericPrecision)
             End Get
-            Set(ByVal value As TNumericPrecision)
-                m_Overrides("QttyFormat") = CInt(value)
-            End Set
         End Property
 
         ''' <summary>Decimal places of prices (documents, revaluations).</summary>
-        Public Property DecimalPlacesPrice As Integer
+        Public ReadOnly Property DecimalPlacesPrice As Integer
             Get
                 Return GetInteger("DecimalPlacesPrice", Nothing, 2)
             End Get
-            Set(ByVal value As Integer)
-                m_Overrides("DecimalPlacesPrice") = value
-            End Set
         End Property
 
-        Public Property DecimalPlacesQuantity As Integer
+        Public ReadOnly Property DecimalPlacesQuantity As Integer
             Get
                 Return GetInteger("DecimalPlacesQuantity", Nothing, 3)
             End Get
-            Set(ByVal value As Integer)
-                m_Overrides("DecimalPlacesQuantity") = value
-            End Set
         End Property
 
         Public ReadOnly Property CrystalFormatPrice As Integer
@@ -413,13 +356,10 @@ Namespace Setup
         ''' <summary>
         ''' The old printer set-up of the documents ("&lt;operation type&gt;&lt;printer&gt;copies&lt;/printer&gt;...").
         ''' </summary>
-        Public Property PrintController As String
+        Public ReadOnly Property PrintController As String
             Get
                 Return GetString("PrintController", String.Empty)
             End Get
-            Set(ByVal value As String)
-                m_Overrides("PrintController") = value
-            End Set
         End Property
 
         ''' <summary>The item types of the report SQL (Integer members).</summary>
@@ -573,18 +513,14 @@ Namespace Setup
 
 #Region "Values"
 
-        ''' <summary>The text of a setting (value set in code, else the database), or defaultValue.</summary>
+        ''' <summary>The text of a setting in the database, or defaultValue.</summary>
         Public Function GetString(ByVal key As String, ByVal defaultValue As String) As String
-            Dim value As Object = Nothing
-            If m_Overrides.TryGetValue(key, value) Then Return If(value Is Nothing, defaultValue, Convert.ToString(value, CultureInfo.InvariantCulture))
             Dim text As String = Nothing
             If m_Values.TryGetValue(key, text) Then Return text
             Return defaultValue
         End Function
 
         Private Function GetBoolean(ByVal key As String, ByVal defaultValue As Boolean) As Boolean
-            Dim value As Object = Nothing
-            If m_Overrides.TryGetValue(key, value) AndAlso TypeOf value Is Boolean Then Return CBool(value)
             Dim text As String = GetString(key, Nothing)
             If String.IsNullOrWhiteSpace(text) Then Return defaultValue
             text = text.Trim()
@@ -615,7 +551,6 @@ Namespace Setup
         ''' stays set when the database can't be written).
         ''' </summary>
         Public Sub SaveSetting(ByVal key As String, ByVal value As String)
-            m_Overrides.Remove(key)
             m_Values(key) = value
             If m_Database Is Nothing Then Return
             Try
