@@ -20,13 +20,13 @@ Namespace Data
 
         Public Shared Property CommandTimeOut As Integer = 60
 
-        Private ReadOnly m_connectionString As String
+        Private ReadOnly m_ConnectionString As String
 
-        Public Sub New(server As String, port As Integer, database As String, user As String, password As String)
+        Public Sub New(ByVal server As String, ByVal port As Integer, ByVal database As String, ByVal user As String, ByVal password As String)
             Dim builder As New MySqlConnectionStringBuilder With {
                 .Server = server, .Port = CUInt(port), .Database = database, .UserID = user, .Password = password,
                 .CharacterSet = "utf8mb4", .AllowUserVariables = True, .ConvertZeroDateTime = True}
-            m_connectionString = builder.ConnectionString
+            m_ConnectionString = builder.ConnectionString
         End Sub
 
         Public ReadOnly Property DatabaseType As DatabaseTypes
@@ -35,13 +35,13 @@ Namespace Data
             End Get
         End Property
 
-        Public Function ExecuteDataset(sql As String, ParamArray parameters As Object()) As DataSet
+        Public Function ExecuteDataset(ByVal sql As String, ParamArray parameters As Object()) As DataSet
             Dim result As New DataSet()
             FillDataset(sql, result, Nothing, parameters)
             Return result
         End Function
 
-        Public Function ExecuteDataset(statements As String()) As DataSet
+        Public Function ExecuteDataset(ByVal statements As String()) As DataSet
             Dim result As New DataSet()
             Try
                 Using connection = OpenConnection()
@@ -57,7 +57,7 @@ Namespace Data
             Return result
         End Function
 
-        Public Sub FillDataset(sql As String, dataSet As DataSet, tableNames As String(), ParamArray parameters As Object())
+        Public Sub FillDataset(ByVal sql As String, ByVal dataSet As DataSet, ByVal tableNames As String(), ParamArray parameters As Object())
             Try
                 Using connection = OpenConnection(), command = CreateCommand(connection, sql, parameters), adapter As New MySqlDataAdapter(command)
                     If tableNames IsNot Nothing Then
@@ -72,7 +72,7 @@ Namespace Data
             End Try
         End Sub
 
-        Public Function ExecuteReader(sql As String, ParamArray parameters As Object()) As IDataReader
+        Public Function ExecuteReader(ByVal sql As String, ParamArray parameters As Object()) As IDataReader
             Dim connection As MySqlConnection = Nothing
             Try
                 connection = OpenConnection()
@@ -83,7 +83,7 @@ Namespace Data
             End Try
         End Function
 
-        Public Function ExecuteScalar(sql As String, ParamArray parameters As Object()) As Object
+        Public Function ExecuteScalar(ByVal sql As String, ParamArray parameters As Object()) As Object
             Try
                 Using connection = OpenConnection(), command = CreateCommand(connection, sql, parameters)
                     Return command.ExecuteScalar()
@@ -93,7 +93,7 @@ Namespace Data
             End Try
         End Function
 
-        Public Function ExecuteNonQuery(sql As String, ParamArray parameters As Object()) As Integer
+        Public Function ExecuteNonQuery(ByVal sql As String, ParamArray parameters As Object()) As Integer
             Try
                 Using connection = OpenConnection(), command = CreateCommand(connection, sql, parameters)
                     Return command.ExecuteNonQuery()
@@ -103,7 +103,7 @@ Namespace Data
             End Try
         End Function
 
-        Public Sub ApplicationLog(message As String, userID As Integer)
+        Public Sub ApplicationLog(ByVal message As String, ByVal userID As Integer)
             Try
                 ExecuteNonQuery("INSERT INTO applicationlog (Message, UserID, UserRealTime, MessageSource) VALUES (?, ?, NOW(), ?)",
                                 message, userID, AppDomain.CurrentDomain.FriendlyName)
@@ -112,7 +112,7 @@ Namespace Data
             End Try
         End Sub
 
-        Public Function ParseInputParameter(value As String, isLikePattern As Boolean) As String
+        Public Function ParseInputParameter(ByVal value As String, ByVal isLikePattern As Boolean) As String
             If value Is Nothing Then Return String.Empty
             If isLikePattern Then
                 Return value.Replace("\", "\\\\").Replace("%", "\%").Replace("_", "\_").Replace("'", "''")
@@ -121,7 +121,7 @@ Namespace Data
         End Function
 
         Private Function OpenConnection() As MySqlConnection
-            Dim connection As New MySqlConnection(m_connectionString)
+            Dim connection As New MySqlConnection(m_ConnectionString)
             Try
                 connection.Open()
             Catch
@@ -131,7 +131,7 @@ Namespace Data
             Return connection
         End Function
 
-        Private Shared Function CreateCommand(connection As MySqlConnection, sql As String, parameters As Object()) As MySqlCommand
+        Private Shared Function CreateCommand(ByVal connection As MySqlConnection, ByVal sql As String, ByVal parameters As Object()) As MySqlCommand
             Dim text As String = If(sql, String.Empty).Trim()
             Dim firstWord As String = text.Split({" "c, ControlChars.Tab, ControlChars.Cr, ControlChars.Lf}, 2)(0).ToUpperInvariant()
             If firstWord = "DIRECT" Then
@@ -149,7 +149,7 @@ Namespace Data
             Return command
         End Function
 
-        Private Shared Function Translate(ex As MySqlException) As Exception
+        Private Shared Function Translate(ByVal ex As MySqlException) As Exception
             If ex.ErrorCode = MySqlErrorCode.CommandTimeoutExpired OrElse ex.ErrorCode = MySqlErrorCode.UnableToConnectToHost Then
                 Return New DatabaseConnectionException(ex.Message, ex)
             End If
@@ -168,7 +168,7 @@ Namespace Data
             Return Nothing
         End Function
 
-        Private Shared Function SkipLiteral(sql As String, start As Integer) As Integer
+        Private Shared Function SkipLiteral(ByVal sql As String, ByVal start As Integer) As Integer
             Dim c As Char = sql(start)
             If c = "'"c OrElse c = """"c OrElse c = "`"c Then
                 Dim i As Integer = start + 1
@@ -194,7 +194,7 @@ Namespace Data
             Return start
         End Function
 
-        Private Shared Function SkipBracket(sql As String, start As Integer, name As StringBuilder) As Integer
+        Private Shared Function SkipBracket(ByVal sql As String, ByVal start As Integer, ByVal name As StringBuilder) As Integer
             Dim i As Integer = start + 1
             While i < sql.Length
                 If sql(i) = "]"c Then
@@ -211,11 +211,11 @@ Namespace Data
             Return -1
         End Function
 
-        Private Shared Function IsWordChar(c As Char) As Boolean
+        Private Shared Function IsWordChar(ByVal c As Char) As Boolean
             Return Char.IsLetterOrDigit(c) OrElse c = "_"c OrElse c = "$"c
         End Function
 
-        Private Shared Function CountPlaceholders(sql As String) As Integer
+        Private Shared Function CountPlaceholders(ByVal sql As String) As Integer
             Dim count As Integer = 0
             Dim i As Integer = 0
             While i < sql.Length
@@ -230,14 +230,14 @@ Namespace Data
             Return count
         End Function
 
-        Private Shared Function SkipSpaces(sql As String, start As Integer) As Integer
+        Private Shared Function SkipSpaces(ByVal sql As String, ByVal start As Integer) As Integer
             While start < sql.Length AndAlso Char.IsWhiteSpace(sql(start))
                 start += 1
             End While
             Return start
         End Function
 
-        Private Shared Function ReadWord(sql As String, start As Integer) As String
+        Private Shared Function ReadWord(ByVal sql As String, ByVal start As Integer) As String
             Dim e As Integer = start
             While e < sql.Length AndAlso IsWordChar(sql(e))
                 e += 1
@@ -245,7 +245,7 @@ Namespace Data
             Return sql.Substring(start, e - start)
         End Function
 
-        Private Shared Function SplitArguments(sql As String, open As Integer, arguments As List(Of String)) As Integer
+        Private Shared Function SplitArguments(ByVal sql As String, ByVal open As Integer, ByVal arguments As List(Of String)) As Integer
             Dim depth As Integer = 0
             Dim argumentStart As Integer = open + 1
             Dim i As Integer = open + 1
@@ -279,7 +279,7 @@ Namespace Data
             Return -1
         End Function
 
-        Private Shared Function AdaptSql(sql As String) As String
+        Private Shared Function AdaptSql(ByVal sql As String) As String
             Dim result As New StringBuilder(sql.Length + 16)
             Dim i As Integer = 0
             While i < sql.Length
@@ -338,7 +338,7 @@ Namespace Data
             Return result.ToString()
         End Function
 
-        Private Shared Function AdaptFunction(name As String, arguments As List(Of String)) As String
+        Private Shared Function AdaptFunction(ByVal name As String, ByVal arguments As List(Of String)) As String
             ' Access Format(date, 'd.m.yy') (BaseReportViewer): MariaDB's own FORMAT formats numbers.
             If name = "FORMAT" AndAlso arguments.Count = 2 AndAlso RegularExpressions.Regex.IsMatch(arguments(1).Trim(), "^'[dmy./\- :]+'$") Then
                 Dim tokens As New Dictionary(Of String, String) From {{"yyyy", "%Y"}, {"yy", "%y"}, {"dd", "%d"}, {"d", "%e"}, {"mm", "%m"}, {"m", "%c"}}
