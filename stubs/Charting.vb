@@ -2,7 +2,7 @@
 ' assembly only as a skeleton whose members throw NotImplementedException (BeginInit, Series.Add, Points.AddY,
 ' DataBindXY, SaveImage, Serializer...). This is a plain working chart with the members the program uses: a control
 ' that draws its titles, legend and series (column, bar, line, spline, pie, doughnut; other types as the nearest of
-' these) with GDI+, the colour palettes, the label keywords (#VALY{N1}, #PERCENT{P2}, #AXISLABEL...), custom
+' these) with GDI+, the colour palettes, the label keywords (#VALX, #VALY, #PERCENT{P2}, #AXISLABEL), custom
 ' properties (PieLabelStyle, DoughnutRadius, PointWidth), a serializer that saves and loads a chart (used to clone
 ' one) and SaveImage. 3D styles are kept but drawn flat.
 Imports System.Collections.ObjectModel
@@ -259,12 +259,10 @@ Namespace System.Windows.Forms.DataVisualization.Charting
     Public Class ChartArea3DStyle
         Public Property Enable3D As Boolean
         Public Property Inclination As Integer = 30
-        Public Property Rotation As Integer = 30
     End Class
 
     Public Class LabelStyle
         Public Property Enabled As Boolean = True
-        Public Property Format As String = ""
         Public Property Font As Font = New Font(FontFamily.GenericSansSerif, 8.0F)
     End Class
 
@@ -273,7 +271,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         Public Property TitleFont As Font = New Font(FontFamily.GenericSansSerif, 8.0F)
         Public Property Interval As Double
         Public Property LabelStyle As New LabelStyle
-        Public Property Enabled As Boolean = True
     End Class
 
     Public Class ChartArea
@@ -291,7 +288,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         Public Property AxisY As New Axis
         Public Property Area3DStyle As New ChartArea3DStyle
         Public Property InnerPlotPosition As New ElementPosition
-        Public Property Position As New ElementPosition
     End Class
 
     Public Class Legend
@@ -306,9 +302,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
 
         Public Property BackColor As SDColor = SDColor.Empty
         Public Property Docking As Docking = Charting.Docking.Right
-        Public Property Enabled As Boolean = True
         Public Property Font As Font = New Font(FontFamily.GenericSansSerif, 8.0F)
-        Public Property ForeColor As SDColor = SDColor.Black
     End Class
 
     Public Class Title
@@ -323,13 +317,9 @@ Namespace System.Windows.Forms.DataVisualization.Charting
 
         Public Property Text As String = ""
         Public Property Font As Font = New Font(FontFamily.GenericSansSerif, 8.0F)
-        Public Property ForeColor As SDColor = SDColor.Black
     End Class
 
     Public Class DataPoint
-        Public Sub New()
-        End Sub
-
         Public Sub New(xValue As Double, yValue As Double)
             Me.XValue = xValue
             YValues = New Double() {yValue}
@@ -343,9 +333,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         Public Property XValue As Double
         Public Property YValues As Double() = New Double() {0}
         Public Property AxisLabel As String = ""
-        Public Property Label As String = ""
-        Public Property ToolTip As String = ""
-        Public Property LegendText As String = ""
         Public Property Color As SDColor = SDColor.Empty
 
         Friend ReadOnly Property Y As Double
@@ -376,11 +363,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
             Return Count - 1
         End Function
 
-        Public Function AddXY(xValue As Object, yValue As Object) As Integer
-            Add(MakePoint(xValue, yValue))
-            Return Count - 1
-        End Function
-
         ''' <summary>Replaces the points: one per x value, its y from each y list (only the first is drawn). A text x
         ''' value becomes the point's axis label.</summary>
         Public Sub DataBindXY(xValue As IEnumerable, ParamArray yValues As IEnumerable())
@@ -397,14 +379,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
             Clear()
             For i = 0 To Math.Min(xs.Count, ys.Count) - 1
                 Add(MakePoint(xs(i), ys(i)))
-            Next
-        End Sub
-
-        Public Sub DataBindY(ParamArray yValue As IEnumerable())
-            Clear()
-            If yValue Is Nothing OrElse yValue.Length = 0 Then Exit Sub
-            For Each y In yValue(0)
-                Add(MakePoint(Nothing, y))
             Next
         End Sub
 
@@ -444,7 +418,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
     Public Class Series
         Inherits ChartNamedElement
 
-        Private ReadOnly m_custom As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+        Friend ReadOnly m_custom As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
         Private m_chartType As SeriesChartType = SeriesChartType.Column
 
         Public Sub New()
@@ -460,7 +434,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         Public Property ChartArea As String = ""
         Public Property Legend As String = ""
         Public Property IsVisibleInLegend As Boolean = True
-        Public Property IsValueShownAsLabel As Boolean
         Public Property Label As String = ""
         Public Property ToolTip As String = ""
         Public Property LegendText As String = ""
@@ -490,25 +463,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
                 Changed()
             End Set
         End Property
-
-        ''' <summary>All custom properties as "Name=Value, Name=Value".</summary>
-        Public Property CustomProperties As String
-            Get
-                Dim parts As New List(Of String)
-                For Each kv In m_custom
-                    parts.Add(kv.Key & "=" & kv.Value)
-                Next
-                Return String.Join(", ", parts)
-            End Get
-            Set(value As String)
-                m_custom.Clear()
-                If String.IsNullOrEmpty(value) Then Exit Property
-                For Each part In value.Split(","c)
-                    Dim i = part.IndexOf("="c)
-                    If i > 0 Then m_custom(part.Substring(0, i).Trim()) = part.Substring(i + 1).Trim()
-                Next
-            End Set
-        End Property
     End Class
 
     ''' <summary>Saves a chart (size, colours, titles, areas, legends, series with their points) as XML and loads it
@@ -520,23 +474,11 @@ Namespace System.Windows.Forms.DataVisualization.Charting
             m_chart = chart
         End Sub
 
-        Public Sub Save(fileName As String)
-            Using fs As New FileStream(fileName, FileMode.Create)
-                Save(fs)
-            End Using
-        End Sub
-
         Public Sub Save(stream As Stream)
             Dim doc = ToXml()
             doc.Save(stream)
             stream.Flush()
             If stream.CanSeek Then stream.Seek(0, SeekOrigin.Begin)
-        End Sub
-
-        Public Sub Load(fileName As String)
-            Using fs As New FileStream(fileName, FileMode.Open, FileAccess.Read)
-                Load(fs)
-            End Using
         End Sub
 
         Public Sub Load(stream As Stream)
@@ -586,7 +528,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
             e.SetAttribute("TitleFont", FontText(a.TitleFont))
             e.SetAttribute("Interval", a.Interval.ToString("R", Inv))
             e.SetAttribute("LabelsEnabled", a.LabelStyle.Enabled.ToString())
-            e.SetAttribute("Enabled", a.Enabled.ToString())
             parent.AppendChild(e)
         End Sub
 
@@ -597,7 +538,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
             a.TitleFont = TextFont(e.GetAttribute("TitleFont"), a.TitleFont)
             a.Interval = Double.Parse(e.GetAttribute("Interval"), Inv)
             a.LabelStyle.Enabled = Boolean.Parse(e.GetAttribute("LabelsEnabled"))
-            a.Enabled = Boolean.Parse(e.GetAttribute("Enabled"))
         End Sub
 
         Private Function ToXml() As XmlDocument
@@ -614,7 +554,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
                 e.SetAttribute("Name", t.Name)
                 e.SetAttribute("Text", t.Text)
                 e.SetAttribute("Font", FontText(t.Font))
-                e.SetAttribute("ForeColor", ColorText(t.ForeColor))
                 root.AppendChild(e)
             Next
             For Each a In m_chart.ChartAreas
@@ -624,7 +563,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
                 e.SetAttribute("Enable3D", a.Area3DStyle.Enable3D.ToString())
                 e.SetAttribute("Inclination", a.Area3DStyle.Inclination.ToString(Inv))
                 SetPosition(e, "InnerPlotPosition", a.InnerPlotPosition)
-                SetPosition(e, "Position", a.Position)
                 SaveAxis(doc, e, "AxisX", a.AxisX)
                 SaveAxis(doc, e, "AxisY", a.AxisY)
                 root.AppendChild(e)
@@ -634,7 +572,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
                 e.SetAttribute("Name", l.Name)
                 e.SetAttribute("BackColor", ColorText(l.BackColor))
                 e.SetAttribute("Docking", l.Docking.ToString())
-                e.SetAttribute("Enabled", l.Enabled.ToString())
                 e.SetAttribute("Font", FontText(l.Font))
                 root.AppendChild(e)
             Next
@@ -645,7 +582,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
                 e.SetAttribute("Legend", s.Legend)
                 e.SetAttribute("ChartType", s.ChartType.ToString())
                 e.SetAttribute("IsVisibleInLegend", s.IsVisibleInLegend.ToString())
-                e.SetAttribute("IsValueShownAsLabel", s.IsValueShownAsLabel.ToString())
                 e.SetAttribute("Label", s.Label)
                 e.SetAttribute("ToolTip", s.ToolTip)
                 e.SetAttribute("LegendText", s.LegendText)
@@ -653,14 +589,16 @@ Namespace System.Windows.Forms.DataVisualization.Charting
                 e.SetAttribute("BorderColor", ColorText(s.BorderColor))
                 e.SetAttribute("BorderDashStyle", s.BorderDashStyle.ToString())
                 e.SetAttribute("Color", ColorText(s.Color))
-                e.SetAttribute("CustomProperties", s.CustomProperties)
+                Dim custom = doc.CreateElement("Custom")
+                For Each kv In s.m_custom
+                    custom.SetAttribute(kv.Key, kv.Value)
+                Next
+                e.AppendChild(custom)
                 For Each p In s.Points
                     Dim pe = doc.CreateElement("Point")
                     pe.SetAttribute("X", p.XValue.ToString("R", Inv))
                     pe.SetAttribute("Y", String.Join(" ", p.YValues.Select(Function(v) v.ToString("R", Inv))))
                     pe.SetAttribute("AxisLabel", p.AxisLabel)
-                    pe.SetAttribute("Label", p.Label)
-                    pe.SetAttribute("LegendText", p.LegendText)
                     pe.SetAttribute("Color", ColorText(p.Color))
                     e.AppendChild(pe)
                 Next
@@ -682,7 +620,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
             For Each e As XmlElement In root.SelectNodes("Title")
                 Dim t As New Title(e.GetAttribute("Text")) With {.Name = e.GetAttribute("Name")}
                 t.Font = TextFont(e.GetAttribute("Font"), t.Font)
-                t.ForeColor = TextColor(e.GetAttribute("ForeColor"))
                 m_chart.Titles.Add(t)
             Next
             For Each e As XmlElement In root.SelectNodes("ChartArea")
@@ -691,7 +628,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
                 a.Area3DStyle.Enable3D = Boolean.Parse(e.GetAttribute("Enable3D"))
                 a.Area3DStyle.Inclination = Integer.Parse(e.GetAttribute("Inclination"), Inv)
                 GetPosition(e, "InnerPlotPosition", a.InnerPlotPosition)
-                GetPosition(e, "Position", a.Position)
                 LoadAxis(e, "AxisX", a.AxisX)
                 LoadAxis(e, "AxisY", a.AxisY)
                 m_chart.ChartAreas.Add(a)
@@ -700,7 +636,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
                 Dim l As New Legend(e.GetAttribute("Name"))
                 l.BackColor = TextColor(e.GetAttribute("BackColor"))
                 l.Docking = CType([Enum].Parse(GetType(Docking), e.GetAttribute("Docking")), Docking)
-                l.Enabled = Boolean.Parse(e.GetAttribute("Enabled"))
                 l.Font = TextFont(e.GetAttribute("Font"), l.Font)
                 m_chart.Legends.Add(l)
             Next
@@ -710,7 +645,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
                 s.Legend = e.GetAttribute("Legend")
                 s.ChartType = CType([Enum].Parse(GetType(SeriesChartType), e.GetAttribute("ChartType")), SeriesChartType)
                 s.IsVisibleInLegend = Boolean.Parse(e.GetAttribute("IsVisibleInLegend"))
-                s.IsValueShownAsLabel = Boolean.Parse(e.GetAttribute("IsValueShownAsLabel"))
                 s.Label = e.GetAttribute("Label")
                 s.ToolTip = e.GetAttribute("ToolTip")
                 s.LegendText = e.GetAttribute("LegendText")
@@ -718,13 +652,13 @@ Namespace System.Windows.Forms.DataVisualization.Charting
                 s.BorderColor = TextColor(e.GetAttribute("BorderColor"))
                 s.BorderDashStyle = CType([Enum].Parse(GetType(ChartDashStyle), e.GetAttribute("BorderDashStyle")), ChartDashStyle)
                 s.Color = TextColor(e.GetAttribute("Color"))
-                s.CustomProperties = e.GetAttribute("CustomProperties")
+                For Each a As XmlAttribute In e.SelectSingleNode("Custom").Attributes
+                    s(a.Name) = a.Value
+                Next
                 For Each pe As XmlElement In e.SelectNodes("Point")
                     Dim ys = pe.GetAttribute("Y").Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries).Select(Function(v) Double.Parse(v, Inv)).ToArray()
                     Dim p As New DataPoint(Double.Parse(pe.GetAttribute("X"), Inv), ys)
                     p.AxisLabel = pe.GetAttribute("AxisLabel")
-                    p.Label = pe.GetAttribute("Label")
-                    p.LegendText = pe.GetAttribute("LegendText")
                     p.Color = TextColor(pe.GetAttribute("Color"))
                     s.Points.Add(p)
                 Next
@@ -758,7 +692,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         Public ReadOnly Property Series As SeriesCollection
         Public ReadOnly Property Serializer As ChartSerializer
         Public Property BorderlineDashStyle As ChartDashStyle = ChartDashStyle.NotSet
-        Public Property BorderlineColor As SDColor = SDColor.Gray
 
         Public Property Palette As ChartColorPalette
             Get
@@ -786,18 +719,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         Public Sub SaveImage(imageStream As Stream, format As ChartImageFormat)
             Using bmp = RenderImage()
                 bmp.Save(imageStream, ToImageFormat(format))
-            End Using
-        End Sub
-
-        Public Sub SaveImage(imageFileName As String, format As ImageFormat)
-            Using bmp = RenderImage()
-                bmp.Save(imageFileName, format)
-            End Using
-        End Sub
-
-        Public Sub SaveImage(imageStream As Stream, format As ImageFormat)
-            Using bmp = RenderImage()
-                bmp.Save(imageStream, format)
             End Using
         End Sub
 
@@ -906,7 +827,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
             Return False
         End Function
 
-        Private Shared ReadOnly Keywords As New Regex("#(VALX|VALY|PERCENT|AXISLABEL|LEGENDTEXT|SERIESNAME|SER|TOTAL|INDEX|LABEL)(\{([^}]*)\})?")
+        Private Shared ReadOnly Keywords As New Regex("#(VALX|VALY|PERCENT|AXISLABEL)(\{([^}]*)\})?")
 
         ''' <summary>Replaces the label keywords of text by the values of point index of series s.</summary>
         Friend Shared Function Resolve(text As String, s As Series, index As Integer) As String
@@ -920,12 +841,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
                         Case "VALX" : Return If(point Is Nothing, "", If(point.AxisLabel <> "", point.AxisLabel, point.XValue.ToString(fmt)))
                         Case "VALY" : Return If(point Is Nothing, "", point.Y.ToString(fmt))
                         Case "PERCENT" : Return If(point Is Nothing OrElse total = 0, "", (point.Y / total).ToString(If(fmt = "", "P2", fmt)))
-                        Case "AXISLABEL" : Return If(point Is Nothing, "", point.AxisLabel)
-                        Case "LABEL" : Return If(point Is Nothing, "", point.Label)
-                        Case "LEGENDTEXT" : Return s.LegendText
-                        Case "TOTAL" : Return total.ToString(fmt)
-                        Case "INDEX" : Return index.ToString(CultureInfo.CurrentCulture)
-                        Case Else : Return s.Name
+                        Case Else : Return If(point Is Nothing, "", point.AxisLabel)
                     End Select
                 End Function)
         End Function
@@ -958,8 +874,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
                 If IsPie(s.ChartType) Then
                     For i = 0 To s.Points.Count - 1
                         Dim p = s.Points(i)
-                        Dim text = If(p.LegendText <> "", Resolve(p.LegendText, s, i),
-                                      If(s.LegendText <> "", Resolve(s.LegendText, s, i), If(p.AxisLabel <> "", p.AxisLabel, "Point " & (i + 1))))
+                        Dim text = If(s.LegendText <> "", Resolve(s.LegendText, s, i), If(p.AxisLabel <> "", p.AxisLabel, "Point " & (i + 1)))
                         entries.Add(New KeyValuePair(Of String, SDColor)(text, PointColor(s, i)))
                     Next
                 Else
@@ -976,27 +891,25 @@ Namespace System.Windows.Forms.DataVisualization.Charting
                 g.FillRectangle(b, bounds)
             End Using
             If BorderlineDashStyle <> ChartDashStyle.NotSet Then
-                Using pen As New Pen(BorderlineColor)
-                    g.DrawRectangle(pen, bounds.X, bounds.Y, bounds.Width - 1, bounds.Height - 1)
-                End Using
+                g.DrawRectangle(Pens.Gray, bounds.X, bounds.Y, bounds.Width - 1, bounds.Height - 1)
             End If
             Dim area = Rectangle.Inflate(bounds, -4, -4)
             For Each t In Titles
                 If String.IsNullOrEmpty(t.Text) OrElse area.Height <= 0 OrElse area.Width <= 0 Then Continue For
                 Dim h = CInt(Math.Ceiling(g.MeasureString(t.Text, t.Font, area.Width).Height))
-                Using sf As New StringFormat With {.Alignment = StringAlignment.Center}, br As New SolidBrush(t.ForeColor)
-                    g.DrawString(t.Text, t.Font, br, New RectangleF(area.X, area.Y, area.Width, h), sf)
+                Using sf As New StringFormat With {.Alignment = StringAlignment.Center}
+                    g.DrawString(t.Text, t.Font, Brushes.Black, New RectangleF(area.X, area.Y, area.Width, h), sf)
                 End Using
                 area = New Rectangle(area.X, area.Y + h + 2, area.Width, Math.Max(0, area.Height - h - 2))
             Next
             Dim entries = LegendEntries()
-            If entries.Count > 0 AndAlso Legends.Count > 0 AndAlso Legends(0).Enabled Then area = DrawLegend(g, Legends(0), entries, area)
+            If entries.Count > 0 AndAlso Legends.Count > 0 Then area = DrawLegend(g, Legends(0), entries, area)
             If ChartAreas.Count = 0 OrElse area.Width < 10 OrElse area.Height < 10 Then Exit Sub
             ' Several areas share the room from top to bottom.
             Dim h1 = area.Height \ ChartAreas.Count
             For i = 0 To ChartAreas.Count - 1
                 Dim ca = ChartAreas(i)
-                Dim r = ca.Position.Apply(New Rectangle(area.X, area.Y + i * h1, area.Width, h1))
+                Dim r As New Rectangle(area.X, area.Y + i * h1, area.Width, h1)
                 If Not ca.BackColor.IsEmpty AndAlso ca.BackColor.A > 0 Then
                     Using b As New SolidBrush(ca.BackColor)
                         g.FillRectangle(b, r)
@@ -1061,7 +974,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
                     g.FillRectangle(b, all)
                 End Using
             End If
-            Using br As New SolidBrush(legend.ForeColor), sf As New StringFormat With {.Trimming = StringTrimming.EllipsisCharacter,
+            Using sf As New StringFormat With {.Trimming = StringTrimming.EllipsisCharacter,
                                                                                      .FormatFlags = StringFormatFlags.NoWrap,
                                                                                      .LineAlignment = StringAlignment.Center}
                 For i = 0 To Math.Min(entries.Count, positions.Count) - 1
@@ -1069,7 +982,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
                     Using b As New SolidBrush(entries(i).Value)
                         g.FillRectangle(b, p.X + 2, p.Y + (lineH - sw) \ 2, sw, sw)
                     End Using
-                    g.DrawString(entries(i).Key, font, br, New RectangleF(p.X + sw + 6, p.Y, Math.Max(1, p.Width - sw - 6), lineH), sf)
+                    g.DrawString(entries(i).Key, font, Brushes.Black, New RectangleF(p.X + sw + 6, p.Y, Math.Max(1, p.Width - sw - 6), lineH), sf)
                 Next
             End Using
             Return result
@@ -1115,9 +1028,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
                   font As New Font(FontFamily.GenericSansSerif, 8.0F)
                 For i = 0 To s.Points.Count - 1
                     Dim sweep = CSng(Math.Max(0, s.Points(i).Y) / total * 360)
-                    Dim text = If(s.Label <> "", Resolve(s.Label, s, i),
-                                  If(s.Points(i).Label <> "", Resolve(s.Points(i).Label, s, i),
-                                     If(s.IsValueShownAsLabel, s.Points(i).Y.ToString(CultureInfo.CurrentCulture), s.Points(i).AxisLabel)))
+                    Dim text = If(s.Label <> "", Resolve(s.Label, s, i), s.Points(i).AxisLabel)
                     If sweep > 0 AndAlso text <> "" Then
                         Dim mid = (angle + sweep / 2) * Math.PI / 180
                         Dim dist = side / 2.0 * If(outside, 1.2, 0.6)
@@ -1178,7 +1089,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
             Dim catFont = ca.AxisX.LabelStyle.Font
             Dim valueTexts = ticks.Select(Function(t) t.ToString("#,##0.##", CultureInfo.CurrentCulture)).ToList()
             Dim valueW = CInt(valueTexts.Max(Function(t) g.MeasureString(t, valueFont).Width)) + 4
-            Dim showCats = ca.AxisX.LabelStyle.Enabled AndAlso ca.AxisX.Enabled
+            Dim showCats = ca.AxisX.LabelStyle.Enabled
             Dim xTitle = If(ca.AxisX.Title, ""), yTitle = If(ca.AxisY.Title, "")
             Dim xTitleH = If(xTitle = "", 0, ca.AxisX.TitleFont.Height + 4)
             Dim yTitleH = If(yTitle = "", 0, ca.AxisY.TitleFont.Height + 4)
@@ -1284,7 +1195,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
                                     g.DrawRectangle(pen, rect.X, rect.Y, rect.Width, rect.Height)
                                 End Using
                             End If
-                            Dim text = PointLabel(s, i)
+                            Dim text = Resolve(s.Label, s, i)
                             If text <> "" Then
                                 If horizontal Then
                                     g.DrawString(text, labelFont, Brushes.Black, rect.Right + 2, rect.Y + rect.Height / 2 - labelFont.Height / 2.0F)
@@ -1312,19 +1223,12 @@ Namespace System.Windows.Forms.DataVisualization.Charting
                         End If
                     End Using
                     For i = 0 To pts.Length - 1
-                        Dim text = PointLabel(s, i)
+                        Dim text = Resolve(s.Label, s, i)
                         If text <> "" Then g.DrawString(text, labelFont, Brushes.Black, pts(i).X, pts(i).Y - 4, sfLabel)
                     Next
                 Next
             End Using
         End Sub
-
-        Private Shared Function PointLabel(s As Series, i As Integer) As String
-            If s.Points(i).Label <> "" Then Return Resolve(s.Points(i).Label, s, i)
-            If s.Label <> "" Then Return Resolve(s.Label, s, i)
-            If s.IsValueShownAsLabel Then Return s.Points(i).Y.ToString(CultureInfo.CurrentCulture)
-            Return ""
-        End Function
 
 #End Region
 

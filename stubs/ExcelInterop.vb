@@ -1,7 +1,6 @@
 ' Stand-in for the Excel host program (Microsoft.Office.Interop.Excel): not available here. Workbooks are opened and
-' saved through NuGet NPOI; macros are not run but recorded; PrintOut prints and ExportAsFixedFormat writes a PDF of
-' the visible sheets' cell values as plain text. What it is asked to do (open, run a macro, print, export, quit) is
-' also written in _Application.Journal, one line a call, for whoever tries it.
+' saved through NuGet NPOI; macros are not run; PrintOut prints and ExportAsFixedFormat writes a PDF of the visible
+' sheets' cell values as plain text.
 Imports System.IO
 Imports NPOI.SS.UserModel
 Imports StandIns
@@ -24,35 +23,6 @@ Namespace Microsoft.Office.Interop.Excel
     Public Class _Application
         Public Property Visible As Boolean
         Public ReadOnly Property Workbooks As New Workbooks(Me)
-        ''' <summary>The macro calls Run was asked for: the macro name, then its arguments.</summary>
-        Public ReadOnly Property MacroCalls As New List(Of Object())
-
-        Private Shared ReadOnly s_journal As New List(Of String)
-
-        ''' <summary>
-        ''' The calls of every Excel stand-in of the process, in order: "Open &lt;file&gt;", "Run &lt;macro&gt; &lt;arguments&gt;",
-        ''' "PrintOut &lt;workbook&gt; printer=&lt;name&gt; copies=&lt;n&gt;", "Export &lt;workbook&gt; &lt;file&gt;", "Close &lt;workbook&gt;", "Quit".
-        ''' </summary>
-        Public Shared ReadOnly Property Journal As List(Of String)
-            Get
-                SyncLock s_journal
-                    Return New List(Of String)(s_journal)
-                End SyncLock
-            End Get
-        End Property
-
-        Public Shared Sub ClearJournal()
-            SyncLock s_journal
-                s_journal.Clear()
-            End SyncLock
-        End Sub
-
-        Friend Shared Sub Record(ByVal entry As String)
-            SyncLock s_journal
-                s_journal.Add(entry)
-            End SyncLock
-        End Sub
-
         Public ReadOnly Property ActiveWorkbook As Workbook
             Get
                 Return Workbooks.LastOpened
@@ -65,17 +35,14 @@ Namespace Microsoft.Office.Interop.Excel
             End Get
         End Property
 
-        ''' <summary>Records the call; no macro can run here.</summary>
+        ''' <summary>No macro can run here.</summary>
         Public Function Run(ByVal macro As Object, ParamArray args() As Object) As Object
-            MacroCalls.Add({macro}.Concat(args).ToArray())
-            Record("Run " & CStr(macro) & String.Concat(args.Select(Function(a) " " & Convert.ToString(a))))
             Return Nothing
         End Function
 
         ''' <summary>Closes every workbook without saving.</summary>
         Public Sub Quit()
             Workbooks.CloseAll()
-            Record("Quit")
         End Sub
     End Class
 
@@ -88,8 +55,6 @@ Namespace Microsoft.Office.Interop.Excel
     End Class
 
     Public Class Workbooks
-        Implements IEnumerable
-
         Private ReadOnly m_app As _Application
         Private ReadOnly m_books As New List(Of Workbook)
 
@@ -100,21 +65,13 @@ Namespace Microsoft.Office.Interop.Excel
         Public Function Open(ByVal filename As String) As Workbook
             Dim book As New Workbook(m_app, filename)
             m_books.Add(book)
-            _Application.Record("Open " & filename)
             Return book
         End Function
 
-        ''' <summary>Workbook by 1-based index or by file name.</summary>
+        ''' <summary>Workbook by 1-based index.</summary>
         Default Public ReadOnly Property Item(ByVal index As Object) As Workbook
             Get
-                If TypeOf index Is String Then Return m_books.First(Function(b) String.Equals(b.Name, CStr(index), StringComparison.OrdinalIgnoreCase))
                 Return m_books(CInt(index) - 1)
-            End Get
-        End Property
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return m_books.Count
             End Get
         End Property
 
@@ -133,10 +90,6 @@ Namespace Microsoft.Office.Interop.Excel
                 book.Close(False)
             Next
         End Sub
-
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return m_books.GetEnumerator()
-        End Function
     End Class
 
     Public Class _Workbook
@@ -183,7 +136,6 @@ Namespace Microsoft.Office.Interop.Excel
                             Optional ByVal Preview As Object = Nothing, Optional ByVal ActivePrinter As Object = Nothing)
             Dim printer As String = TryCast(ActivePrinter, String)
             Dim count As Integer = If(IsNumeric(Copies), CInt(Copies), 1)
-            _Application.Record("PrintOut " & Name & " printer=" & printer & " copies=" & count)
             Dim installed As IEnumerable(Of String) = System.Drawing.Printing.PrinterSettings.InstalledPrinters.Cast(Of String)()
             If If(String.IsNullOrEmpty(printer), installed.Any(), installed.Contains(printer)) Then
                 PlainOutput.PrintLines(Name, NpoiBooks.BookLines(Book), printer, count)
@@ -195,14 +147,12 @@ Namespace Microsoft.Office.Interop.Excel
                                        Optional ByVal IncludeDocProperties As Object = Nothing, Optional ByVal IgnorePrintAreas As Object = Nothing,
                                        Optional ByVal From As Object = Nothing, Optional ByVal [To] As Object = Nothing, Optional ByVal OpenAfterPublish As Object = Nothing)
             File.WriteAllBytes(CStr(Filename), PlainOutput.PdfBytes(NpoiBooks.BookLines(Book)))
-            _Application.Record("Export " & Name & " " & CStr(Filename))
         End Sub
 
         ''' <summary>Saves to the file it was opened from when SaveChanges is True.</summary>
         Public Sub Close(Optional ByVal SaveChanges As Object = Nothing)
             If SaveChanges IsNot Nothing AndAlso CBool(SaveChanges) Then NpoiBooks.SaveBook(Book, m_path)
             m_app.Workbooks.Remove(CType(Me, Workbook))
-            _Application.Record("Close " & Name)
         End Sub
     End Class
 
@@ -223,18 +173,10 @@ Namespace Microsoft.Office.Interop.Excel
             m_workbook = workbook
         End Sub
 
-        ''' <summary>Worksheet by 1-based index or by name.</summary>
+        ''' <summary>Worksheet by 1-based index.</summary>
         Default Public ReadOnly Property Item(ByVal index As Object) As Worksheet
             Get
-                Dim book As IWorkbook = m_workbook.Book
-                Dim sheet As ISheet = If(TypeOf index Is String, book.GetSheet(CStr(index)), book.GetSheetAt(CInt(index) - 1))
-                Return New Worksheet(m_workbook, sheet)
-            End Get
-        End Property
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return m_workbook.Book.NumberOfSheets
+                Return New Worksheet(m_workbook, m_workbook.Book.GetSheetAt(CInt(index) - 1))
             End Get
         End Property
 
@@ -245,7 +187,7 @@ Namespace Microsoft.Office.Interop.Excel
         End Function
 
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return Enumerable.Range(1, Count).Select(Function(i) Item(i)).GetEnumerator()
+            Return Enumerable.Range(1, m_workbook.Book.NumberOfSheets).Select(Function(i) Item(i)).GetEnumerator()
         End Function
     End Class
 

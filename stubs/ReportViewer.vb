@@ -39,7 +39,6 @@ Namespace Microsoft.Reporting.WinForms
         Public ReadOnly Property LocalReport As LocalReport
         Public Property ShowToolBar As Boolean = True
         Public Property ZoomMode As ZoomMode
-        Public ReadOnly Property DisplayMode As DisplayMode
 
         Public Property ZoomPercent As Integer
             Get
@@ -60,8 +59,8 @@ Namespace Microsoft.Reporting.WinForms
             m_text.Clear()
         End Sub
 
+        ''' <summary>The plain rendering has one layout.</summary>
         Public Sub SetDisplayMode(ByVal mode As DisplayMode)
-            _DisplayMode = mode
         End Sub
 
         Friend ReadOnly Property PageSettings As PageSettings
@@ -98,7 +97,7 @@ Namespace Microsoft.Reporting.WinForms
         End Property
 
         ''' <summary>The report definition (the .rdlc's Report element), or Nothing when it can't be found.</summary>
-        Public ReadOnly Property Definition As XElement
+        Private ReadOnly Property Definition As XElement
             Get
                 If m_definition Is Nothing AndAlso m_assembly IsNot Nothing AndAlso m_resource <> "" Then
                     Dim name As String = m_assembly.GetManifestResourceNames().FirstOrDefault(
@@ -114,20 +113,18 @@ Namespace Microsoft.Reporting.WinForms
         End Property
 
         ''' <summary>The names of the parameters the definition declares.</summary>
-        Public Function GetParameterNames() As List(Of String)
+        Private Function GetParameterNames() As List(Of String)
             If Definition Is Nothing Then Return New List(Of String)
             Return (From e In Definition.Descendants() Where e.Name.LocalName = "ReportParameter" Select CStr(e.Attribute("Name"))).ToList()
         End Function
 
-        ''' <summary>The definition's data sets: name, then the (field name, data field) pairs.</summary>
-        Public Function GetDataSets() As List(Of KeyValuePair(Of String, List(Of KeyValuePair(Of String, String))))
-            Dim sets As New List(Of KeyValuePair(Of String, List(Of KeyValuePair(Of String, String))))
+        ''' <summary>The definition's data sets: name, then the names of its fields.</summary>
+        Private Function GetDataSets() As List(Of KeyValuePair(Of String, List(Of String)))
+            Dim sets As New List(Of KeyValuePair(Of String, List(Of String)))
             If Definition Is Nothing Then Return sets
             For Each ds As XElement In Definition.Descendants().Where(Function(e) e.Name.LocalName = "DataSet")
-                Dim fields = (From f In ds.Descendants() Where f.Name.LocalName = "Field"
-                              Let data = f.Elements().FirstOrDefault(Function(e) e.Name.LocalName = "DataField")
-                              Select New KeyValuePair(Of String, String)(CStr(f.Attribute("Name")), If(data Is Nothing, CStr(f.Attribute("Name")), data.Value))).ToList()
-                sets.Add(New KeyValuePair(Of String, List(Of KeyValuePair(Of String, String)))(CStr(ds.Attribute("Name")), fields))
+                sets.Add(New KeyValuePair(Of String, List(Of String))(CStr(ds.Attribute("Name")),
+                    (From f In ds.Descendants() Where f.Name.LocalName = "Field" Select CStr(f.Attribute("Name"))).ToList()))
             Next
             Return sets
         End Function
@@ -156,7 +153,7 @@ Namespace Microsoft.Reporting.WinForms
 
         ''' <summary>The plain rendering: report name, parameters, then each data set's rows (each data source's
         ''' rows when there is no definition).</summary>
-        Public Function ToText() As List(Of String)
+        Friend Function ToText() As List(Of String)
             Dim lines As New List(Of String) From {"Report: " & ReportEmbeddedResource}
             If ReportEmbeddedResource <> "" AndAlso Definition Is Nothing Then lines.Add("(report definition not found)")
             lines.AddRange(m_parameters.Select(Function(p) p.Name & " = " & p.Value))
@@ -190,12 +187,12 @@ Namespace Microsoft.Reporting.WinForms
                 End If
                 Dim data As DataTable = PlainOutput.ToTable(source.Value)
                 Dim table As New DataTable(ds.Key)
-                For Each field In ds.Value
-                    table.Columns.Add(field.Key, GetType(Object))
+                For Each field As String In ds.Value
+                    table.Columns.Add(field, GetType(Object))
                 Next
                 For Each row As DataRow In data.Rows
                     If row.RowState = DataRowState.Deleted Then Continue For
-                    table.Rows.Add(ds.Value.Select(Function(f) If(data.Columns.Contains(f.Value), row(f.Value), Nothing)).ToArray())
+                    table.Rows.Add(ds.Value.Select(Function(f) If(data.Columns.Contains(f), row(f), Nothing)).ToArray())
                 Next
                 result.Add(New KeyValuePair(Of String, DataTable)(ds.Key, table))
             Next

@@ -129,23 +129,17 @@ Namespace xlsgen
         End Sub
 
         ''' <summary>Cell by 1-based row and column: ws(r, c) = value.</summary>
-        Default Public Property Item(ByVal row As Integer, ByVal col As Integer) As Object
-            Get
-                Return Label(row, col)
-            End Get
+        Default Public WriteOnly Property Item(ByVal row As Integer, ByVal col As Integer) As Object
             Set(ByVal value As Object)
                 Write(row, col, value)
             End Set
         End Property
 
-        Public Property Label(ByVal row As Integer, ByVal col As Integer) As String
+        Public ReadOnly Property Label(ByVal row As Integer, ByVal col As Integer) As String
             Get
                 Dim r As IRow = m_sheet.GetRow(row - 1)
                 Return If(r Is Nothing, "", NpoiBooks.CellText(r.GetCell(col - 1)))
             End Get
-            Set(ByVal value As String)
-                Write(row, col, If(value, ""))
-            End Set
         End Property
 
         Public WriteOnly Property Number(ByVal row As Integer, ByVal col As Integer) As Integer

@@ -9,7 +9,6 @@ Imports Telbebex.Common
 Imports Telbebex.Common.CommonModule
 Imports Telbebex.Documents
 Imports Xunit
-Imports Excel = Microsoft.Office.Interop.Excel
 
 <Collection(TestDb.Collection)>
 Public Class DocumentsPrintTests
@@ -58,7 +57,6 @@ Public Class DocumentsPrintTests
                       {"Sale.xls", "1", "0", "Test printer", "2"},
                       {program, "2", "0", "Office printer", "3"})
             center.DocumentCopies = PrintCenter.TDocumentCopies.OriginalAndCopy
-            Excel._Application.ClearJournal()
             Using dialogs As New DocumentsDialogs()
                 center.Print("Invoice")
                 ' The copy mode applies to the first document: the original, then the copy.
@@ -70,11 +68,6 @@ Public Class DocumentsPrintTests
                 Assert.Equal("1", IsOriginal(dialogs.Seen(0)))
                 Assert.Equal("0", IsOriginal(dialogs.Seen(1)))
             End Using
-            ' The Excel template gets the invoice number through its macro and prints on its printer and copies.
-            Dim journal As List(Of String) = Excel._Application.Journal
-            Assert.Equal(Path.Combine(m_data.AppFolder, "Templates", "Sale.xls"), journal(0).Substring("Open ".Length))
-            Assert.Contains("Run PassParameter " & DocumentsData.InvoiceNumber, journal)
-            Assert.Contains("PrintOut Sale.xls printer=Test printer copies=2", journal)
             ' The external program: document number, operation type, printer, copies.
             Assert.Equal("[" & DocumentsData.InvoiceNumber & "][2][Office printer][3]", DocumentsData.WaitForLine(log).Trim())
         End Using

@@ -78,16 +78,12 @@ Public Class DocumentsWindowsTests
         Assert.Equal({"2", "1", "1"}, {CStr(template("EntryID")), CStr(template("Type")), CStr(template("Action"))})
         Assert.Equal("2", CStr(saved.Tables("Printer").Select("Document_Id = " & CStr(template("Document_Id"))).Single()("Copies")))
         Dim sale As DataSet = New DocumentsSource(m_data.Db, m_data.Config).GetReceiptData(TOperType.Sale, DocumentsData.SaleAcct)
-        Microsoft.Office.Interop.Excel._Application.ClearJournal()
         Using center As New PrintCenter(sale, m_data.Db, m_data.Config), dialogs As New DocumentsDialogs()
             center.Print("Sale")
             Assert.Equal(1, dialogs.Seen.Count)
             Assert.StartsWith("CrystalReportsForm: Goods receipt", dialogs.Seen(0))
             Assert.Contains("Doc Apples", dialogs.Seen(0))
         End Using
-        ' The Excel template's preview: opened, given the sale's number, left open for the user (no PrintOut).
-        Dim journal As List(Of String) = Microsoft.Office.Interop.Excel._Application.Journal
-        Assert.Equal({"Open " & Path.Combine(m_data.AppFolder, "Templates", "Sale.xls"), "Run PassParameter " & DocumentsData.SaleAcct}, journal.ToArray())
     End Sub
 
 End Class

@@ -307,8 +307,7 @@ Public Class ResultWindowTests
         port = CType(probe.LocalEndpoint, IPEndPoint).Port
         probe.Stop()
         folder = Path.Combine(Path.GetTempPath(), "telbebex-mail-" & Guid.NewGuid().ToString("N"))
-        ' --parent: the sink ends with this test process, even if this process can't stop it
-        Dim info As New ProcessStartInfo("mono", String.Format("""{0}"" --port {1} --dir ""{2}"" --parent {3}", sink, port, folder, Process.GetCurrentProcess().Id)) With {
+        Dim info As New ProcessStartInfo("mono", String.Format("""{0}"" --port {1} --dir ""{2}""", sink, port, folder)) With {
             .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True, .CreateNoWindow = True}
         Dim started As Process = Process.Start(info)
         Dim line As String = started.StandardOutput.ReadLine()

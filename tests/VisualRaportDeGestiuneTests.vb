@@ -159,9 +159,9 @@ Public Class VisualRaportDeGestiuneTests
             Application.DoEvents()
 
             Dim viewer As Microsoft.Reporting.WinForms.ReportViewer = Member(Of Microsoft.Reporting.WinForms.ReportViewer)(form, "m_report")
-            Dim text As String = String.Join(vbLf, viewer.LocalReport.ToText())
+            Dim text As String = viewer.Controls(0).Text
             Assert.Equal("RaportDeGestiune.rdlc", viewer.LocalReport.ReportEmbeddedResource)
-            Assert.NotNull(viewer.LocalReport.Definition)
+            Assert.DoesNotContain("definition not found", text)
             Assert.Contains("[Purchases]", text)
             Assert.Contains("RDG Furnizor", text)
             Assert.Contains("[Sales]", text)
@@ -173,7 +173,7 @@ Public Class VisualRaportDeGestiuneTests
             Member(Of RadioButton)(form, "mrbtn_modificariStoc").Checked = True
             Application.DoEvents()
             Assert.Equal("ProcesVerbalDeModificarePret.rdlc", viewer.LocalReport.ReportEmbeddedResource)
-            text = String.Join(vbLf, viewer.LocalReport.ToText())
+            text = viewer.Controls(0).Text
             Assert.Contains("[AmountChanges]", text)
             Assert.Contains("RDG Mere", text)
             Assert.Matches("RDG Mere\s+25\s", text)
@@ -181,7 +181,7 @@ Public Class VisualRaportDeGestiuneTests
             ' Modificari iesiri: the discounts.
             Member(Of RadioButton)(form, "mrbtn_modificariIesiri").Checked = True
             Application.DoEvents()
-            text = String.Join(vbLf, viewer.LocalReport.ToText())
+            text = viewer.Controls(0).Text
             Assert.Contains("93306", text)
             Assert.DoesNotContain("has not been supplied", text)
 

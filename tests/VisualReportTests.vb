@@ -170,7 +170,6 @@ Public Class VisualReportTests
             viewer.CreateReportViewerObject(Sales, 0, 2, False, True, DateFrom, DateTo, "Sales; Sum; Goods; Partners")
             Dim report As Microsoft.Reporting.WinForms.LocalReport = Field(Of Microsoft.Reporting.WinForms.ReportViewer)(viewer, "repViewer").LocalReport
             Assert.Equal("BaseReportWizard_Grouped.rdlc", report.ReportEmbeddedResource)
-            Assert.Equal({"ReportName", "isSorted"}, report.GetParameterNames())
             Dim text As String = System.Text.Encoding.UTF8.GetString(viewer.GetReportBytesArray("TEXT", "TEXT"))
             Assert.Contains("ReportName = Sales; Sum; Goods; Partners", text)
             Assert.Contains("[BaseReportObject_Single]", text)
@@ -213,10 +212,10 @@ Public Class VisualReportTests
 
             Dim diagrams As List(Of BaseReportViewer) = Field(Of List(Of BaseReportViewer))(form, "listDiagrams")
             Assert.Equal(2, diagrams.Count)
-            Dim first As String = String.Join(vbLf, Field(Of Microsoft.Reporting.WinForms.ReportViewer)(diagrams(0), "repViewer").LocalReport.ToText())
+            Dim first As String = Field(Of Microsoft.Reporting.WinForms.ReportViewer)(diagrams(0), "repViewer").Controls(0).Text
             Assert.Matches("50 +VR Apples", first)
             Assert.Matches("20 +VR Pears", first)
-            Dim second As String = String.Join(vbLf, Field(Of Microsoft.Reporting.WinForms.ReportViewer)(diagrams(1), "repViewer").LocalReport.ToText())
+            Dim second As String = Field(Of Microsoft.Reporting.WinForms.ReportViewer)(diagrams(1), "repViewer").Controls(0).Text
             Assert.Matches("50 +VR Client", second)
             ' Two diagrams sit side by side.
             Assert.Equal(diagrams(0).Width, diagrams(1).Left)

@@ -1,8 +1,8 @@
 ' Stand-in for an SMTP server (none here): a local sink for trying the program's e-mail. It accepts every message
 ' on 127.0.0.1 (port 2525 by default, the SmtpPort of 003's App.config) and saves each as a .eml file (the message as
 ' received: headers, body and MIME attachments) in a folder; it sends nothing on. No TLS, no authentication.
-'   mono stubs/SmtpSink/bin/Debug/SmtpSink.exe [--host 127.0.0.1] [--port 2525] [--dir mail] [--parent PID]
-' Runs until stopped (Ctrl+C), or until the process PID has ended.
+'   mono stubs/SmtpSink/bin/Debug/SmtpSink.exe [--port 2525] [--dir mail]
+' Runs until stopped (Ctrl+C).
 Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
@@ -21,10 +21,8 @@ Namespace StandIns
             Dim host As String = "127.0.0.1", port As Integer = 2525, folder As String = "mail"
             For i As Integer = 0 To args.Length - 2
                 Select Case args(i)
-                    Case "--host" : host = args(i + 1)
                     Case "--port" : port = CInt(args(i + 1))
                     Case "--dir" : folder = args(i + 1)
-                    Case "--parent" : WatchParent(CInt(args(i + 1)))
                 End Select
             Next
             folder = Path.GetFullPath(folder)
@@ -37,22 +35,6 @@ Namespace StandIns
                 Dim worker As New Thread(Sub() Serve(client, folder)) With {.IsBackground = True}
                 worker.Start()
             Loop
-        End Sub
-
-        ''' <summary>Ends the sink once the given process has ended (a test that started it may not get to stop it).</summary>
-        Private Shared Sub WatchParent(ByVal parentId As Integer)
-            Dim watcher As New Thread(Sub()
-                                          Do
-                                              Try
-                                                  If Diagnostics.Process.GetProcessById(parentId).HasExited Then Exit Do
-                                              Catch ex As ArgumentException
-                                                  Exit Do
-                                              End Try
-                                              Thread.Sleep(1000)
-                                          Loop
-                                          Environment.Exit(0)
-                                      End Sub) With {.IsBackground = True}
-            watcher.Start()
         End Sub
 
         Private Shared Sub Serve(ByVal client As TcpClient, ByVal folder As String)
