@@ -1,10 +1,10 @@
 ' Stand-in for the Microsoft Chart Controls (System.Windows.Forms.DataVisualization.Charting): Mono ships that
 ' assembly only as a skeleton whose members throw NotImplementedException (BeginInit, Series.Add, Points.AddY,
 ' DataBindXY, SaveImage, Serializer...). This is a plain working chart with the members the program uses: a control
-' that draws its titles, legend and series (column, bar, line, spline, pie, doughnut; other types as the nearest of
-' these) with GDI+, the colour palettes, the label keywords (#VALX, #VALY, #PERCENT{P2}, #AXISLABEL), custom
-' properties (PieLabelStyle, DoughnutRadius, PointWidth), a serializer that saves and loads a chart (used to clone
-' one) and SaveImage. 3D styles are kept but drawn flat.
+' that draws its titles, legend and series (column, bar, line, spline, pie, doughnut) with GDI+, the colour palettes,
+' the label keywords (#VALX, #VALY, #PERCENT{P2}, #AXISLABEL), custom properties (PieLabelStyle, DoughnutRadius,
+' PointWidth), a serializer that saves and loads a chart (used to clone one) and SaveImage. 3D styles are kept but
+' drawn flat.
 Imports System.Collections.ObjectModel
 Imports System.ComponentModel
 Imports System.Drawing.Drawing2D
@@ -19,41 +19,12 @@ Imports SDColor = System.Drawing.Color
 Namespace System.Windows.Forms.DataVisualization.Charting
 
     Public Enum SeriesChartType
-        Point
-        FastPoint
-        Bubble
         Line
         Spline
-        StepLine
-        FastLine
         Bar
-        StackedBar
-        StackedBar100
         Column
-        StackedColumn
-        StackedColumn100
-        Area
-        SplineArea
-        StackedArea
-        StackedArea100
         Pie
         Doughnut
-        Stock
-        Candlestick
-        Range
-        SplineRange
-        RangeBar
-        RangeColumn
-        Radar
-        Polar
-        ErrorBar
-        BoxPlot
-        Renko
-        ThreeLineBreak
-        Kagi
-        PointAndFigure
-        Funnel
-        Pyramid
     End Enum
 
     Public Enum ChartColorPalette
@@ -74,10 +45,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
 
     Public Enum ChartDashStyle
         NotSet
-        Dash
-        DashDot
-        DashDotDot
-        Dot
         Solid
     End Enum
 
@@ -91,12 +58,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
     Public Enum ChartImageFormat
         Jpeg
         Png
-        Bmp
-        Tiff
-        Gif
-        Emf
-        EmfDual
-        EmfPlus
     End Enum
 
     ''' <summary>An element of a chart; a change asks the chart that holds it to draw again.</summary>
@@ -723,14 +684,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         End Sub
 
         Private Shared Function ToImageFormat(format As ChartImageFormat) As ImageFormat
-            Select Case format
-                Case ChartImageFormat.Jpeg : Return ImageFormat.Jpeg
-                Case ChartImageFormat.Bmp : Return ImageFormat.Bmp
-                Case ChartImageFormat.Tiff : Return ImageFormat.Tiff
-                Case ChartImageFormat.Gif : Return ImageFormat.Gif
-                Case ChartImageFormat.Emf, ChartImageFormat.EmfDual, ChartImageFormat.EmfPlus : Return ImageFormat.Emf
-                Case Else : Return ImageFormat.Png
-            End Select
+            Return If(format = ChartImageFormat.Jpeg, ImageFormat.Jpeg, ImageFormat.Png)
         End Function
 
         Private Function RenderImage() As Bitmap
@@ -808,23 +762,15 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         End Function
 
         Friend Shared Function IsPie(t As SeriesChartType) As Boolean
-            Return t = SeriesChartType.Pie OrElse t = SeriesChartType.Doughnut OrElse t = SeriesChartType.Funnel OrElse t = SeriesChartType.Pyramid
+            Return t = SeriesChartType.Pie OrElse t = SeriesChartType.Doughnut
         End Function
 
         Friend Shared Function IsBar(t As SeriesChartType) As Boolean
-            Return t = SeriesChartType.Bar OrElse t = SeriesChartType.StackedBar OrElse t = SeriesChartType.StackedBar100 OrElse
-                   t = SeriesChartType.RangeBar
+            Return t = SeriesChartType.Bar
         End Function
 
         Friend Shared Function IsLine(t As SeriesChartType) As Boolean
-            Select Case t
-                Case SeriesChartType.Line, SeriesChartType.FastLine, SeriesChartType.StepLine, SeriesChartType.Spline,
-                     SeriesChartType.Area, SeriesChartType.SplineArea, SeriesChartType.StackedArea, SeriesChartType.StackedArea100,
-                     SeriesChartType.Point, SeriesChartType.FastPoint, SeriesChartType.Bubble, SeriesChartType.Radar,
-                     SeriesChartType.Polar, SeriesChartType.SplineRange, SeriesChartType.Range
-                    Return True
-            End Select
-            Return False
+            Return t = SeriesChartType.Line OrElse t = SeriesChartType.Spline
         End Function
 
         Private Shared ReadOnly Keywords As New Regex("#(VALX|VALY|PERCENT|AXISLABEL)(\{([^}]*)\})?")
@@ -1212,11 +1158,11 @@ Namespace System.Windows.Forms.DataVisualization.Charting
                         Function(i) If(horizontal, New PointF(valuePos(s.Points(i).Y), catCenter(i)), New PointF(catCenter(i), valuePos(s.Points(i).Y)))).ToArray()
                     Using pen As New Pen(SeriesColor(s), Math.Max(1, s.BorderWidth)), b As New SolidBrush(SeriesColor(s))
                         pen.LineJoin = LineJoin.Round
-                        If pts.Length = 1 OrElse s.ChartType = SeriesChartType.Point OrElse s.ChartType = SeriesChartType.FastPoint Then
+                        If pts.Length = 1 Then
                             For Each p In pts
                                 g.FillEllipse(b, p.X - 4, p.Y - 4, 8, 8)
                             Next
-                        ElseIf s.ChartType = SeriesChartType.Spline OrElse s.ChartType = SeriesChartType.SplineArea Then
+                        ElseIf s.ChartType = SeriesChartType.Spline Then
                             g.DrawCurve(pen, pts, 0.5F)
                         Else
                             g.DrawLines(pen, pts)
