@@ -122,15 +122,6 @@ Namespace Nomenclatures
         End Sub
 
         ''' <summary>
-        ''' True once Load has run.
-        ''' </summary>
-        Public ReadOnly Property IsLoaded() As Boolean
-            Get
-                Return m_dataSet IsNot Nothing
-            End Get
-        End Property
-
-        ''' <summary>
         ''' Loads again with the same choices (after an edit) and makes the item with this ID the
         ''' current one.
         ''' </summary>
