@@ -1,6 +1,6 @@
-' What the user does with a result window (jobs R102, R104, R106-R111): print preview, e-mail to the local SMTP sink
-' (stubs/SmtpSink) and the task-pane commands, each handing the selected rows to its framework delegate. The result
-' is a query on the test database; dialogs are answered by a timer, so nothing waits for a user.
+' What the user does with a result window (jobs R99, R102, R104, R106-R111): column layout, print preview, e-mail to
+' the local SMTP sink (stubs/SmtpSink) and the task-pane commands, each handing the selected rows to its framework
+' delegate. The result is a query on the test database; dialogs are answered by a timer, so nothing waits for a user.
 Imports System.Diagnostics
 Imports System.IO
 Imports System.Net
@@ -216,6 +216,42 @@ Public Class ResultWindowTests
         Assert.Equal(TOperType.Sales, result.OperType)
         Assert.Equal({1001, 1002}, result.ResultTable.Rows.Cast(Of ImportOperationRow)().Select(Function(r) r.DocNumber).OrderBy(Function(n) n).ToArray())
         Assert.Equal({3, 4}, result.ResultTable.Rows.Cast(Of ImportOperationRow)().Select(Function(r) r.PartnerID).OrderBy(Function(n) n).ToArray())
+    End Sub
+
+#End Region
+
+#Region "Layout and docking"
+
+    ''' <summary>A column header dragged onto another's (the grid's own mouse handlers), a width and the layout frame's
+    ''' check boxes, saved (R99), come back when the report is opened again.</summary>
+    <Fact>
+    Public Sub LayoutComesBackOnReopening()
+        Dim file As String = ControlState.FullPath("Report_9606.Dat")
+        If IO.File.Exists(file) Then IO.File.Delete(file)
+        Dim reorder As String = Dictionary.GetResource("strReorderColumns")
+        Try
+            InWindow(NewConfig(), {},
+                     Sub(window)
+                         CType(Find(window, reorder), CheckBox).Checked = True
+                         CType(Find(window, "chbHideZeroValues"), CheckBox).Checked = True
+                         Dim g As DataGridView = Grid(window)
+                         g.Columns("Qtty").Width = 123
+                         For Each pair In {({"OnMouseDown", "Acct"}), ({"OnMouseClick", "GoodName"})}
+                             Dim header As Rectangle = g.GetCellDisplayRectangle(g.Columns(pair(1)).Index, -1, False)
+                             GetType(Control).GetMethod(pair(0), BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(g, {New MouseEventArgs(MouseButtons.Left, 1, header.X + 5, header.Y + 5, 0)})
+                         Next
+                         Click(window, "llSaveColumnsState")
+                     End Sub)
+            InWindow(NewConfig(), {},
+                     Sub(window)
+                         Assert.True(CType(Find(window, reorder), CheckBox).Checked)
+                         Assert.True(CType(Find(window, "chbHideZeroValues"), CheckBox).Checked)
+                         Assert.Equal(123, Grid(window).Columns("Qtty").Width)
+                         Assert.Equal("Acct", Grid(window).Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).First().Name)
+                     End Sub)
+        Finally
+            IO.File.Delete(file)
+        End Try
     End Sub
 
 #End Region

@@ -9,7 +9,7 @@ Namespace Controls
     ''' radio buttons; selection of combo boxes (checked items of a MICheckedComboBox); Visible of a
     ''' task pane; and the Tag of any control when it holds a serializable value (the result window
     ''' keeps column widths and order there). Entries are keyed by control name, so a later Restore
-    ''' may pass only some of the controls.
+    ''' may pass only some of the controls; see KeyOf for a control without a name.
     ''' </summary>
     Public NotInheritable Class ControlState
 
@@ -53,7 +53,10 @@ Namespace Controls
                     Dim index As Integer = 0
                     For Each item As Object In controls
                         Dim ctrl As Control = TryCast(item, Control)
-                        If ctrl IsNot Nothing Then state(KeyOf(ctrl, index)) = CaptureState(ctrl)
+                        If ctrl IsNot Nothing Then
+                            state(KeyOf(controls, index, True)) = CaptureState(ctrl)
+                            state(KeyOf(controls, index, False)) = state(KeyOf(controls, index, True))
+                        End If
                         index += 1
                     Next
                 End If
@@ -79,7 +82,7 @@ Namespace Controls
             For Each item As Object In controls
                 Dim ctrl As Control = TryCast(item, Control)
                 If ctrl IsNot Nothing Then
-                    Dim entry As Hashtable = TryCast(state(KeyOf(ctrl, index)), Hashtable)
+                    Dim entry As Hashtable = TryCast(state(KeyOf(controls, index, True)), Hashtable)
                     If entry IsNot Nothing Then
                         Try
                             ApplyState(ctrl, entry)
@@ -92,9 +95,19 @@ Namespace Controls
             Next
         End Sub
 
-        Private Shared Function KeyOf(ByVal ctrl As Control, ByVal index As Integer) As String
-            If Not String.IsNullOrEmpty(ctrl.Name) Then Return ctrl.Name
-            Return ctrl.GetType().Name & "#" & index.ToString()
+        ''' <summary>
+        ''' The control's name (byName) or else its type and how many controls of that type come before
+        ''' it in the call. Save writes both, so a control named only after Restore ran (the result
+        ''' window's check boxes) finds its entry too.
+        ''' </summary>
+        Private Shared Function KeyOf(ByVal controls() As Object, ByVal index As Integer, ByVal byName As Boolean) As String
+            Dim ctrl As Control = DirectCast(controls(index), Control)
+            If byName AndAlso Not String.IsNullOrEmpty(ctrl.Name) Then Return ctrl.Name
+            Dim count As Integer = 0
+            For i As Integer = 0 To index - 1
+                If controls(i) IsNot Nothing AndAlso controls(i).GetType() Is ctrl.GetType() Then count += 1
+            Next
+            Return ctrl.GetType().Name & "#" & count.ToString()
         End Function
 
         Private Shared Function ReadFile(ByVal file As String) As Hashtable

@@ -27,6 +27,11 @@ Namespace Controls
         Private m_IsActiveLinkColumns As Boolean
         Private m_BoldFont As Font
         Private m_LinkFont As Font
+        ''' <summary>
+        ''' The column whose header the last press went down on, else Nothing (also for a press on the
+        ''' header's last 4 pixels, where Mono resizes the column).
+        ''' </summary>
+        Private m_PressedColumn As DataGridViewColumn
 
         Public Sub New()
             MyBase.New()
@@ -202,6 +207,36 @@ Namespace Controls
                 Return
             End Try
             m_LinkCellClicked.Invoke(linkColumn, id)
+        End Sub
+
+        Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
+            Dim hit As HitTestInfo = HitTest(e.X, e.Y)
+            m_PressedColumn = If(hit.Type = DataGridViewHitTestType.ColumnHeader AndAlso e.X < GetCellDisplayRectangle(hit.ColumnIndex, -1, False).Right - 4,
+                                 Columns(hit.ColumnIndex), Nothing)
+            MyBase.OnMouseDown(e)
+        End Sub
+
+        ''' <summary>
+        ''' Mono keeps AllowUserToOrderColumns but moves no column: a column header dropped on another
+        ''' column's header takes that column's place, and the drop sorts nothing.
+        ''' Mono renumbers the columns by DisplayIndex after each change, a tie coming out in either
+        ''' order, so each column in turn is put last (Mono takes an index past the last one).
+        ''' </summary>
+        Protected Overrides Sub OnMouseClick(ByVal e As MouseEventArgs)
+            Dim target As HitTestInfo = HitTest(e.X, e.Y)
+            If AllowUserToOrderColumns AndAlso m_PressedColumn IsNot Nothing AndAlso target.Type = DataGridViewHitTestType.ColumnHeader AndAlso
+               target.ColumnIndex <> m_PressedColumn.Index Then
+                Dim order As List(Of DataGridViewColumn) = Columns.Cast(Of DataGridViewColumn)().OrderBy(Function(c) c.DisplayIndex).ToList()
+                Dim place As Integer = order.IndexOf(Columns(target.ColumnIndex))
+                order.Remove(m_PressedColumn)
+                order.Insert(place, m_PressedColumn)
+                For Each column As DataGridViewColumn In order
+                    column.DisplayIndex = Columns.Count
+                Next
+                Invalidate()
+            Else
+                MyBase.OnMouseClick(e)
+            End If
         End Sub
 
         Protected Overrides Sub Dispose(ByVal disposing As Boolean)

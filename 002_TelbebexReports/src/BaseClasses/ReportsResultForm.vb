@@ -228,7 +228,7 @@ Public Class ReportsResultForm
             If MiDataGridViewer1.Grid.Columns.Contains("noresult") Then
                 Exit Try
             End If
-            If MiDataGridViewer1.Grid.Columns.GetColumnCount(DataGridViewElementStates.None) > 0 Then
+            If MiDataGridViewer1.Grid.Columns.Count > 0 Then
                 Dim openWithCollection As Hashtable = New Hashtable()
                 For Each column As DataGridViewColumn In MiDataGridViewer1.Grid.Columns
                     ' The first width seen for each DataPropertyName wins. Duplicates are skipped
@@ -2085,7 +2085,6 @@ Public Class ReportsResultForm
     End Sub
 
     Private Sub LoadColumnsState()
-        Dim DisplayIndex As Integer = 0
         Dim WidthIndex As Integer
         'ArrayList of structure or object
         Dim arrList As ArrayList
@@ -2103,11 +2102,11 @@ Public Class ReportsResultForm
         End If
         If arrList IsNot Nothing Then
             For Each OneColumn As String In arrList
-                ' Saved names that are no longer in the grid are skipped without using up a
-                ' display index.
+                ' Saved names that are no longer in the grid are skipped. Each saved column is put
+                ' last in turn: Mono renumbers the columns after each DisplayIndex change, a tie
+                ' coming out in either order, and takes an index past the last one.
                 If MiDataGridViewer1.Grid.Columns.Contains(OneColumn) Then
-                    MiDataGridViewer1.Grid.Columns(OneColumn).DisplayIndex = DisplayIndex
-                    DisplayIndex += 1
+                    MiDataGridViewer1.Grid.Columns(OneColumn).DisplayIndex = MiDataGridViewer1.Grid.Columns.Count
                 End If
             Next
         End If
