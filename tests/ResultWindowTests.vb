@@ -1,4 +1,4 @@
-' What the user does with a result window (jobs R99, R102, R104, R106-R111): column layout, print preview, e-mail to
+' What the user does with a result window (jobs R99, R102-R111): column layout, docking, print preview, export, e-mail to
 ' the local SMTP sink (stubs/SmtpSink) and the task-pane commands, each handing the selected rows to its framework
 ' delegate. The result is a query on the test database; dialogs are answered by a timer, so nothing waits for a user.
 Imports System.Diagnostics
@@ -251,6 +251,32 @@ Public Class ResultWindowTests
                      End Sub)
         Finally
             IO.File.Delete(file)
+        End Try
+    End Sub
+
+    ''' <summary>Dock (R105) of a result the launcher replays: the window goes into the main window as it was loaded.</summary>
+    <Fact>
+    Public Sub DockingKeepsTheLoadedWindow()
+        Dim main As New Form() With {.IsMdiContainer = True, .ShowInTaskbar = False}
+        main.Show()
+        Dim db As Telbebex.Data.Database = TestDb.Open()
+        Dim launcher As New ReportsLauncher(db, db, NewConfig())
+        launcher.ReportQueue.Enqueue(New ReportElement With {.ID = "9606", .Name = "Sales result", .SQL = ResultSql})
+        ErrorReport.LastError = Nothing
+        Dim timer As Timer = Answer(Of ReportsResultForm)(
+            Sub(window)
+                Dim bar As ToolBar = CType(Find(window, "MiDataGridViewer1"), MIDataGridViewer).ReportToolBar
+                GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(bar, {New ToolBarButtonClickEventArgs(bar.Buttons(3))})
+            End Sub)
+        Try
+            launcher.LaunchReport(0)
+            Dim docked As Form = Assert.Single(main.MdiChildren)
+            Assert.Null(ErrorReport.LastError)
+            Assert.Equal(5, CType(Find(docked, "MiDataGridViewer1"), MIDataGridViewer).TaskPane.TaskFrames.Count)
+            Assert.Equal(4, CType(Grid(docked).DataSource, DataView).Count)      ' three rows and the totals
+        Finally
+            timer.Dispose()
+            main.Dispose()
         End Try
     End Sub
 

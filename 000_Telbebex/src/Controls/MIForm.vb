@@ -7,8 +7,26 @@ Namespace Controls
     Public Class MIForm
         Inherits Telbebex.Resources.MILocalizableForm
 
+        ''' <summary>True once Load was raised for the present showing.</summary>
+        Private m_Loaded As Boolean
+
         Public Sub New()
             MyBase.New()
+        End Sub
+
+        ''' <summary>
+        ''' Raises Load once a showing, as .NET does: Mono raises it each time the window is created
+        ''' again (a window docked into the main window, a dialog hidden and shown again).
+        ''' </summary>
+        Protected Overrides Sub OnLoad(ByVal e As EventArgs)
+            If m_Loaded Then Return
+            m_Loaded = True
+            MyBase.OnLoad(e)
+        End Sub
+
+        Protected Overrides Sub OnFormClosed(ByVal e As FormClosedEventArgs)
+            m_Loaded = False
+            MyBase.OnFormClosed(e)
         End Sub
 
         ''' <summary>
