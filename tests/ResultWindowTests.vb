@@ -301,6 +301,7 @@ Public Class ResultWindowTests
                              Dim rows As List(Of String()) = ResultExportTests.ReadBack(file)
                              Assert.True(rows.Any(Function(r) r.Contains("Apples")), extension & " has no Apples row")
                              Assert.True(rows.Any(Function(r) r.Contains("Plums")), extension & " has no Plums row")
+                             Assert.False(rows.Any(Function(r) r.Contains("OperTypeInvisible")), extension & " holds a hidden column")
                              ' header, three rows, totals: no empty row (Mono's grid shows one more, bound to nothing)
                              If extension = ".csv" OrElse extension = ".html" OrElse extension = ".ods" Then Assert.Equal(5, rows.Count)
                          Next

@@ -41,16 +41,15 @@ Partial Public Class ExportReport
 
     Private Shared Sub Init()
         Try
-            ' Counts every column, hidden ones included, in collection order. The Word and text
-            ' exports therefore differ from the Excel export, which keeps visible columns in
-            ' display order.
-            m_ColCount = m_ExportDataGridView.Columns.Count
+            ' The visible columns in display order, as the Excel export keeps them.
+            columnsListByDisplayIndex = m_ExportDataGridView.Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).ToList()
+            m_ColCount = columnsListByDisplayIndex.Count
             ReDim m_ColHeaders(0 To m_ColCount - 1)
             m_DataView = CType(m_ExportDataGridView.DataSource, DataView)
             ReDim m_RowContent(0 To m_DataView.Count - 1)
             For columnIndex As Integer = 0 To m_ColCount - 1
                 'Get Alignment
-                Select Case m_ExportDataGridView.Columns(columnIndex).DefaultCellStyle.Alignment
+                Select Case columnsListByDisplayIndex(columnIndex).DefaultCellStyle.Alignment
                     Case DataGridViewContentAlignment.MiddleLeft
                         m_alignment = 1
                     Case DataGridViewContentAlignment.MiddleCenter
@@ -59,7 +58,7 @@ Partial Public Class ExportReport
                         m_alignment = 4
                 End Select
 
-                m_ColHeaders(columnIndex) = m_ExportDataGridView.Columns(columnIndex).HeaderText
+                m_ColHeaders(columnIndex) = columnsListByDisplayIndex(columnIndex).HeaderText
             Next
 
         Catch ex As Exception
@@ -609,9 +608,6 @@ Partial Public Class ExportReport
             Doc = Word.Documents.Add
             SelectedRange = Doc.Range
 
-            ' When the table has an IsTotal column, the grid's last column by index is left out.
-            ' That drops IsTotal only when it is the last column.
-            If m_DataView.Table.Columns.Contains("IsTotal") Then m_ColCount -= 1
             TableObject = Doc.Tables.Add(SelectedRange, m_DataView.Count - 1, m_ColCount - 1)
 
             With TableObject
@@ -633,9 +629,9 @@ Partial Public Class ExportReport
                 For rowIndex = 0 To m_DataView.Count - 1
                     For Col = 0 To m_ColCount - 1
                         If Col = m_ColCount - 1 Then
-                            strValues = strValues & m_DataView(rowIndex)(m_ExportDataGridView.Columns(Col).DataPropertyName)
+                            strValues = strValues & m_DataView(rowIndex)(columnsListByDisplayIndex(Col).DataPropertyName)
                         Else
-                            strValues = strValues & m_DataView(rowIndex)(m_ExportDataGridView.Columns(Col).DataPropertyName) & vbTab
+                            strValues = strValues & m_DataView(rowIndex)(columnsListByDisplayIndex(Col).DataPropertyName) & vbTab
                         End If
                     Next
                     strValues += vbCrLf
@@ -747,10 +743,6 @@ Partial Public Class ExportReport
             Init()
 
 
-            ' Same rule as the other exports: with IsTotal present, the last grid column by index
-            ' is not written.
-            If m_DataView.Table.Columns.Contains("IsTotal") Then m_ColCount -= 1
-
             ' Each column takes 20 characters plus a "|", and each line starts with one more "|".
             ' Example: 3 columns give a 63-character rule and then "|", 64 in all, matching a data
             ' line.
@@ -778,8 +770,8 @@ Partial Public Class ExportReport
                         R.Write("|")
                     End If
 
-                    If Not IsDBNull(m_DataView(rowIndex)(m_ExportDataGridView.Columns(columnIndex).DataPropertyName)) Then
-                        str = CStr(m_DataView(rowIndex)(m_ExportDataGridView.Columns(columnIndex).DataPropertyName))
+                    If Not IsDBNull(m_DataView(rowIndex)(columnsListByDisplayIndex(columnIndex).DataPropertyName)) Then
+                        str = CStr(m_DataView(rowIndex)(columnsListByDisplayIndex(columnIndex).DataPropertyName))
                     Else
                         ' Nulls become a single space so the cell is still padded to width.
                         str = " "
