@@ -37,6 +37,8 @@ Public Module Program
         Delegates.GetMDIParent = Function() main
         Delegates.CreateOperationFromReportResult = Sub(result) Call New OperationWindow(main, CType(result, Telbebex.Reports.ReportsResultStructure)).Show()
         SetMDITempStatusWithColor = AddressOf main.SetStatus
+        ' An exception of a window's handler is reported as the menu's are (Mono closes every window otherwise).
+        AddHandler Application.ThreadException, Sub(sender, e) Telbebex.Controls.ErrorReport.ShowError(e.Exception, "MainForm", "")
         Application.Run(main)
     End Sub
 
