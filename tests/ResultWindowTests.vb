@@ -1,6 +1,6 @@
-' What the user does with a result window (jobs R102, R104, R106-R111): print preview, e-mail to the local SMTP sink
-' (stubs/SmtpSink) and the task-pane commands, each handing the selected rows to its framework delegate. The result
-' is a query on the test database; dialogs are answered by a timer, so nothing waits for a user.
+' What the user does with a result window (jobs R99, R102-R111): column layout, docking, print preview, export, e-mail to
+' the local SMTP sink (stubs/SmtpSink) and the task-pane commands, each handing the selected rows to its framework
+' delegate. The result is a query on the test database; dialogs are answered by a timer, so nothing waits for a user.
 Imports System.Diagnostics
 Imports System.IO
 Imports System.Net
@@ -220,6 +220,68 @@ Public Class ResultWindowTests
 
 #End Region
 
+#Region "Layout and docking"
+
+    ''' <summary>A column header dragged onto another's (the grid's own mouse handlers), a width and the layout frame's
+    ''' check boxes, saved (R99), come back when the report is opened again.</summary>
+    <Fact>
+    Public Sub LayoutComesBackOnReopening()
+        Dim file As String = ControlState.FullPath("Report_9606.Dat")
+        If IO.File.Exists(file) Then IO.File.Delete(file)
+        Dim reorder As String = Dictionary.GetResource("strReorderColumns")
+        Try
+            InWindow(NewConfig(), {},
+                     Sub(window)
+                         CType(Find(window, reorder), CheckBox).Checked = True
+                         CType(Find(window, "chbHideZeroValues"), CheckBox).Checked = True
+                         Dim g As DataGridView = Grid(window)
+                         g.Columns("Qtty").Width = 123
+                         For Each pair In {({"OnMouseDown", "Acct"}), ({"OnMouseClick", "GoodName"})}
+                             Dim header As Rectangle = g.GetCellDisplayRectangle(g.Columns(pair(1)).Index, -1, False)
+                             GetType(Control).GetMethod(pair(0), BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(g, {New MouseEventArgs(MouseButtons.Left, 1, header.X + 5, header.Y + 5, 0)})
+                         Next
+                         Click(window, "llSaveColumnsState")
+                     End Sub)
+            InWindow(NewConfig(), {},
+                     Sub(window)
+                         Assert.True(CType(Find(window, reorder), CheckBox).Checked)
+                         Assert.True(CType(Find(window, "chbHideZeroValues"), CheckBox).Checked)
+                         Assert.Equal(123, Grid(window).Columns("Qtty").Width)
+                         Assert.Equal("Acct", Grid(window).Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).First().Name)
+                     End Sub)
+        Finally
+            IO.File.Delete(file)
+        End Try
+    End Sub
+
+    ''' <summary>Dock (R105) of a result the launcher replays: the window goes into the main window as it was loaded.</summary>
+    <Fact>
+    Public Sub DockingKeepsTheLoadedWindow()
+        Dim main As New Form() With {.IsMdiContainer = True, .ShowInTaskbar = False}
+        main.Show()
+        Dim db As Telbebex.Data.Database = TestDb.Open()
+        Dim launcher As New ReportsLauncher(db, db, NewConfig())
+        launcher.ReportQueue.Enqueue(New ReportElement With {.ID = "9606", .Name = "Sales result", .SQL = ResultSql})
+        ErrorReport.LastError = Nothing
+        Dim timer As Timer = Answer(Of ReportsResultForm)(
+            Sub(window)
+                Dim bar As ToolBar = CType(Find(window, "MiDataGridViewer1"), MIDataGridViewer).ReportToolBar
+                GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(bar, {New ToolBarButtonClickEventArgs(bar.Buttons(3))})
+            End Sub)
+        Try
+            launcher.LaunchReport(0)
+            Dim docked As Form = Assert.Single(main.MdiChildren)
+            Assert.Null(ErrorReport.LastError)
+            Assert.Equal(5, CType(Find(docked, "MiDataGridViewer1"), MIDataGridViewer).TaskPane.TaskFrames.Count)
+            Assert.Equal(4, CType(Grid(docked).DataSource, DataView).Count)      ' three rows and the totals
+        Finally
+            timer.Dispose()
+            main.Dispose()
+        End Try
+    End Sub
+
+#End Region
+
 #Region "Export"
 
     <Fact>
@@ -239,6 +301,7 @@ Public Class ResultWindowTests
                              Dim rows As List(Of String()) = ResultExportTests.ReadBack(file)
                              Assert.True(rows.Any(Function(r) r.Contains("Apples")), extension & " has no Apples row")
                              Assert.True(rows.Any(Function(r) r.Contains("Plums")), extension & " has no Plums row")
+                             Assert.False(rows.Any(Function(r) r.Contains("OperTypeInvisible")), extension & " holds a hidden column")
                              ' header, three rows, totals: no empty row (Mono's grid shows one more, bound to nothing)
                              If extension = ".csv" OrElse extension = ".html" OrElse extension = ".ods" Then Assert.Equal(5, rows.Count)
                          Next
