@@ -90,4 +90,30 @@ Public Class DocumentsWindowsTests
         Assert.Equal({"Open " & Path.Combine(m_data.AppFolder, "Templates", "Sale.xls"), "Run PassParameter " & DocumentsData.SaleAcct}, journal.ToArray())
     End Sub
 
+    ''' <summary>Copies typed in the printer grid and Tab pressed on through its empty row (Mono's grid adds such
+    ''' rows to the data), then Save: no printer row without a printer is saved.</summary>
+    <Fact>
+    Public Sub PrinterRowsPassedThroughAreNotSaved()
+        Using dialogs As New DocumentsDialogs(
+            Sub(form)
+                If Not TypeOf form Is PrintController Then Return
+                Dim printers As DataGridView = Find(Of DataGridView)(form, "dgPrinters")
+                printers.CurrentCell = printers.Rows(0).Cells("clnCopies")
+                printers.BeginEdit(True)
+                printers.EditingControl.Text = "3"
+                For Each key As Keys In {Keys.Tab, Keys.Tab}
+                    GetType(DataGridView).GetMethod("ProcessTabKey", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(printers, {key})
+                Next
+                Find(Of Button)(form, "btnSave").PerformClick()
+            End Sub)
+            Using settings As New PrintController(m_data.Db, m_data.Config)
+                settings.ShowDialog()
+            End Using
+        End Using
+        Dim saved As New DataSet()
+        saved.ReadXml(Path.Combine(m_data.DataFolder, "PrintCenterConfigBG.xml"))
+        Assert.Equal(1, saved.Tables("Printer").Select("Copies = 3").Length)
+        Assert.Empty(saved.Tables("Printer").Select("Path IS NULL"))
+    End Sub
+
 End Class

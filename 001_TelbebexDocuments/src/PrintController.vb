@@ -300,6 +300,7 @@ Public Class PrintController
         ' a click on a button does not end it).
         sourceDocuments.EndEdit()
         sourcePrinters.EndEdit()
+        ClearUnfilledRows()
         printCenter.Save()
         ' Cleared before closing so the Closing handler does not warn about losing settings that
         ' were just saved.
@@ -327,6 +328,7 @@ Public Class PrintController
     Private Sub btnApply_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnApply.Click
         sourceDocuments.EndEdit()
         sourcePrinters.EndEdit()
+        ClearUnfilledRows()
         printCenter.Save()
         btnApply.Enabled = False
     End Sub
@@ -490,6 +492,21 @@ Public Class PrintController
                 CType(row.DataBoundItem, DataRowView).Delete()
             End If
         Next
+    End Sub
+
+    ''' <summary>
+    ''' Takes the rows the user never filled (a document without a file, a printer row without a printer)
+    ''' out of the data before it is saved: Mono's grid adds its empty row to the data when the user only
+    ''' passes through it (Tab, a click), and such a row can't be read back or printed to.
+    ''' </summary>
+    Private Sub ClearUnfilledRows()
+        With printCenter.ConfigurationDataSet
+            For Each row As DataRow In .Tables("Printer").Select("Path IS NULL").Concat(.Tables("Document").Select("FilePath IS NULL"))
+                row.Delete()
+            Next
+        End With
+        sourceDocuments.ResetBindings(False)
+        sourcePrinters.ResetBindings(False)
     End Sub
 
 #End Region
