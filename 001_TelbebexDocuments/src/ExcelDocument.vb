@@ -204,10 +204,10 @@ Public Class ExcelDocument : Implements IDisposable
         'Changed for email
         If printAndSendEmail = PrintAndSendEmail.Print OrElse printAndSendEmail = PrintAndSendEmail.PrintAndSendByEmail Then
 
-            ' Prints the workbook opened here, as the PDF export below does (the first workbook of
-            ' an attached Excel may be another one). Missing From and To values print all pages.
-            ' This call is outside any Try, so a failure propagates before the culture is restored.
-            CType(m_xlsWbk, Excel._Workbook).PrintOut(System.Reflection.Missing.Value, _
+            ' Prints the first workbook in the application's collection, while the PDF export
+            ' below uses m_xlsWbk. Missing From and To values print all pages. This call is
+            ' outside any Try, so a failure propagates before the culture is restored.
+            CType(CType(m_xlsApp, Excel._Application).Workbooks.Item(1), Excel._Workbook).PrintOut(System.Reflection.Missing.Value, _
                                                            System.Reflection.Missing.Value, _
                                                            copies, _
                                                            System.Reflection.Missing.Value, _

@@ -74,13 +74,14 @@ Public Class ExternalApplication
                 Else
                     docNO = m_dsSource.Tables("OperationHeader").Rows(0)("ReceiptNo").ToString.Trim
                 End If
-                ' The argument order is fixed: document number, OperType, printer, copies, for
-                ' example "1001" 2 "Office A" 2. The document number and the printer are quoted,
-                ' as either may hold spaces. The process is started without waiting for it.
+                ' The argument order is fixed: document number, OperType, quoted printer,
+                ' copies, for example 1001 2 "Office A" 2. Only the printer is quoted, so the
+                ' first two values must not contain spaces. The process is started without
+                ' waiting for it.
                 With info
                     .FileName = m_filePath
                     ' 1. document's InvoiceNo field
-                    .Arguments = ControlChars.Quote & docNO & ControlChars.Quote & " "
+                    .Arguments = docNO & " "
                     ' 2. Document' OperType
                     .Arguments &= m_dsSource.Tables("OperationHeader").Rows(0)("OperType").ToString.Trim & " "
                     ' 3. printerName

@@ -320,10 +320,14 @@ Public Class PrintCenter
     End Sub
 
     ''' <summary>
-    ''' Each call starts with its own mode, so a send-only run that ended in None_Exit does not stop
-    ''' later calls on this instance.
+    ''' Once a send-only run has switched the mode to None_Exit, every later Print call on this
+    ''' instance returns here without doing anything, because the check comes before the new mode is
+    ''' assigned.
     ''' </summary>
     Sub Print(ByVal entryKey As String, Optional ByVal PrintAndSendEmail As Commonmodule.PrintAndSendEmail = Commonmodule.PrintAndSendEmail.None)
+        If m_printAndSendEmail = Commonmodule.PrintAndSendEmail.None_Exit Then
+            Exit Sub
+        End If
         m_printAndSendEmail = PrintAndSendEmail
         ' An unknown key gives -1, which matches no Document rows, so nothing is printed.
         m_entryID = GetEntryID(entryKey)
@@ -1226,16 +1230,10 @@ Public Class PrintCenter
 
     Private Function GetOperationAcct() As String
         Dim Opacct As String = String.Empty
-        ' The USA layout has DocumentHeader (DocNumber) in place of OperationHeader.
-        If Not dsSource.Tables.Contains("OperationHeader") OrElse dsSource.Tables("OperationHeader").Rows.Count = 0 Then
-            If dsSource.Tables.Contains("DocumentHeader") AndAlso dsSource.Tables("DocumentHeader").Rows.Count > 0 Then
-                Opacct = dsSource.Tables("DocumentHeader").Rows(0).Item("DocNumber").ToString.Trim
-            End If
-            Return Opacct
-        End If
         Select Case m_entryID
             ' These entries are numbered by invoice, all others by receipt. The result is empty
-            ' when the column is missing or blank (row 0 of OperationHeader, checked above).
+            ' when the column is missing or blank. Both branches assume OperationHeader exists and
+            ' has a row 0.
             Case 19, 20, 21, 26, 30 'print invoice in satic part wrehouse  'print reseve invoice 
                 If dsSource.Tables("OperationHeader").Columns.Contains("InvoiceNo") Then
                     If dsSource.Tables("OperationHeader").Rows(0).Item("InvoiceNo").ToString.Trim <> String.Empty Then
@@ -1254,12 +1252,11 @@ Public Class PrintCenter
 
     Private Sub SetEmailProperties()
         Dim monthCode As String = String.Empty
-        Dim acct As Long
-        If Long.TryParse(GetOperationAcct(), acct) Then
-            ' The account number is padded to ten digits, so "123" becomes " 0000000123" and
-            ' entry 2 then gives "Sale 0000000123.pdf". Without a numeric document number the
-            ' suffix is empty and the result is "Sale.pdf".
-            monthCode = " " & Format(acct, "0000000000")
+        If dsSource.Tables.Contains("OperationHeader") Then
+            ' The account number must convert to a Long. It is padded to ten digits, so "123"
+            ' becomes " 0000000123" and entry 2 then gives "Sale 0000000123.pdf". Without an
+            ' OperationHeader table the suffix is empty and the result is "Sale.pdf".
+            monthCode = " " & Format(CLng(GetOperationAcct()), "0000000000")
         End If
         EmailProperties.IsMessageBox = False
         ' Entry IDs not listed keep whatever file name and subject EmailProperties already held.

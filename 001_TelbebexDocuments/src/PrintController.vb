@@ -133,7 +133,7 @@ Public Class PrintController
             Case Keys.Enter
                 btnSave_Click(sender, e)
             Case Keys.Escape
-                Me.Close()
+                PrintCenterForm_Closing(sender, New System.ComponentModel.CancelEventArgs())
         End Select
     End Sub
 
