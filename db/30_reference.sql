@@ -32,4 +32,8 @@ INSERT INTO vatgroups (ID, Name, Code, VATValue) VALUES
   (2, 'VAT 9%', 'B', 9),
   (3, 'VAT 0%', 'C', 0);
 
+-- The lot of operations and stock without a lot (LotID 0, the schema's default); the documents' SQL joins it.
+SET SESSION sql_mode = CONCAT(@@SESSION.sql_mode, ',NO_AUTO_VALUE_ON_ZERO');
+INSERT INTO lots (ID) VALUES (0);
+
 INSERT INTO partners (ID, Code, Company, Company2, City, GroupID) VALUES (1, '1', 'Retail customer', 'Retail customer', 'Sofia', 1);

@@ -929,8 +929,8 @@ Public Class DocumentsSource
                     GetOperationName(operType) & _
                     " AS OperationName," & _
                     " vatgroups.VATValue AS VATPercent, vatgroups.Code AS VATCode" & _
-                    " FROM operations o LEFT JOIN lots l ON o.LotID = l.ID, goods g, currencies crn, vatgroups" & _
-                    " WHERE g.TaxGroup = vatgroups.ID AND o.GoodID = g.ID" & _
+                    " FROM operations o, goods g, lots l, currencies crn, vatgroups" & _
+                    " WHERE g.TaxGroup = vatgroups.ID AND o.GoodID = g.ID AND o.LotID = l.ID" & _
                     " AND o.CurrencyID = crn.ID AND " & GetOperTypeStatement("o", operType, False) & _
                     " AND o.Acct IN (" & parameterStatement & ")" & _
                     " GROUP BY " & calcPrice & _
@@ -980,9 +980,9 @@ Public Class DocumentsSource
                 " o.Note AS [Note], o.OperType AS OperType, " & _
                 GetOperationName(operType) & _
                 " AS OperationName," & _
-                " vatgroups.VATValue AS VATPercent, vatgroups.Code AS VATCode FROM operations o LEFT JOIN lots l ON o.LotID = l.ID, goods g," & _
+                " vatgroups.VATValue AS VATPercent, vatgroups.Code AS VATCode FROM operations o, goods g, lots l," & _
                 " currencies crn, vatgroups WHERE o.SrcDocID IN (0, 1) AND g.TaxGroup = vatgroups.ID" & _
-                " AND o.GoodID = g.ID AND o.CurrencyID = crn.ID AND " & _
+                " AND o.GoodID = g.ID AND o.LotID = l.ID AND o.CurrencyID = crn.ID AND " & _
                 GetOperTypeStatement("o", operType, False) & _
                 " AND o.Acct IN (" & parameterStatement & ") ORDER BY o.ID ASC", afterStartOffset)
         Else
@@ -1004,8 +1004,8 @@ Public Class DocumentsSource
                 "o.Note AS [Note], o.OperType AS OperType, " & _
                 GetOperationName(operType) & _
                 " AS OperationName, " & _
-                "vatgroups.VATValue AS VATPercent, vatgroups.Code AS VATCode FROM operations o LEFT JOIN lots l ON o.LotID = l.ID, goods g, currencies crn, vatgroups " & _
-                "WHERE g.TaxGroup = vatgroups.ID AND o.GoodID = g.ID AND o.CurrencyID = crn.ID AND " & _
+                "vatgroups.VATValue AS VATPercent, vatgroups.Code AS VATCode FROM operations o, goods g, lots l, currencies crn, vatgroups " & _
+                "WHERE g.TaxGroup = vatgroups.ID AND o.GoodID = g.ID AND o.LotID = l.ID AND o.CurrencyID = crn.ID AND " & _
                 GetOperTypeStatement("o", operType, False) & _
                 " AND o.Acct IN (" & parameterStatement & ") ORDER BY o.ID ASC", qttyCriteria)
         End If
@@ -1040,8 +1040,8 @@ Public Class DocumentsSource
             GetOperationName(operType) & _
             " AS OperationName," & _
             " vatgroups.VATValue AS VATPercent, vatgroups.Code AS VATCode " & _
-            "FROM operations o LEFT JOIN lots l ON o.LotID = l.ID, goods g, currencies crn, vatgroups WHERE g.TaxGroup = vatgroups.ID " & _
-            "AND o.GoodID = g.ID AND o.CurrencyID = crn.ID " & _
+            "FROM operations o, goods g, lots l, currencies crn, vatgroups WHERE g.TaxGroup = vatgroups.ID " & _
+            "AND o.GoodID = g.ID AND o.LotID = l.ID AND o.CurrencyID = crn.ID " & _
             "AND " & GetOperTypeStatement("o", operType, False) & " AND o.Acct IN (" & parameterStatement & ") " & _
             "GROUP BY o.PriceIn, o.PriceOut, o.VatOut, o.Discount, l.SerialNo, l.EndDate, " & _
             "l.ProductionDate, l.Location, o.Sign, " & _
