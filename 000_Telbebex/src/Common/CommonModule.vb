@@ -56,7 +56,6 @@ Namespace Common
         Private m_ApplicationDataPath As String
         Private m_DpiX As Single
         Private m_DpiY As Single
-        Private m_BusyCount As Integer
         Private m_HelpProvider As HelpProvider
 
         Private Sub TraceStatus(ByVal text As String, ByVal color As Color)
@@ -66,22 +65,17 @@ Namespace Common
 #Region "Busy, DoEvents, help, screen"
 
         ''' <summary>
-        ''' Shows (True) or ends (False) the wait cursor. Calls may nest: the cursor returns after as
-        ''' many False as there were True.
+        ''' Shows the wait cursor for the work in hand (True) or the default cursor (False). The wait
+        ''' cursor ends when the message loop is next idle, as .NET does by itself (Mono keeps it).
         ''' </summary>
         Public Sub Busy(ByVal isBusy As Boolean)
-            If isBusy Then
-                m_BusyCount += 1
-            ElseIf m_BusyCount > 0 Then
-                m_BusyCount -= 1
-            End If
-            Dim wait As Boolean = m_BusyCount > 0
-            Try
-                Application.UseWaitCursor = wait
-                Cursor.Current = If(wait, Cursors.WaitCursor, Cursors.Default)
-            Catch ex As Exception
-                Trace.WriteLine(ex.Message, "Busy")
-            End Try
+            Cursor.Current = If(isBusy, Cursors.WaitCursor, Cursors.Default)
+            RemoveHandler Application.Idle, AddressOf BusyEnded
+            If isBusy Then AddHandler Application.Idle, AddressOf BusyEnded
+        End Sub
+
+        Private Sub BusyEnded(ByVal sender As Object, ByVal e As EventArgs)
+            Busy(False)
         End Sub
 
         Public Sub DoEvents()
