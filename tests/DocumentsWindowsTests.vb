@@ -90,30 +90,44 @@ Public Class DocumentsWindowsTests
         Assert.Equal({"Open " & Path.Combine(m_data.AppFolder, "Templates", "Sale.xls"), "Run PassParameter " & DocumentsData.SaleAcct}, journal.ToArray())
     End Sub
 
-    ''' <summary>Copies typed in the printer grid and Tab pressed on through its empty row (Mono's grid adds such
-    ''' rows to the data), then Save: no printer row without a printer is saved.</summary>
+    ''' <summary>Copies typed in the printer grid and Tab pressed on through its empty row, then the documents' empty row
+    ''' chosen and left (Mono's grids add such rows to the data and the printers grid's list empties under its
+    ''' current row), then Save: only the filled rows are saved.</summary>
     <Fact>
-    Public Sub PrinterRowsPassedThroughAreNotSaved()
+    Public Sub RowsPassedThroughAreNotSaved()
+        Dim failure As Exception = Nothing
         Using dialogs As New DocumentsDialogs(
             Sub(form)
                 If Not TypeOf form Is PrintController Then Return
                 Dim printers As DataGridView = Find(Of DataGridView)(form, "dgPrinters")
+                Dim documents As DataGridView = Find(Of DataGridView)(form, "dgDocuments")
                 printers.CurrentCell = printers.Rows(0).Cells("clnCopies")
                 printers.BeginEdit(True)
                 printers.EditingControl.Text = "3"
-                For Each key As Keys In {Keys.Tab, Keys.Tab}
-                    GetType(DataGridView).GetMethod("ProcessTabKey", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(printers, {key})
-                Next
+                Try
+                    For Each key As Keys In {Keys.Tab, Keys.Tab}
+                        GetType(DataGridView).GetMethod("ProcessTabKey", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(printers, {key})
+                    Next
+                    documents.CurrentCell = documents.Rows(documents.NewRowIndex).Cells("clnAction")
+                    documents.CurrentCell = documents.Rows(0).Cells("clnAction")
+                Catch ex As Exception
+                    ' Recorded, and the window let close without its question.
+                    failure = ex
+                    Find(Of Button)(form, "btnApply").Enabled = False
+                    Return
+                End Try
                 Find(Of Button)(form, "btnSave").PerformClick()
             End Sub)
             Using settings As New PrintController(m_data.Db, m_data.Config)
                 settings.ShowDialog()
             End Using
         End Using
+        Assert.Null(failure)
         Dim saved As New DataSet()
         saved.ReadXml(Path.Combine(m_data.DataFolder, "PrintCenterConfigBG.xml"))
         Assert.Equal(1, saved.Tables("Printer").Select("Copies = 3").Length)
         Assert.Empty(saved.Tables("Printer").Select("Path IS NULL"))
+        Assert.Empty(saved.Tables("Document").Select("FilePath IS NULL"))
     End Sub
 
 End Class

@@ -216,6 +216,14 @@ Public Class PrintController
         End If
     End Sub
 
+    ''' <summary>
+    ''' The printers grid is put on its first row before it is given another document's printers: Mono's
+    ''' grid keeps its row for a list that becomes empty (the documents' new row) and throws on it.
+    ''' </summary>
+    Private Sub sourceDocuments_CurrentChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles sourceDocuments.CurrentChanged
+        If sourcePrinters.Count > 0 Then sourcePrinters.Position = 0
+    End Sub
+
     Private Sub dgPrinters_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgPrinters.EditingControlShowing
         ' Събитие за активиране на промяната на броят копия.
         If suppressEvents Then Exit Sub
