@@ -130,4 +130,28 @@ Public Class DocumentsWindowsTests
         Assert.Empty(saved.Tables("Document").Select("FilePath IS NULL"))
     End Sub
 
+    ''' <summary>Default chosen on a document below the entry's first (Mono kept that row for the default's shorter list
+    ''' and threw "list position").</summary>
+    <Fact>
+    Public Sub DefaultChosenOnALaterDocument()
+        Dim failure As Exception = Nothing
+        Using dialogs As New DocumentsDialogs(
+            Sub(form)
+                If Not TypeOf form Is PrintController Then Return
+                Dim documents As DataGridView = Find(Of DataGridView)(form, "dgDocuments")
+                Try
+                    documents.CurrentCell = documents.Rows(documents.NewRowIndex).Cells("clnAction")
+                    Find(Of Button)(form, "btnDefault").PerformClick()
+                Catch ex As Exception
+                    failure = ex
+                End Try
+                Find(Of Button)(form, "btnApply").Enabled = False
+            End Sub)
+            Using settings As New PrintController(m_data.Db, m_data.Config)
+                settings.ShowDialog()
+            End Using
+        End Using
+        Assert.Null(failure)
+    End Sub
+
 End Class

@@ -345,6 +345,10 @@ Public Class PrintController
         ' Every grid handler returns early while this is set, so they do not run against
         ' half-rebound sources.
         suppressEvents = True
+        ' Mono keeps a source's row when its list is replaced and throws for a row past the new list's
+        ' end, so the documents (and with them the printers) go to their first row, which each default
+        ' entry has.
+        sourceDocuments.Position = 0
 
         sourceOperations.SuspendBinding()
         sourceDocuments.SuspendBinding()
