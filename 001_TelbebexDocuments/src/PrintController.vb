@@ -133,7 +133,7 @@ Public Class PrintController
             Case Keys.Enter
                 btnSave_Click(sender, e)
             Case Keys.Escape
-                Me.Close()
+                PrintCenterForm_Closing(sender, New System.ComponentModel.CancelEventArgs())
         End Select
     End Sub
 
@@ -214,6 +214,14 @@ Public Class PrintController
                 End If
             End If
         End If
+    End Sub
+
+    ''' <summary>
+    ''' The printers grid is put on its first row before it is given another document's printers: Mono's
+    ''' grid keeps its row for a list that becomes empty (the documents' new row) and throws on it.
+    ''' </summary>
+    Private Sub sourceDocuments_CurrentChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles sourceDocuments.CurrentChanged
+        If sourcePrinters.Count > 0 Then sourcePrinters.Position = 0
     End Sub
 
     Private Sub dgPrinters_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgPrinters.EditingControlShowing
@@ -300,6 +308,7 @@ Public Class PrintController
         ' a click on a button does not end it).
         sourceDocuments.EndEdit()
         sourcePrinters.EndEdit()
+        ClearUnfilledRows()
         printCenter.Save()
         ' Cleared before closing so the Closing handler does not warn about losing settings that
         ' were just saved.
@@ -327,6 +336,7 @@ Public Class PrintController
     Private Sub btnApply_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnApply.Click
         sourceDocuments.EndEdit()
         sourcePrinters.EndEdit()
+        ClearUnfilledRows()
         printCenter.Save()
         btnApply.Enabled = False
     End Sub
@@ -335,6 +345,10 @@ Public Class PrintController
         ' Every grid handler returns early while this is set, so they do not run against
         ' half-rebound sources.
         suppressEvents = True
+        ' Mono keeps a source's row when its list is replaced and throws for a row past the new list's
+        ' end, so the documents (and with them the printers) go to their first row, which each default
+        ' entry has.
+        sourceDocuments.Position = 0
 
         sourceOperations.SuspendBinding()
         sourceDocuments.SuspendBinding()
@@ -490,6 +504,21 @@ Public Class PrintController
                 CType(row.DataBoundItem, DataRowView).Delete()
             End If
         Next
+    End Sub
+
+    ''' <summary>
+    ''' Takes the rows the user never filled (a document without a file, a printer row without a printer)
+    ''' out of the data before it is saved: Mono's grid adds its empty row to the data when the user only
+    ''' passes through it (Tab, a click), and such a row can't be read back or printed to.
+    ''' </summary>
+    Private Sub ClearUnfilledRows()
+        With printCenter.ConfigurationDataSet
+            For Each row As DataRow In .Tables("Printer").Select("Path IS NULL").Concat(.Tables("Document").Select("FilePath IS NULL"))
+                row.Delete()
+            Next
+        End With
+        sourceDocuments.ResetBindings(False)
+        sourcePrinters.ResetBindings(False)
     End Sub
 
 #End Region
