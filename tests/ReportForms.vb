@@ -198,12 +198,13 @@ Public Class ReportFormsTests
         Assert.NotEmpty(run.Rows())
     End Sub
 
-    ' The VAT column of sales and of deliveries: header and total from ColumnMapping.xml. The dialog's lists
-    ' are owner-drawn (OwnerDrawVariable): MIComboBox draws the chosen value's text.
+    ' The VAT column of sales and of deliveries: header and total from ColumnMapping.xml (VATIn1 is the per-unit
+    ' VAT of the line reports, so it has no total). The dialog's lists are owner-drawn (OwnerDrawVariable):
+    ' MIComboBox draws the chosen value's text.
     <Theory>
     <InlineData(ReportType.GeneralOperationsReportSellsByPartners, "VAT1", "VAT sum", 7.2)>
-    <InlineData(ReportType.GeneralOperationsReportDeliveriesByPartners, "VATIn1", "VAT", 8.2)>
-    Public Sub GeneralOperationsByPartners(reportId As ReportType, column As String, header As String, total As Double)
+    <InlineData(ReportType.GeneralOperationsReportDeliveriesByPartners, "VATIn1", "VAT", Nothing)>
+    Public Sub GeneralOperationsByPartners(reportId As ReportType, column As String, header As String, total As Object)
         Dim config = ReportFormDriver.NewConfig()
         Dim headerText As String = Nothing
         Dim inked As Boolean
@@ -220,7 +221,11 @@ Public Class ReportFormsTests
             Sub(resultForm) headerText = ReportFormDriver.Box(Of MIDataGridViewer)(resultForm, "MiDataGridViewer1").Grid.Columns(column).HeaderText)
         Assert.True(inked)
         Assert.Equal(header, headerText)
-        Assert.Equal(total, CDbl(run.Totals()(column)), 6)
+        If total Is Nothing Then
+            Assert.True(IsDBNull(run.Totals()(column)))
+        Else
+            Assert.Equal(CDbl(total), CDbl(run.Totals()(column)), 6)
+        End If
     End Sub
 
     <Fact>
