@@ -242,6 +242,26 @@ Public Class ReportFormsTests
         Assert.NotEmpty(run.Rows())
     End Sub
 
+    ' Payment due dates by operation: the list's text is matched with the start of the operation type's name
+    ' (operationtype.EN LIKE 'text%'), so each entry but All begins its type's name; the deliveries' entry lists
+    ' the delivery 9101 (due 38, paid).
+    <Fact>
+    Public Sub PaymentDueDatesOfTheDeliveries()
+        Dim config = ReportFormDriver.NewConfig()
+        Dim texts As New List(Of String)
+        Dim run = ReportFormDriver.RunForm(New PaymentsDates_Form(ReportsData.Db(), ReportsData.Db(), config), CType(321, ReportType),
+            Sub(f)
+                Dim combo = ReportFormDriver.Box(Of MIComboBox)(f, "cmbOperation")
+                texts.AddRange(combo.Items.Cast(Of String)().Skip(1))
+                combo.SelectedIndex = 1
+            End Sub)
+        Dim row As DataRow = Assert.Single(run.Rows())
+        Assert.Equal(9101, CInt(row("Acct")))
+        Assert.Equal(38.0, CDbl(row("DUEDOC")))
+        Assert.Equal(0.0, CDbl(row("Remaining")))
+        Assert.All(texts, Sub(text) Assert.True(CInt(ReportsData.Db().ExecuteScalar("SELECT COUNT(*) FROM operationtype WHERE EN LIKE ?", text & "%")) > 0, text))
+    End Sub
+
     ' §1.7 dialogs chosen by a constructor flag.
     <Theory>
     <InlineData(False)>
