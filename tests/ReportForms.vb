@@ -315,6 +315,32 @@ Public Class ReportFormsTests
         Assert.Equal(9113, result.DocumentNumber)
     End Sub
 
+    ' From the start's menu the consignment flow offers only Create operation (its rows carry goods but no operation
+    ' type, which the other commands read), the consignments due (partners and sums) no command.
+    <Fact>
+    Public Sub ConsignmentFlowAndDueFromTheMenuOfferOnlyWhatTheirRowsServe()
+        Dim names As String() = {"llEditOperation", "llReprintOperation", "llCreateOperationFromSelection", "lblConsignation", "llCreatePayment"}
+        Dim offered As New Dictionary(Of String, String())
+        Using main As New Telbebex.App.MainForm(ReportsData.Db(), ReportFormDriver.NewConfig())
+            For Each report As String In {"Consignment flow", "Consignments due"}
+                Dim item As ToolStripMenuItem = Nothing
+                Dim items As ToolStripItemCollection = main.MainMenuStrip.Items
+                For Each text As String In {"&Reports", "Other reports", report}
+                    item = items.OfType(Of ToolStripMenuItem)().First(Function(i) i.Text = text)
+                    items = item.DropDownItems
+                Next
+                Dim driver As New ReportFormDriver(inspect:=Sub(window)
+                                                                Dim pane = ReportFormDriver.Box(Of MIDataGridViewer)(window, "MiDataGridViewer1").TaskPane
+                                                                offered(report) = names.Where(Function(n) pane.Controls.Find(n, True).Length > 0).ToArray()
+                                                            End Sub)
+                driver.Run(AddressOf item.PerformClick)
+                Assert.NotEmpty(driver.Rows())
+            Next
+        End Using
+        Assert.Equal({"llCreateOperationFromSelection"}, offered("Consignment flow"))
+        Assert.Empty(offered("Consignments due"))
+    End Sub
+
     ' §1.8 single-purpose dialogs: every one opens, runs and shows its grid without an error.
     <Theory>
     <InlineData("AdvancePaymentReport")>
