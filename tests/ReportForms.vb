@@ -198,12 +198,13 @@ Public Class ReportFormsTests
         Assert.NotEmpty(run.Rows())
     End Sub
 
-    ' The VAT column of sales and of deliveries: header and total from ColumnMapping.xml. The dialog's lists
-    ' are owner-drawn (OwnerDrawVariable): MIComboBox draws the chosen value's text.
+    ' The VAT column of sales and of deliveries: header and total from ColumnMapping.xml (VATIn1 is the per-unit
+    ' VAT of the line reports, so it has no total). The dialog's lists are owner-drawn (OwnerDrawVariable):
+    ' MIComboBox draws the chosen value's text.
     <Theory>
     <InlineData(ReportType.GeneralOperationsReportSellsByPartners, "VAT1", "VAT sum", 7.2)>
-    <InlineData(ReportType.GeneralOperationsReportDeliveriesByPartners, "VATIn1", "VAT", 8.2)>
-    Public Sub GeneralOperationsByPartners(reportId As ReportType, column As String, header As String, total As Double)
+    <InlineData(ReportType.GeneralOperationsReportDeliveriesByPartners, "VATIn1", "VAT", Nothing)>
+    Public Sub GeneralOperationsByPartners(reportId As ReportType, column As String, header As String, total As Object)
         Dim config = ReportFormDriver.NewConfig()
         Dim headerText As String = Nothing
         Dim inked As Boolean
@@ -220,7 +221,11 @@ Public Class ReportFormsTests
             Sub(resultForm) headerText = ReportFormDriver.Box(Of MIDataGridViewer)(resultForm, "MiDataGridViewer1").Grid.Columns(column).HeaderText)
         Assert.True(inked)
         Assert.Equal(header, headerText)
-        Assert.Equal(total, CDbl(run.Totals()(column)), 6)
+        If total Is Nothing Then
+            Assert.True(IsDBNull(run.Totals()(column)))
+        Else
+            Assert.Equal(CDbl(total), CDbl(run.Totals()(column)), 6)
+        End If
     End Sub
 
     <Fact>
@@ -235,6 +240,26 @@ Public Class ReportFormsTests
         Dim config = ReportFormDriver.NewConfig()
         Dim run = ReportFormDriver.RunForm(New PaymentsReport_Form(ReportsData.Db(), ReportsData.Db(), config), ReportType.PaymentsReport_PaymentsByDocuments)
         Assert.NotEmpty(run.Rows())
+    End Sub
+
+    ' Payment due dates by operation: the list's text is matched with the start of the operation type's name
+    ' (operationtype.EN LIKE 'text%'), so each entry but All begins its type's name; the deliveries' entry lists
+    ' the delivery 9101 (due 38, paid).
+    <Fact>
+    Public Sub PaymentDueDatesOfTheDeliveries()
+        Dim config = ReportFormDriver.NewConfig()
+        Dim texts As New List(Of String)
+        Dim run = ReportFormDriver.RunForm(New PaymentsDates_Form(ReportsData.Db(), ReportsData.Db(), config), CType(321, ReportType),
+            Sub(f)
+                Dim combo = ReportFormDriver.Box(Of MIComboBox)(f, "cmbOperation")
+                texts.AddRange(combo.Items.Cast(Of String)().Skip(1))
+                combo.SelectedIndex = 1
+            End Sub)
+        Dim row As DataRow = Assert.Single(run.Rows())
+        Assert.Equal(9101, CInt(row("Acct")))
+        Assert.Equal(38.0, CDbl(row("DUEDOC")))
+        Assert.Equal(0.0, CDbl(row("Remaining")))
+        Assert.All(texts, Sub(text) Assert.True(CInt(ReportsData.Db().ExecuteScalar("SELECT COUNT(*) FROM operationtype WHERE EN LIKE ?", text & "%")) > 0, text))
     End Sub
 
     ' §1.7 dialogs chosen by a constructor flag.
@@ -288,6 +313,32 @@ Public Class ReportFormsTests
         Dim result As ReportsResultStructure = Assert.Single(handed)
         Assert.Equal(ReportResultsCommands.OpenConsignation, result.CommandID)
         Assert.Equal(9113, result.DocumentNumber)
+    End Sub
+
+    ' From the start's menu the consignment flow offers only Create operation (its rows carry goods but no operation
+    ' type, which the other commands read), the consignments due (partners and sums) no command.
+    <Fact>
+    Public Sub ConsignmentFlowAndDueFromTheMenuOfferOnlyWhatTheirRowsServe()
+        Dim names As String() = {"llEditOperation", "llReprintOperation", "llCreateOperationFromSelection", "lblConsignation", "llCreatePayment"}
+        Dim offered As New Dictionary(Of String, String())
+        Using main As New Telbebex.App.MainForm(ReportsData.Db(), ReportFormDriver.NewConfig())
+            For Each report As String In {"Consignment flow", "Consignments due"}
+                Dim item As ToolStripMenuItem = Nothing
+                Dim items As ToolStripItemCollection = main.MainMenuStrip.Items
+                For Each text As String In {"&Reports", "Other reports", report}
+                    item = items.OfType(Of ToolStripMenuItem)().First(Function(i) i.Text = text)
+                    items = item.DropDownItems
+                Next
+                Dim driver As New ReportFormDriver(inspect:=Sub(window)
+                                                                Dim pane = ReportFormDriver.Box(Of MIDataGridViewer)(window, "MiDataGridViewer1").TaskPane
+                                                                offered(report) = names.Where(Function(n) pane.Controls.Find(n, True).Length > 0).ToArray()
+                                                            End Sub)
+                driver.Run(AddressOf item.PerformClick)
+                Assert.NotEmpty(driver.Rows())
+            Next
+        End Using
+        Assert.Equal({"llCreateOperationFromSelection"}, offered("Consignment flow"))
+        Assert.Empty(offered("Consignments due"))
     End Sub
 
     ' §1.8 single-purpose dialogs: every one opens, runs and shows its grid without an error.
