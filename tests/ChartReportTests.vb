@@ -104,10 +104,10 @@ Public Class ChartReportTests
 
     ''' <summary>
     ''' Opens the window as an MDI child for the active user, picks the report of the caption, lets setUp choose the
-    ''' filters, presses Create and waits until every chart is drawn. Returns the four charts' points as
-    ''' "label=value" lists.
+    ''' filters, presses Create and waits until every chart is drawn, then runs drawn when given. Returns the four
+    ''' charts' points as "label=value" lists.
     ''' </summary>
-    Private Shared Function Run(caption As String, setUp As Action(Of ChartReport)) As List(Of String())
+    Private Shared Function Run(caption As String, setUp As Action(Of ChartReport), Optional drawn As Action(Of ChartReport) = Nothing) As List(Of String())
         Dim database As Telbebex.Data.Database = Db()
         Dim config As New Telbebex.Setup.Configuration(database)
         config.ActiveUserID = 1
@@ -136,6 +136,7 @@ Public Class ChartReportTests
                 End If
                 If (DateTime.Now - started).TotalSeconds > 60 Then Throw New TimeoutException("the charts were not drawn")
             Loop
+            If drawn IsNot Nothing Then drawn(form)
             Dim result As New List(Of String())
             For Each chart As Charting.Chart In Member(Of Charting.Chart())(form, "chartControls")
                 result.Add(chart.Series(0).Points.Select(Function(p) p.AxisLabel & "=" & p.YValues(0).ToString(Globalization.CultureInfo.InvariantCulture)).ToArray())
@@ -239,6 +240,41 @@ Public Class ChartReportTests
                      {"Chart Alpha Ltd=41"},
                      {"2036-07-02=35", "2036-07-04=6"},
                      {"Chart Shop North=35", "Chart Shop South=6"})
+    End Sub
+
+    <Fact>
+    Public Sub PrintPutsTheChartsOnFourPagesEachTimeTheDocumentIsRendered()
+        ' The preview renders the document and its Print button renders it once more: both start with the first chart.
+        Dim pages As New List(Of Integer)
+        Dim failure As Exception = Nothing
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick, Sub()
+                                   Dim dialog = Application.OpenForms.OfType(Of Telbebex.Controls.MIPrintPreviewDialog)().FirstOrDefault()
+                                   If dialog Is Nothing OrElse Not dialog.Visible Then Return
+                                   timer.Stop()
+                                   Try
+                                       For render = 1 To 2
+                                           Dim controller As New Drawing.Printing.PreviewPrintController()
+                                           dialog.Document.PrintController = controller
+                                           dialog.Document.Print()
+                                           pages.Add(controller.GetPreviewPageInfo().Length)
+                                       Next
+                                   Catch ex As Exception
+                                       failure = ex
+                                   End Try
+                                   dialog.Close()
+                               End Sub
+        timer.Start()
+        Try
+            Run("Sales", Sub(f)
+                         End Sub,
+                Sub(f) GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(
+                           f.Controls.Find("btnPrint", True).Single(), {EventArgs.Empty}))
+        Finally
+            timer.Dispose()
+        End Try
+        Assert.Null(failure)
+        Assert.Equal({4, 4}, pages)
     End Sub
 
     ''' <summary>The captions listed for a user, each checked against the definition its item points at.</summary>

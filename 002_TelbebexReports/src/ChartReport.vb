@@ -679,13 +679,15 @@ Partial Public Class ChartReport
 
     Private Sub ButtonPrint_Click(sender As Object, e As EventArgs)
 
-        ' downloadingChartIndex doubles as the page counter while printing. It is reset before the
-        ' preview and again after it, so each render of the document starts with Chart1.
+        ' downloadingChartIndex doubles as the page counter while printing. It is reset around the preview
+        ' and whenever the document begins a render (the preview's and its Print button's), so each
+        ' render of the document starts with Chart1.
         downloadingChartIndex = 0
         Dim doc As New Printing.PrintDocument()
         'Set the Page Orientation
         doc.DefaultPageSettings.Landscape = isLandscape
         AddHandler doc.PrintPage, AddressOf PreparePrintPage
+        AddHandler doc.BeginPrint, Sub() downloadingChartIndex = 0
 
         Dim previewDialog As New MIPrintPreviewDialog()
         previewDialog.Document = doc
