@@ -304,6 +304,15 @@ Public Class ResultWindowTests
                              Assert.False(rows.Any(Function(r) r.Contains("OperTypeInvisible")), extension & " holds a hidden column")
                              ' header, three rows, totals: no empty row (Mono's grid shows one more, bound to nothing)
                              If extension = ".csv" OrElse extension = ".html" OrElse extension = ".ods" Then Assert.Equal(5, rows.Count)
+                             If extension.StartsWith(".xls") Then
+                                 ' the grid's columns take their data's types, so quantities and prices are number cells
+                                 Using stream As FileStream = IO.File.OpenRead(file)
+                                     Dim apples As IRow = WorkbookFactory.Create(stream).GetSheetAt(0).Cast(Of IRow)().Single(Function(r) r.GetCell(0)?.ToString() = "Apples")
+                                     Dim numbers As List(Of Double) = apples.Cells.Where(Function(c) c.CellType = CellType.Numeric).Select(Function(c) c.NumericCellValue).ToList()
+                                     Assert.Contains(2.5, numbers)
+                                     Assert.Contains(1.25, numbers)
+                                 End Using
+                             End If
                          Next
                      End Sub)
         Finally

@@ -163,6 +163,21 @@ Namespace Controls
             End Try
         End Function
 
+        ''' <summary>
+        ''' A bound column whose ValueType is Nothing takes the type of its data field, as .NET gives it when the data is
+        ''' bound (Mono's leaves it Nothing, and the export then writes every number as text).
+        ''' </summary>
+        Protected Overrides Sub OnDataBindingComplete(ByVal e As DataGridViewBindingCompleteEventArgs)
+            If DataSource IsNot Nothing AndAlso BindingContext IsNot Nothing Then
+                Dim fields As PropertyDescriptorCollection = BindingContext(DataSource, DataMember).GetItemProperties()
+                For Each column As DataGridViewColumn In Columns
+                    Dim field As PropertyDescriptor = If(String.IsNullOrEmpty(column.DataPropertyName), Nothing, fields.Find(column.DataPropertyName, True))
+                    If column.ValueType Is Nothing AndAlso field IsNot Nothing Then column.ValueType = field.PropertyType
+                Next
+            End If
+            MyBase.OnDataBindingComplete(e)
+        End Sub
+
         ''' <summary>The list of a combo cell bound to a list opens on the cell's value (Mono's opens on its first item).</summary>
         Protected Overrides Sub OnEditingControlShowing(ByVal e As DataGridViewEditingControlShowingEventArgs)
             MyBase.OnEditingControlShowing(e)
