@@ -245,6 +245,8 @@ Public Class ChartReportTests
     <Fact>
     Public Sub PrintPutsTheChartsOnFourPagesEachTimeTheDocumentIsRendered()
         ' The preview renders the document and its Print button renders it once more: both start with the first chart.
+        ' Without a printer Mono's preview has no page settings and says so in a message box of its own.
+        If Not CommonModule.IsPrinterAvailable() Then Return
         Dim pages As New List(Of Integer)
         Dim failure As Exception = Nothing
         Dim timer As New Timer With {.Interval = 100}
