@@ -30,6 +30,52 @@ Public Class DocumentsWindowsTests
         grid.EndEdit()
     End Sub
 
+    ''' <summary>A double click on the documents' empty row, as the user gives it (the row entered, then double-clicked).</summary>
+    Private Shared Sub DoubleClickEmptyRow(ByVal documents As DataGridView)
+        Dim newRow As DataGridViewRow = documents.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.IsNewRow)
+        documents.CurrentCell = newRow.Cells("clnDocumentName")
+        GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(documents, {New DataGridViewCellEventArgs(0, newRow.Index)})
+    End Sub
+
+    ''' <summary>The print settings window on Sale, two documents chosen on its empty row in turn (Nothing: the selection
+    ''' window cancelled), then Save.</summary>
+    Private Sub AddOnEmptyRow(ByVal ParamArray picks() As String)
+        Dim left As New Queue(Of String)(picks)
+        Using dialogs As New DocumentsDialogs(
+            Sub(form)
+                If TypeOf form Is DocumentSelectionForm Then
+                    Dim pick As String = left.Dequeue()
+                    If pick Is Nothing Then
+                        Find(Of Button)(form, "btnCancel").PerformClick()
+                        Return
+                    End If
+                    Dim tree As TreeView = Find(Of TreeView)(form, "tvDocuments")
+                    tree.SelectedNode = tree.Nodes.Cast(Of TreeNode)().First(Function(node) node.Text = pick)
+                    Find(Of Button)(form, "btnLoad").PerformClick()
+                    Return
+                End If
+                If Not TypeOf form Is PrintController Then Return
+                Dim operations As DataGridView = Find(Of DataGridView)(form, "dgOperations")
+                operations.CurrentCell = operations.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("clnKey").Value) = "Sale").Cells("clnOperationName")
+                Application.DoEvents()
+                For Each pick As String In picks
+                    DoubleClickEmptyRow(Find(Of DataGridView)(form, "dgDocuments"))
+                Next
+                Find(Of Button)(form, "btnSave").PerformClick()
+            End Sub)
+            Using settings As New PrintController(m_data.Db, m_data.Config)
+                settings.ShowDialog()
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>The saved documents of an entry point, their files ("-" for none).</summary>
+    Private Function SavedDocuments(ByVal entryID As Integer) As String
+        Dim saved As New DataSet()
+        saved.ReadXml(Path.Combine(m_data.DataFolder, "PrintCenterConfigBG.xml"))
+        Return String.Join(", ", saved.Tables("Document").Select("EntryID = '" & entryID & "'").Select(Function(r) If(IsDBNull(r("FilePath")), "-", CStr(r("FilePath")))))
+    End Function
+
     <Fact>
     Public Sub EntryPointConfiguredInTheSettingsWindowPrintsAsConfigured()
         Dim shown As New List(Of String)
@@ -50,9 +96,7 @@ Public Class DocumentsWindowsTests
                 Application.DoEvents()
                 Choose(documents, documents.Rows(0), "clnAction", CStr(CInt(PrintCenter.TDocumentAction.Preview)))
                 ' A double click on the empty row opens the selection window; its pick is added to the operation.
-                Dim newRow As DataGridViewRow = documents.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.IsNewRow)
-                documents.CurrentCell = newRow.Cells("clnDocumentName")
-                GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(documents, {New DataGridViewCellEventArgs(0, newRow.Index)})
+                DoubleClickEmptyRow(documents)
                 Dim added As DataGridViewRow = documents.Rows.Cast(Of DataGridViewRow)().Last(Function(r) Not r.IsNewRow)
                 printers.CurrentCell = printers.Rows(0).Cells("clnCopies")
                 printers.BeginEdit(True)
@@ -148,6 +192,24 @@ Public Class DocumentsWindowsTests
             End Using
         End Using
         Assert.Null(failure)
+    End Sub
+
+    ''' <summary>A document added on the empty row of an entry point that holds two documents (Mono's new row showed no
+    ''' data, and the pick replaced the file's first document, Purchase's).</summary>
+    <Fact>
+    Public Sub DocumentAddedBesideAnEntrysTwoDocuments()
+        AddOnEmptyRow("Sale template", "Payment")
+        Assert.Equal("Receipt.rpt, Sale.xls, Payment.rpt", SavedDocuments(2))
+        Assert.Equal("Receipt.rpt", SavedDocuments(1))
+    End Sub
+
+    ''' <summary>The selection window cancelled on the empty row of an entry point that holds two documents, then Save: no
+    ''' document without a file is saved (the settings then could not be opened and nothing printed).</summary>
+    <Fact>
+    Public Sub CancelledChoiceSavesNoDocumentWithoutFile()
+        AddOnEmptyRow("Sale template", "Payment")
+        AddOnEmptyRow(New String() {Nothing})
+        Assert.Equal("Receipt.rpt, Sale.xls, Payment.rpt", SavedDocuments(2))
     End Sub
 
 End Class

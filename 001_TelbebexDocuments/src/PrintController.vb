@@ -509,9 +509,11 @@ Public Class PrintController
     ''' <summary>
     ''' Takes the rows the user never filled (a document without a file, a printer row without a printer)
     ''' out of the data before it is saved: Mono's grid adds its empty row to the data when the user only
-    ''' passes through it (Tab, a click), and such a row can't be read back or printed to.
+    ''' passes through it (Tab, a click), and such a row can't be read back or printed to. The documents go to
+    ''' their first row first: Mono's grid, left on the row taken out, put its empty row into the data again.
     ''' </summary>
     Private Sub ClearUnfilledRows()
+        sourceDocuments.Position = 0
         With printCenter.ConfigurationDataSet
             For Each row As DataRow In .Tables("Printer").Select("Path IS NULL").Concat(.Tables("Document").Select("FilePath IS NULL"))
                 row.Delete()

@@ -163,6 +163,20 @@ Namespace Controls
             End Try
         End Function
 
+        ''' <summary>
+        ''' A double click on the new row of a bound grid finds that row in the data, as under .NET (which adds it to
+        ''' the data when the row is entered). Mono's new row shows no data, and Mono adds it only the first time the
+        ''' row is entered, so it is added when missing and ended before the double click is handled.
+        ''' </summary>
+        Protected Overrides Sub OnCellDoubleClick(ByVal e As DataGridViewCellEventArgs)
+            If e.RowIndex >= 0 AndAlso e.RowIndex = NewRowIndex AndAlso DataSource IsNot Nothing AndAlso BindingContext IsNot Nothing Then
+                Dim manager As BindingManagerBase = BindingContext(DataSource, DataMember)
+                If manager.Count < Rows.Count Then manager.AddNew()
+                manager.EndCurrentEdit()
+            End If
+            MyBase.OnCellDoubleClick(e)
+        End Sub
+
         ''' <summary>The list of a combo cell bound to a list opens on the cell's value (Mono's opens on its first item).</summary>
         Protected Overrides Sub OnEditingControlShowing(ByVal e As DataGridViewEditingControlShowingEventArgs)
             MyBase.OnEditingControlShowing(e)
