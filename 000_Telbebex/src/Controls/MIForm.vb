@@ -30,6 +30,16 @@ Namespace Controls
         End Sub
 
         ''' <summary>
+        ''' A window given back its input when a dialog it opened closes gives the keyboard focus back to its active
+        ''' control, as the window manager has it done under .NET: Mono leaves the focus with no window when there is
+        ''' no window manager, and no key (Escape for the CancelButton, Enter, F2...) reached the window again.
+        ''' </summary>
+        Protected Overrides Sub OnEnabledChanged(ByVal e As EventArgs)
+            MyBase.OnEnabledChanged(e)
+            If Enabled AndAlso Visible AndAlso ActiveControl IsNot Nothing AndAlso Not ContainsFocus Then ActiveControl.Focus()
+        End Sub
+
+        ''' <summary>
         ''' Saves the state of the given controls (the form itself may be one of them) to fileName
         ''' in the serialization folder. Nothing entries are skipped.
         ''' </summary>
