@@ -30,16 +30,24 @@ Public Class DocumentsWindowsTests
         grid.EndEdit()
     End Sub
 
-    ''' <summary>A double click on the documents' empty row, as the user gives it (the row entered, then double-clicked).</summary>
+    ''' <summary>A double click on the documents' first empty row, as the user gives it: the mouse pressed twice there, then
+    ''' the double click on the row under it.</summary>
     Private Shared Sub DoubleClickEmptyRow(ByVal documents As DataGridView)
-        Dim newRow As DataGridViewRow = documents.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.IsNewRow)
-        documents.CurrentCell = newRow.Cells("clnDocumentName")
-        GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(documents, {New DataGridViewCellEventArgs(0, newRow.Index)})
+        Dim newRow As DataGridViewRow = documents.Rows.Cast(Of DataGridViewRow)().First(Function(r) String.IsNullOrEmpty(CStr(r.Cells("clnDocumentName").FormattedValue)))
+        Dim cell As Rectangle = documents.GetCellDisplayRectangle(0, newRow.Index, False)
+        Dim press As New MouseEventArgs(MouseButtons.Left, 1, cell.X + cell.Width \ 2, cell.Y + cell.Height \ 2, 0)
+        For Each clicks As Integer In {1, 2}
+            GetType(Control).GetMethod("OnMouseDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(documents, {press})
+        Next
+        Dim hit As DataGridView.HitTestInfo = documents.HitTest(press.X, press.Y)
+        GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(documents, {New DataGridViewCellEventArgs(hit.ColumnIndex, hit.RowIndex)})
     End Sub
 
-    ''' <summary>The print settings window on Sale, two documents chosen on its empty row in turn (Nothing: the selection
-    ''' window cancelled), then Save.</summary>
-    Private Sub AddOnEmptyRow(ByVal ParamArray picks() As String)
+    ''' <summary>The print settings window on Sale, documents chosen on its empty row in turn (Nothing: the selection
+    ''' window cancelled), Sale's last row chosen and then Purchase (which has fewer documents), then Save. Returns what
+    ''' the grids threw.</summary>
+    Private Function AddOnEmptyRow(ByVal ParamArray picks() As String) As Exception
+        Dim failure As Exception = Nothing
         Dim left As New Queue(Of String)(picks)
         Using dialogs As New DocumentsDialogs(
             Sub(form)
@@ -58,16 +66,27 @@ Public Class DocumentsWindowsTests
                 Dim operations As DataGridView = Find(Of DataGridView)(form, "dgOperations")
                 operations.CurrentCell = operations.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("clnKey").Value) = "Sale").Cells("clnOperationName")
                 Application.DoEvents()
-                For Each pick As String In picks
-                    DoubleClickEmptyRow(Find(Of DataGridView)(form, "dgDocuments"))
-                Next
+                Dim documents As DataGridView = Find(Of DataGridView)(form, "dgDocuments")
+                Try
+                    For Each pick As String In picks
+                        DoubleClickEmptyRow(documents)
+                    Next
+                    documents.CurrentCell = documents.Rows(documents.NewRowIndex - 1).Cells("clnDocumentName")
+                    operations.CurrentCell = operations.Rows(0).Cells("clnOperationName")
+                Catch ex As Exception
+                    ' Recorded, and the window let close without its question.
+                    failure = ex
+                    Find(Of Button)(form, "btnApply").Enabled = False
+                    Return
+                End Try
                 Find(Of Button)(form, "btnSave").PerformClick()
             End Sub)
             Using settings As New PrintController(m_data.Db, m_data.Config)
                 settings.ShowDialog()
             End Using
         End Using
-    End Sub
+        Return failure
+    End Function
 
     ''' <summary>The saved documents of an entry point, their files ("-" for none).</summary>
     Private Function SavedDocuments(ByVal entryID As Integer) As String
@@ -194,11 +213,12 @@ Public Class DocumentsWindowsTests
         Assert.Null(failure)
     End Sub
 
-    ''' <summary>A document added on the empty row of an entry point that holds two documents (Mono's new row showed no
-    ''' data, and the pick replaced the file's first document, Purchase's).</summary>
+    ''' <summary>Documents added in turn on the empty row of an entry point, and then another entry point chosen (Mono's new
+    ''' row showed no data, and a pick replaced the file's first document, Purchase's; Mono then kept its row for
+    ''' Purchase's one document and threw "list position").</summary>
     <Fact>
     Public Sub DocumentAddedBesideAnEntrysTwoDocuments()
-        AddOnEmptyRow("Sale template", "Payment")
+        Assert.Null(AddOnEmptyRow("Sale template", "Payment"))
         Assert.Equal("Receipt.rpt, Sale.xls, Payment.rpt", SavedDocuments(2))
         Assert.Equal("Receipt.rpt", SavedDocuments(1))
     End Sub
@@ -207,8 +227,8 @@ Public Class DocumentsWindowsTests
     ''' document without a file is saved (the settings then could not be opened and nothing printed).</summary>
     <Fact>
     Public Sub CancelledChoiceSavesNoDocumentWithoutFile()
-        AddOnEmptyRow("Sale template", "Payment")
-        AddOnEmptyRow(New String() {Nothing})
+        Assert.Null(AddOnEmptyRow("Sale template", "Payment"))
+        Assert.Null(AddOnEmptyRow(New String() {Nothing}))
         Assert.Equal("Receipt.rpt, Sale.xls, Payment.rpt", SavedDocuments(2))
     End Sub
 

@@ -224,6 +224,14 @@ Public Class PrintController
         If sourcePrinters.Count > 0 Then sourcePrinters.Position = 0
     End Sub
 
+    ''' <summary>
+    ''' The documents are put on their first row before another operation's documents are bound: Mono's list keeps its
+    ''' row for the next operation's documents and throws on a row past their end.
+    ''' </summary>
+    Private Sub dgOperations_RowLeave(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgOperations.RowLeave
+        If sourceDocuments.Count > 0 Then sourceDocuments.Position = 0
+    End Sub
+
     Private Sub dgPrinters_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgPrinters.EditingControlShowing
         ' Събитие за активиране на промяната на броят копия.
         If suppressEvents Then Exit Sub

@@ -155,6 +155,7 @@ Namespace Controls
         ''' </summary>
         Protected Overrides Function SetCurrentCellAddressCore(ByVal columnIndex As Integer, ByVal rowIndex As Integer, ByVal setAnchorCellAddress As Boolean,
                                                               ByVal validateCurrentCell As Boolean, ByVal throughMouseClick As Boolean) As Boolean
+            If (columnIndex <> CurrentCellAddress.X OrElse rowIndex <> CurrentCellAddress.Y) AndAlso NewRowEntered() Then EndNewRow()
             Try
                 Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
             Catch ex As IndexOutOfRangeException When DataSource IsNot Nothing AndAlso BindingContext IsNot Nothing AndAlso
@@ -164,17 +165,45 @@ Namespace Controls
         End Function
 
         ''' <summary>
-        ''' A double click on the new row of a bound grid finds that row in the data, as under .NET (which adds it to
-        ''' the data when the row is entered). Mono's new row shows no data, and Mono adds it only the first time the
-        ''' row is entered, so it is added when missing and ended before the double click is handled.
+        ''' Mono takes the row for new records into the data when it is entered, as .NET does, but the position change of
+        ''' its AddNew moves the current cell again while that is still on the grid row just taken away: Mono then cancels
+        ''' the data row and adds two more, and shows grid rows that stand for none. The current cell is first put on the
+        ''' row above (on none in an empty list), so that the move starts from a row that is there.
+        ''' </summary>
+        Protected Overrides Sub OnUserAddedRow(ByVal e As DataGridViewRowEventArgs)
+            If System.Type.GetType("Mono.Runtime") IsNot Nothing AndAlso DataSource IsNot Nothing Then CurrentCell = If(e.Row.Index > 0, Rows(e.Row.Index - 1).Cells(CurrentCell.ColumnIndex), Nothing)
+            MyBase.OnUserAddedRow(e)
+        End Sub
+
+        ''' <summary>
+        ''' A double click on the new row of a bound grid finds that row in the data, with empty values, as under .NET:
+        ''' the row is added when the grid has none for it, and Mono's own, which shows no data while it is the new row,
+        ''' is ended.
         ''' </summary>
         Protected Overrides Sub OnCellDoubleClick(ByVal e As DataGridViewCellEventArgs)
             If e.RowIndex >= 0 AndAlso e.RowIndex = NewRowIndex AndAlso DataSource IsNot Nothing AndAlso BindingContext IsNot Nothing Then
-                Dim manager As BindingManagerBase = BindingContext(DataSource, DataMember)
-                If manager.Count < Rows.Count Then manager.AddNew()
-                manager.EndCurrentEdit()
+                If NewRowEntered() Then EndNewRow() Else BindingContext(DataSource, DataMember).AddNew()
             End If
             MyBase.OnCellDoubleClick(e)
+        End Sub
+
+        ''' <summary>True while the current cell is on the new row of a bound grid that Mono has taken into the data.</summary>
+        Private Function NewRowEntered() As Boolean
+            Return System.Type.GetType("Mono.Runtime") IsNot Nothing AndAlso DataSource IsNot Nothing AndAlso BindingContext IsNot Nothing AndAlso
+                   NewRowIndex >= 0 AndAlso CurrentCellAddress.Y = NewRowIndex AndAlso BindingContext(DataSource, DataMember).Count = Rows.Count
+        End Function
+
+        ''' <summary>
+        ''' Ends Mono's entered new row: its data row is ended, and the grid row Mono adds for that is made the new row,
+        ''' which is not entered. Mono cancels an entered new row when the current cell moves, even within that row, and
+        ''' enters the new row again (another data row); the new row it kept then stood for no data, and a document picked
+        ''' on it replaced the first document of the file.
+        ''' </summary>
+        Private Sub EndNewRow()
+            BindingContext(DataSource, DataMember).EndCurrentEdit()
+            Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+            GetType(DataGridView).GetField("editing_row", flags).SetValue(Me, Rows(Rows.Count - 1))
+            GetType(DataGridView).GetField("new_row_editing", flags).SetValue(Me, False)
         End Sub
 
         ''' <summary>The list of a combo cell bound to a list opens on the cell's value (Mono's opens on its first item).</summary>
