@@ -30,6 +30,71 @@ Public Class DocumentsWindowsTests
         grid.EndEdit()
     End Sub
 
+    ''' <summary>A double click on the documents' first empty row, as the user gives it: the mouse pressed twice there, then
+    ''' the double click on the row under it.</summary>
+    Private Shared Sub DoubleClickEmptyRow(ByVal documents As DataGridView)
+        Dim newRow As DataGridViewRow = documents.Rows.Cast(Of DataGridViewRow)().First(Function(r) String.IsNullOrEmpty(CStr(r.Cells("clnDocumentName").FormattedValue)))
+        Dim cell As Rectangle = documents.GetCellDisplayRectangle(0, newRow.Index, False)
+        Dim press As New MouseEventArgs(MouseButtons.Left, 1, cell.X + cell.Width \ 2, cell.Y + cell.Height \ 2, 0)
+        For Each clicks As Integer In {1, 2}
+            GetType(Control).GetMethod("OnMouseDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(documents, {press})
+        Next
+        Dim hit As DataGridView.HitTestInfo = documents.HitTest(press.X, press.Y)
+        GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(documents, {New DataGridViewCellEventArgs(hit.ColumnIndex, hit.RowIndex)})
+    End Sub
+
+    ''' <summary>The print settings window on Sale, documents chosen on its empty row in turn (Nothing: the selection
+    ''' window cancelled), Sale's last row chosen and then Purchase (which has fewer documents), then Save. Returns what
+    ''' the grids threw.</summary>
+    Private Function AddOnEmptyRow(ByVal ParamArray picks() As String) As Exception
+        Dim failure As Exception = Nothing
+        Dim left As New Queue(Of String)(picks)
+        Using dialogs As New DocumentsDialogs(
+            Sub(form)
+                If TypeOf form Is DocumentSelectionForm Then
+                    Dim pick As String = left.Dequeue()
+                    If pick Is Nothing Then
+                        Find(Of Button)(form, "btnCancel").PerformClick()
+                        Return
+                    End If
+                    Dim tree As TreeView = Find(Of TreeView)(form, "tvDocuments")
+                    tree.SelectedNode = tree.Nodes.Cast(Of TreeNode)().First(Function(node) node.Text = pick)
+                    Find(Of Button)(form, "btnLoad").PerformClick()
+                    Return
+                End If
+                If Not TypeOf form Is PrintController Then Return
+                Dim operations As DataGridView = Find(Of DataGridView)(form, "dgOperations")
+                operations.CurrentCell = operations.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("clnKey").Value) = "Sale").Cells("clnOperationName")
+                Application.DoEvents()
+                Dim documents As DataGridView = Find(Of DataGridView)(form, "dgDocuments")
+                Try
+                    For Each pick As String In picks
+                        DoubleClickEmptyRow(documents)
+                    Next
+                    documents.CurrentCell = documents.Rows(documents.NewRowIndex - 1).Cells("clnDocumentName")
+                    operations.CurrentCell = operations.Rows(0).Cells("clnOperationName")
+                Catch ex As Exception
+                    ' Recorded, and the window let close without its question.
+                    failure = ex
+                    Find(Of Button)(form, "btnApply").Enabled = False
+                    Return
+                End Try
+                Find(Of Button)(form, "btnSave").PerformClick()
+            End Sub)
+            Using settings As New PrintController(m_data.Db, m_data.Config)
+                settings.ShowDialog()
+            End Using
+        End Using
+        Return failure
+    End Function
+
+    ''' <summary>The saved documents of an entry point, their files ("-" for none).</summary>
+    Private Function SavedDocuments(ByVal entryID As Integer) As String
+        Dim saved As New DataSet()
+        saved.ReadXml(Path.Combine(m_data.DataFolder, "PrintCenterConfigBG.xml"))
+        Return String.Join(", ", saved.Tables("Document").Select("EntryID = '" & entryID & "'").Select(Function(r) If(IsDBNull(r("FilePath")), "-", CStr(r("FilePath")))))
+    End Function
+
     <Fact>
     Public Sub EntryPointConfiguredInTheSettingsWindowPrintsAsConfigured()
         Dim shown As New List(Of String)
@@ -50,9 +115,7 @@ Public Class DocumentsWindowsTests
                 Application.DoEvents()
                 Choose(documents, documents.Rows(0), "clnAction", CStr(CInt(PrintCenter.TDocumentAction.Preview)))
                 ' A double click on the empty row opens the selection window; its pick is added to the operation.
-                Dim newRow As DataGridViewRow = documents.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.IsNewRow)
-                documents.CurrentCell = newRow.Cells("clnDocumentName")
-                GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(documents, {New DataGridViewCellEventArgs(0, newRow.Index)})
+                DoubleClickEmptyRow(documents)
                 Dim added As DataGridViewRow = documents.Rows.Cast(Of DataGridViewRow)().Last(Function(r) Not r.IsNewRow)
                 printers.CurrentCell = printers.Rows(0).Cells("clnCopies")
                 printers.BeginEdit(True)
@@ -148,6 +211,25 @@ Public Class DocumentsWindowsTests
             End Using
         End Using
         Assert.Null(failure)
+    End Sub
+
+    ''' <summary>Documents added in turn on the empty row of an entry point, and then another entry point chosen (Mono's new
+    ''' row showed no data, and a pick replaced the file's first document, Purchase's; Mono then kept its row for
+    ''' Purchase's one document and threw "list position").</summary>
+    <Fact>
+    Public Sub DocumentAddedBesideAnEntrysTwoDocuments()
+        Assert.Null(AddOnEmptyRow("Sale template", "Payment"))
+        Assert.Equal("Receipt.rpt, Sale.xls, Payment.rpt", SavedDocuments(2))
+        Assert.Equal("Receipt.rpt", SavedDocuments(1))
+    End Sub
+
+    ''' <summary>The selection window cancelled on the empty row of an entry point that holds two documents, then Save: no
+    ''' document without a file is saved (the settings then could not be opened and nothing printed).</summary>
+    <Fact>
+    Public Sub CancelledChoiceSavesNoDocumentWithoutFile()
+        Assert.Null(AddOnEmptyRow("Sale template", "Payment"))
+        Assert.Null(AddOnEmptyRow(New String() {Nothing}))
+        Assert.Equal("Receipt.rpt, Sale.xls, Payment.rpt", SavedDocuments(2))
     End Sub
 
 End Class

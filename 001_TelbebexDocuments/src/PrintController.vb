@@ -224,6 +224,14 @@ Public Class PrintController
         If sourcePrinters.Count > 0 Then sourcePrinters.Position = 0
     End Sub
 
+    ''' <summary>
+    ''' The documents are put on their first row before another operation's documents are bound: Mono's list keeps its
+    ''' row for the next operation's documents and throws on a row past their end.
+    ''' </summary>
+    Private Sub dgOperations_RowLeave(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgOperations.RowLeave
+        If sourceDocuments.Count > 0 Then sourceDocuments.Position = 0
+    End Sub
+
     Private Sub dgPrinters_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgPrinters.EditingControlShowing
         ' Събитие за активиране на промяната на броят копия.
         If suppressEvents Then Exit Sub
@@ -509,9 +517,11 @@ Public Class PrintController
     ''' <summary>
     ''' Takes the rows the user never filled (a document without a file, a printer row without a printer)
     ''' out of the data before it is saved: Mono's grid adds its empty row to the data when the user only
-    ''' passes through it (Tab, a click), and such a row can't be read back or printed to.
+    ''' passes through it (Tab, a click), and such a row can't be read back or printed to. The documents go to
+    ''' their first row first: Mono's grid, left on the row taken out, put its empty row into the data again.
     ''' </summary>
     Private Sub ClearUnfilledRows()
+        sourceDocuments.Position = 0
         With printCenter.ConfigurationDataSet
             For Each row As DataRow In .Tables("Printer").Select("Path IS NULL").Concat(.Tables("Document").Select("FilePath IS NULL"))
                 row.Delete()
