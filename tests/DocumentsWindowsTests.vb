@@ -43,38 +43,19 @@ Public Class DocumentsWindowsTests
         GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(documents, {New DataGridViewCellEventArgs(hit.ColumnIndex, hit.RowIndex)})
     End Sub
 
-    ''' <summary>The print settings window on Sale, documents chosen on its empty row in turn (Nothing: the selection
-    ''' window cancelled), Sale's last row chosen and then Purchase (which has fewer documents), then Save. Returns what
-    ''' the grids threw.</summary>
-    Private Function AddOnEmptyRow(ByVal ParamArray picks() As String) As Exception
+    ''' <summary>Opens the print settings window, lets steps work in it (answer answers the other windows) and saves, or,
+    ''' when steps throw, closes it without its question. Returns what was thrown.</summary>
+    Private Function InSettings(ByVal steps As Action(Of Form), Optional ByVal answer As Action(Of Form) = Nothing) As Exception
         Dim failure As Exception = Nothing
-        Dim left As New Queue(Of String)(picks)
         Using dialogs As New DocumentsDialogs(
             Sub(form)
-                If TypeOf form Is DocumentSelectionForm Then
-                    Dim pick As String = left.Dequeue()
-                    If pick Is Nothing Then
-                        Find(Of Button)(form, "btnCancel").PerformClick()
-                        Return
-                    End If
-                    Dim tree As TreeView = Find(Of TreeView)(form, "tvDocuments")
-                    tree.SelectedNode = tree.Nodes.Cast(Of TreeNode)().First(Function(node) node.Text = pick)
-                    Find(Of Button)(form, "btnLoad").PerformClick()
+                If Not TypeOf form Is PrintController Then
+                    If answer IsNot Nothing Then answer(form)
                     Return
                 End If
-                If Not TypeOf form Is PrintController Then Return
-                Dim operations As DataGridView = Find(Of DataGridView)(form, "dgOperations")
-                operations.CurrentCell = operations.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("clnKey").Value) = "Sale").Cells("clnOperationName")
-                Application.DoEvents()
-                Dim documents As DataGridView = Find(Of DataGridView)(form, "dgDocuments")
                 Try
-                    For Each pick As String In picks
-                        DoubleClickEmptyRow(documents)
-                    Next
-                    documents.CurrentCell = documents.Rows(documents.NewRowIndex - 1).Cells("clnDocumentName")
-                    operations.CurrentCell = operations.Rows(0).Cells("clnOperationName")
+                    steps(form)
                 Catch ex As Exception
-                    ' Recorded, and the window let close without its question.
                     failure = ex
                     Find(Of Button)(form, "btnApply").Enabled = False
                     Return
@@ -86,6 +67,36 @@ Public Class DocumentsWindowsTests
             End Using
         End Using
         Return failure
+    End Function
+
+    ''' <summary>The print settings window on Sale, documents chosen on its empty row in turn (Nothing: the selection
+    ''' window cancelled), Sale's last row chosen and then Purchase (which has fewer documents), then Save. Returns what
+    ''' the grids threw.</summary>
+    Private Function AddOnEmptyRow(ByVal ParamArray picks() As String) As Exception
+        Dim left As New Queue(Of String)(picks)
+        Return InSettings(
+            Sub(form)
+                Dim operations As DataGridView = Find(Of DataGridView)(form, "dgOperations")
+                Dim documents As DataGridView = Find(Of DataGridView)(form, "dgDocuments")
+                operations.CurrentCell = operations.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("clnKey").Value) = "Sale").Cells("clnOperationName")
+                Application.DoEvents()
+                For Each pick As String In picks
+                    DoubleClickEmptyRow(documents)
+                Next
+                documents.CurrentCell = documents.Rows(documents.NewRowIndex - 1).Cells("clnDocumentName")
+                operations.CurrentCell = operations.Rows(0).Cells("clnOperationName")
+            End Sub,
+            Sub(form)
+                If Not TypeOf form Is DocumentSelectionForm Then Return
+                Dim pick As String = left.Dequeue()
+                If pick Is Nothing Then
+                    Find(Of Button)(form, "btnCancel").PerformClick()
+                    Return
+                End If
+                Dim tree As TreeView = Find(Of TreeView)(form, "tvDocuments")
+                tree.SelectedNode = tree.Nodes.Cast(Of TreeNode)().First(Function(node) node.Text = pick)
+                Find(Of Button)(form, "btnLoad").PerformClick()
+            End Sub)
     End Function
 
     ''' <summary>The saved documents of an entry point, their files ("-" for none).</summary>
@@ -154,34 +165,19 @@ Public Class DocumentsWindowsTests
     ''' current row), then Save: only the filled rows are saved.</summary>
     <Fact>
     Public Sub RowsPassedThroughAreNotSaved()
-        Dim failure As Exception = Nothing
-        Using dialogs As New DocumentsDialogs(
+        Assert.Null(InSettings(
             Sub(form)
-                If Not TypeOf form Is PrintController Then Return
                 Dim printers As DataGridView = Find(Of DataGridView)(form, "dgPrinters")
                 Dim documents As DataGridView = Find(Of DataGridView)(form, "dgDocuments")
                 printers.CurrentCell = printers.Rows(0).Cells("clnCopies")
                 printers.BeginEdit(True)
                 printers.EditingControl.Text = "3"
-                Try
-                    For Each key As Keys In {Keys.Tab, Keys.Tab}
-                        GetType(DataGridView).GetMethod("ProcessTabKey", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(printers, {key})
-                    Next
-                    documents.CurrentCell = documents.Rows(documents.NewRowIndex).Cells("clnAction")
-                    documents.CurrentCell = documents.Rows(0).Cells("clnAction")
-                Catch ex As Exception
-                    ' Recorded, and the window let close without its question.
-                    failure = ex
-                    Find(Of Button)(form, "btnApply").Enabled = False
-                    Return
-                End Try
-                Find(Of Button)(form, "btnSave").PerformClick()
-            End Sub)
-            Using settings As New PrintController(m_data.Db, m_data.Config)
-                settings.ShowDialog()
-            End Using
-        End Using
-        Assert.Null(failure)
+                For Each key As Keys In {Keys.Tab, Keys.Tab}
+                    GetType(DataGridView).GetMethod("ProcessTabKey", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(printers, {key})
+                Next
+                documents.CurrentCell = documents.Rows(documents.NewRowIndex).Cells("clnAction")
+                documents.CurrentCell = documents.Rows(0).Cells("clnAction")
+            End Sub))
         Dim saved As New DataSet()
         saved.ReadXml(Path.Combine(m_data.DataFolder, "PrintCenterConfigBG.xml"))
         Assert.Equal(1, saved.Tables("Printer").Select("Copies = 3").Length)
