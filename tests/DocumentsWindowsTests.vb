@@ -31,14 +31,18 @@ Public Class DocumentsWindowsTests
     End Sub
 
     ''' <summary>A double click on the documents' first empty row, as the user gives it: the mouse pressed twice there, then
-    ''' the double click on the row under it.</summary>
-    Private Shared Sub DoubleClickEmptyRow(ByVal documents As DataGridView)
+    ''' the double click on the row under it; or, withF4, the mouse pressed once there and F4.</summary>
+    Private Shared Sub ChooseEmptyRow(ByVal documents As DataGridView, Optional ByVal withF4 As Boolean = False)
         Dim newRow As DataGridViewRow = documents.Rows.Cast(Of DataGridViewRow)().First(Function(r) String.IsNullOrEmpty(CStr(r.Cells("clnDocumentName").FormattedValue)))
         Dim cell As Rectangle = documents.GetCellDisplayRectangle(0, newRow.Index, False)
         Dim press As New MouseEventArgs(MouseButtons.Left, 1, cell.X + cell.Width \ 2, cell.Y + cell.Height \ 2, 0)
-        For Each clicks As Integer In {1, 2}
+        For Each clicks As Integer In If(withF4, {1}, {1, 2})
             GetType(Control).GetMethod("OnMouseDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(documents, {press})
         Next
+        If withF4 Then
+            GetType(Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(documents, {New KeyEventArgs(Keys.F4)})
+            Return
+        End If
         Dim hit As DataGridView.HitTestInfo = documents.HitTest(press.X, press.Y)
         GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(documents, {New DataGridViewCellEventArgs(hit.ColumnIndex, hit.RowIndex)})
     End Sub
@@ -70,9 +74,9 @@ Public Class DocumentsWindowsTests
     End Function
 
     ''' <summary>The print settings window on Sale, documents chosen on its empty row in turn (Nothing: the selection
-    ''' window cancelled), Sale's last row chosen and then Purchase (which has fewer documents), then Save. Returns what
-    ''' the grids threw.</summary>
-    Private Function AddOnEmptyRow(ByVal ParamArray picks() As String) As Exception
+    ''' window cancelled) by a double click or withF4, Sale's last row chosen and then Purchase (which has fewer documents),
+    ''' then Save. Returns what the grids threw.</summary>
+    Private Function AddOnEmptyRow(ByVal withF4 As Boolean, ByVal ParamArray picks() As String) As Exception
         Dim left As New Queue(Of String)(picks)
         Return InSettings(
             Sub(form)
@@ -81,7 +85,7 @@ Public Class DocumentsWindowsTests
                 operations.CurrentCell = operations.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("clnKey").Value) = "Sale").Cells("clnOperationName")
                 Application.DoEvents()
                 For Each pick As String In picks
-                    DoubleClickEmptyRow(documents)
+                    ChooseEmptyRow(documents, withF4)
                 Next
                 documents.CurrentCell = documents.Rows(documents.NewRowIndex - 1).Cells("clnDocumentName")
                 operations.CurrentCell = operations.Rows(0).Cells("clnOperationName")
@@ -126,7 +130,7 @@ Public Class DocumentsWindowsTests
                 Application.DoEvents()
                 Choose(documents, documents.Rows(0), "clnAction", CStr(CInt(PrintCenter.TDocumentAction.Preview)))
                 ' A double click on the empty row opens the selection window; its pick is added to the operation.
-                DoubleClickEmptyRow(documents)
+                ChooseEmptyRow(documents)
                 Dim added As DataGridViewRow = documents.Rows.Cast(Of DataGridViewRow)().Last(Function(r) Not r.IsNewRow)
                 printers.CurrentCell = printers.Rows(0).Cells("clnCopies")
                 printers.BeginEdit(True)
@@ -214,8 +218,17 @@ Public Class DocumentsWindowsTests
     ''' Purchase's one document and threw "list position").</summary>
     <Fact>
     Public Sub DocumentAddedBesideAnEntrysTwoDocuments()
-        Assert.Null(AddOnEmptyRow("Sale template", "Payment"))
+        Assert.Null(AddOnEmptyRow(False, "Sale template", "Payment"))
         Assert.Equal("Receipt.rpt, Sale.xls, Payment.rpt", SavedDocuments(2))
+        Assert.Equal("Receipt.rpt", SavedDocuments(1))
+    End Sub
+
+    ''' <summary>A click on the empty row of an entry point and F4, which the window takes for a double click (Mono's new row
+    ''' showed no data, and the pick replaced Purchase's document).</summary>
+    <Fact>
+    Public Sub DocumentAddedWithF4OnTheEmptyRow()
+        Assert.Null(AddOnEmptyRow(True, "Payment"))
+        Assert.Equal("Receipt.rpt, Payment.rpt", SavedDocuments(2))
         Assert.Equal("Receipt.rpt", SavedDocuments(1))
     End Sub
 
@@ -223,8 +236,8 @@ Public Class DocumentsWindowsTests
     ''' document without a file is saved (the settings then could not be opened and nothing printed).</summary>
     <Fact>
     Public Sub CancelledChoiceSavesNoDocumentWithoutFile()
-        Assert.Null(AddOnEmptyRow("Sale template", "Payment"))
-        Assert.Null(AddOnEmptyRow(New String() {Nothing}))
+        Assert.Null(AddOnEmptyRow(False, "Sale template", "Payment"))
+        Assert.Null(AddOnEmptyRow(False, New String() {Nothing}))
         Assert.Equal("Receipt.rpt, Sale.xls, Payment.rpt", SavedDocuments(2))
     End Sub
 

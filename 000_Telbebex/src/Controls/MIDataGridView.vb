@@ -152,10 +152,16 @@ Namespace Controls
         ''' Under Mono a bound list that has just become empty (a master row without details, a new master
         ''' row) keeps its old position, and moving the current cell then throws IndexOutOfRangeException
         ''' from its CurrencyManager; there is no current row to keep in an empty list, so that is let go.
+        ''' A row that the code added to the data of a grid without a new row and has not ended (the result window's
+        ''' totals row) is ended before the current cell leaves it, not by the position change: the list's answer to that
+        ''' (a reset) rebuilds Mono's rows, and Mono then entered the clicked row's old cell and threw ArgumentOutOfRange.
         ''' </summary>
         Protected Overrides Function SetCurrentCellAddressCore(ByVal columnIndex As Integer, ByVal rowIndex As Integer, ByVal setAnchorCellAddress As Boolean,
                                                               ByVal validateCurrentCell As Boolean, ByVal throughMouseClick As Boolean) As Boolean
             If (columnIndex <> CurrentCellAddress.X OrElse rowIndex <> CurrentCellAddress.Y) AndAlso NewRowEntered() Then EndNewRow()
+            If rowIndex <> CurrentCellAddress.Y AndAlso NewRowIndex < 0 AndAlso DataSource IsNot Nothing AndAlso BindingContext IsNot Nothing AndAlso
+               BindingContext(DataSource, DataMember).Count > 0 AndAlso TypeOf BindingContext(DataSource, DataMember).Current Is DataRowView AndAlso
+               CType(BindingContext(DataSource, DataMember).Current, DataRowView).IsNew Then BindingContext(DataSource, DataMember).EndCurrentEdit()
             Try
                 Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
             Catch ex As IndexOutOfRangeException When DataSource IsNot Nothing AndAlso BindingContext IsNot Nothing AndAlso
@@ -175,8 +181,21 @@ Namespace Controls
                     Dim field As PropertyDescriptor = If(String.IsNullOrEmpty(column.DataPropertyName), Nothing, fields.Find(column.DataPropertyName, True))
                     If column.ValueType Is Nothing AndAlso field IsNot Nothing Then column.ValueType = field.PropertyType
                 Next
+                Dim manager As CurrencyManager = CType(BindingContext(DataSource, DataMember), CurrencyManager)
+                RemoveHandler manager.ListChanged, AddressOf DataManager_ListChanged
+                AddHandler manager.ListChanged, AddressOf DataManager_ListChanged
             End If
             MyBase.OnDataBindingComplete(e)
+        End Sub
+
+        ''' <summary>
+        ''' An item added to the list gets a grid row only where the grid has none for it yet, as under .NET: Mono adds one
+        ''' for every item added, also when a reset that the list raised first (a sort set by a handler of the addition)
+        ''' has given the item its row, and the blank row that stood for no data could be clicked. Runs after Mono's handler.
+        ''' </summary>
+        Private Sub DataManager_ListChanged(ByVal sender As Object, ByVal e As ListChangedEventArgs)
+            If e.ListChangedType = ListChangedType.ItemAdded AndAlso DataSource IsNot Nothing AndAlso sender Is BindingContext(DataSource, DataMember) AndAlso
+               Rows.Count - If(NewRowIndex >= 0, 1, 0) > CType(sender, CurrencyManager).Count Then Rows.RemoveAt(Rows.Count - If(NewRowIndex >= 0, 2, 1))
         End Sub
 
         ''' <summary>
@@ -200,6 +219,15 @@ Namespace Controls
                 If NewRowEntered() Then EndNewRow() Else BindingContext(DataSource, DataMember).AddNew()
             End If
             MyBase.OnCellDoubleClick(e)
+        End Sub
+
+        ''' <summary>
+        ''' F4, the program's key to choose (the print settings take it for a double click on the current cell), finds Mono's
+        ''' entered new row in the data as a double click does: Mono's shows no data while it is the new row.
+        ''' </summary>
+        Protected Overrides Sub OnKeyDown(ByVal e As KeyEventArgs)
+            If e.KeyCode = Keys.F4 AndAlso NewRowEntered() Then EndNewRow()
+            MyBase.OnKeyDown(e)
         End Sub
 
         ''' <summary>True while the current cell is on the new row of a bound grid that Mono has taken into the data.</summary>
