@@ -254,20 +254,23 @@ Public Class ResultWindowTests
         End Try
     End Sub
 
-    ''' <summary>Clicks on the totals row and on data rows in turn, through the grid's mouse handler: the row clicked is selected
-    ''' (Mono rebuilt its rows when the totals row was left and threw; a blank row under the totals stood for no data).</summary>
+    ''' <summary>Clicks on the totals row and on data rows in turn, through the grid's mouse handler, and the window closed
+    ''' on the totals row: the row clicked is selected (Mono rebuilt its rows when the totals row was left and threw; a blank
+    ''' row under the totals stood for no data).</summary>
     <Fact>
     Public Sub ClicksOnTheTotalsAndDataRowsSelectTheRowClicked()
-        InWindow(NewConfig(), {},
-                 Sub(window)
-                     Dim g As DataGridView = Grid(window)
-                     For Each index As Integer In {3, 1, 3, 0}
-                         Dim cell As Rectangle = g.GetCellDisplayRectangle(g.Columns("GoodName").Index, index, False)
-                         GetType(Control).GetMethod("OnMouseDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(g, {New MouseEventArgs(MouseButtons.Left, 1, cell.X + 5, cell.Y + 5, 0)})
-                         Assert.Equal({index}, g.SelectedRows.Cast(Of DataGridViewRow)().Select(Function(r) r.Index))
-                     Next
-                     Assert.Equal(4, g.Rows.Count)
-                 End Sub)
+        For Each clicks As Integer() In {New Integer() {3, 1, 0}, New Integer() {1, 3}}
+            InWindow(NewConfig(), {},
+                     Sub(window)
+                         Dim g As DataGridView = Grid(window)
+                         For Each index As Integer In clicks
+                             Dim cell As Rectangle = g.GetCellDisplayRectangle(g.Columns("GoodName").Index, index, False)
+                             GetType(Control).GetMethod("OnMouseDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(g, {New MouseEventArgs(MouseButtons.Left, 1, cell.X + 5, cell.Y + 5, 0)})
+                             Assert.Equal({index}, g.SelectedRows.Cast(Of DataGridViewRow)().Select(Function(r) r.Index))
+                         Next
+                         Assert.Equal(4, g.Rows.Count)
+                     End Sub)
+        Next
     End Sub
 
     ''' <summary>Dock (R105) of a result the launcher replays: the window goes into the main window as it was loaded.</summary>

@@ -153,15 +153,15 @@ Namespace Controls
         ''' row) keeps its old position, and moving the current cell then throws IndexOutOfRangeException
         ''' from its CurrencyManager; there is no current row to keep in an empty list, so that is let go.
         ''' A row that the code added to the data of a grid without a new row and has not ended (the result window's
-        ''' totals row) is ended before the current cell leaves it, not by the position change: the list's answer to that
-        ''' (a reset) rebuilds Mono's rows, and Mono then entered the clicked row's old cell and threw ArgumentOutOfRange.
+        ''' totals row) is ended before the current cell goes to another row of the list, not by the position change: the
+        ''' list's answer to that (a reset) rebuilt Mono's rows, and Mono then entered the clicked row's old cell and threw.
         ''' </summary>
         Protected Overrides Function SetCurrentCellAddressCore(ByVal columnIndex As Integer, ByVal rowIndex As Integer, ByVal setAnchorCellAddress As Boolean,
                                                               ByVal validateCurrentCell As Boolean, ByVal throughMouseClick As Boolean) As Boolean
             If (columnIndex <> CurrentCellAddress.X OrElse rowIndex <> CurrentCellAddress.Y) AndAlso NewRowEntered() Then EndNewRow()
-            If rowIndex <> CurrentCellAddress.Y AndAlso NewRowIndex < 0 AndAlso DataSource IsNot Nothing AndAlso BindingContext IsNot Nothing AndAlso
-               BindingContext(DataSource, DataMember).Count > 0 AndAlso TypeOf BindingContext(DataSource, DataMember).Current Is DataRowView AndAlso
-               CType(BindingContext(DataSource, DataMember).Current, DataRowView).IsNew Then BindingContext(DataSource, DataMember).EndCurrentEdit()
+            Dim manager As BindingManagerBase = If(DataSource IsNot Nothing AndAlso BindingContext IsNot Nothing, BindingContext(DataSource, DataMember), Nothing)
+            If rowIndex >= 0 AndAlso NewRowIndex < 0 AndAlso manager IsNot Nothing AndAlso rowIndex <> manager.Position AndAlso manager.Count > 0 AndAlso
+               TypeOf manager.Current Is DataRowView AndAlso CType(manager.Current, DataRowView).IsNew Then manager.EndCurrentEdit()
             Try
                 Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
             Catch ex As IndexOutOfRangeException When DataSource IsNot Nothing AndAlso BindingContext IsNot Nothing AndAlso
