@@ -242,6 +242,48 @@ Public Class ReportFormsTests
         Assert.NotEmpty(run.Rows())
     End Sub
 
+    ' Payments by partners of Supplier consignment accounting (42), Refund (34) and Advance payment (36), each with a due
+    ' of its own: each item of the operation list gives its own type (the list gave them ComplexSale, OUTCurrencyPayment
+    ' and IncomeCurrencyPayment).
+    <Fact>
+    Public Sub PaymentsOfEachOperation()
+        Dim config = ReportFormDriver.NewConfig()
+        ReportsData.Db().ExecuteNonQuery("INSERT INTO payments (Acct, OperType, PartnerID, Qtty, Mode, Sign, `Date`, UserID, ObjectID, Type) VALUES " &
+            "(9216, 42, 9002, 14.4, -1, -1, '2031-03-10', 9001, 9001, 1), (9216, 42, 9002, 4.4, 1, -1, '2031-03-10', 9001, 9001, 1), " &
+            "(9207, 34, 9001, 2, -1, -1, '2031-03-07', 9001, 9001, 1), (9230, 36, 9001, 10, -1, 1, '2031-03-05', 9001, 9001, 1)")
+        Try
+            Dim dues As New List(Of String)
+            For Each item As Integer In {5, 10, 11}
+                Dim run = ReportFormDriver.RunForm(New PaymentsReport_Form(ReportsData.Db(), ReportsData.Db(), config), ReportType.PaymentsReport_PaymentsByPartners,
+                                                   Sub(f) ReportFormDriver.Box(Of ComboBox)(f, "cmbOperation").SelectedIndex = item)
+                dues.Add(String.Join(", ", run.Rows().Select(Function(r) r("Partner") & " " & CDbl(r("DUEDOC")).ToString(Globalization.CultureInfo.InvariantCulture))))
+            Next
+            Assert.Equal({"RPT Supplier 14.4", "RPT Client 2", "RPT Client 10"}, dues)
+        Finally
+            ReportsData.Db().ExecuteNonQuery("DELETE FROM payments WHERE Acct IN (9216, 9207, 9230)")
+        End Try
+    End Sub
+
+    ' Operations grouping of Waste, Write-off, Orders, Supplier consignment accounting and Claims with an amount over 0:
+    ' each item of the operation list gives its own operation type's rows (the data layer read the position as another
+    ' version's codes), and the amount is compared with the item's prices.
+    <Fact>
+    Public Sub OperationsGroupingOfEachOperation()
+        Dim config = ReportFormDriver.NewConfig()
+        Dim rows As New List(Of String)
+        For Each item As Integer In {3, 4, 14, 12, 15}
+            Dim run = ReportFormDriver.RunForm(New OperationsGrouping(ReportsData.Db(), ReportsData.Db(), config), ReportType.rpt_AllDocuments,
+                                               Sub(f)
+                                                   ReportFormDriver.Box(Of ComboBox)(f, "cbOperation").SelectedIndex = item
+                                                   ReportFormDriver.Box(Of ComboBox)(f, "cbPrice").SelectedIndex = 1
+                                                   ReportFormDriver.Box(Of Control)(f, "tbPrice").Text = "0"
+                                               End Sub)
+            Assert.True(run.Result IsNot Nothing, If(ErrorReport.LastError?.ToString(), MIMessageBox.LastText))
+            rows.Add(String.Join(", ", run.Rows().Where(Function(r) CStr(r("Name")).StartsWith("RPT")).Select(Function(r) r("Name") & " " & CDbl(r("Qtty")))))
+        Next
+        Assert.Equal({"RPT Apple 1", "RPT Pear 1", "RPT Apple 2", "RPT Pear 2", "RPT Apple 1"}, rows)
+    End Sub
+
     ' Payment due dates by operation: the list's text is matched with the start of the operation type's name
     ' (operationtype.EN LIKE 'text%'), so each entry but All begins its type's name; the deliveries' entry lists
     ' the delivery 9101 (due 38, paid).

@@ -202,36 +202,36 @@ Public Class OperationsGrouping_DBL
         m_wSQL &= "operations.OperType IN (" & CType(ePrimaryDocumentType.Sale, Integer).ToString & "," & CType(ePrimaryDocumentType.ProductionOutcome, Integer).ToString & ") AND "
       Case 2 ' Revision
         m_wSQL &= "operations.OperType=" & CType(ePrimaryDocumentType.Revision, Integer).ToString & " AND "
-      Case 3 ' Delivery
-        m_wSQL &= "operations.OperType=" & CType(ePrimaryDocumentType.Delivery, Integer).ToString & " AND "
-      Case 4 ' Transfer In
-        m_wSQL &= "operations.OperType=" & CType(ePrimaryDocumentType.TransferIn, Integer).ToString & " AND "
-      Case 5 ' Transfer Out
-        m_wSQL &= "operations.OperType=" & CType(ePrimaryDocumentType.TransferOut, Integer).ToString & " AND "
-      Case 6 ' Service In
-        m_wSQL &= "operations.OperType=" & CType(ePrimaryDocumentType.ServiceIn, Integer).ToString & " AND "
-      Case 7 ' Service Out
-        m_wSQL &= "operations.OperType=" & CType(ePrimaryDocumentType.ServiceOut, Integer).ToString & " AND "
-      Case 8 ' Decommission
-        m_wSQL &= "operations.OperType=" & CType(ePrimaryDocumentType.Decommission, Integer).ToString & " AND "
-      Case 9 ' Revaluation
-        m_wSQL &= "operations.OperType=" & CType(ePrimaryDocumentType.Revaluation, Integer).ToString & " AND "
-      Case 10 ' Disassembling
-        m_wSQL &= "operations.OperType=" & CType(ePrimaryDocumentType.Disassembling, Integer).ToString & " AND "
-      Case 11 ' Harvesting
-        m_wSQL &= "operations.OperType=" & CType(ePrimaryDocumentType.Harvesting, Integer).ToString & " AND "
-      Case 12 ' Assembling
-        m_wSQL &= "operations.OperType=" & CType(ePrimaryDocumentType.Assembling, Integer).ToString & " AND "
-      Case 13 ' Production
-        m_wSQL &= "operations.OperType=" & CType(ePrimaryDocumentType.Engagement, Integer).ToString & " AND "
-      Case 14 ' Sale
-        m_wSQL &= "operations.OperType=" & CType(ePrimaryDocumentType.RetailSale, Integer).ToString & " AND "
-      Case 15 ' Deleted Sales
-        m_wSQL &= "operations.OperType=" & CType(ePrimaryDocumentType.CancelledSale, Integer).ToString & " AND "
-      Case 16 ' Service Sale
-        m_wSQL &= "operations.OperType=" & CType(ePrimaryDocumentType.ServiceSale, Integer).ToString & " AND "
-      Case 17 ' Destruction
-        m_wSQL &= "operations.OperType=" & CType(ePrimaryDocumentType.Destruction, Integer).ToString & " AND "
+      Case 3 ' Waste
+        m_wSQL &= "operations.OperType=" & CType(TOperType.Waste, Integer).ToString & " AND "
+      Case 4 ' Write-off
+        m_wSQL &= "operations.OperType=" & CType(TOperType.WriteOut, Integer).ToString & " AND "
+      Case 5 ' Requests
+        m_wSQL &= "operations.OperType=" & CType(TOperType.Request, Integer).ToString & " AND "
+      Case 6 ' Offers
+        m_wSQL &= "operations.OperType=" & CType(TOperType.Offer, Integer).ToString & " AND "
+      Case 7 ' Proformas
+        m_wSQL &= "operations.OperType=" & CType(TOperType.ProformaInvoice, Integer).ToString & " AND "
+      Case 8 ' Consignments given
+        m_wSQL &= "operations.OperType=" & CType(TOperType.Consignation, Integer).ToString & " AND "
+      Case 9 ' Consignment accounting
+        m_wSQL &= "operations.OperType=" & CType(TOperType.ConsignationAccounting, Integer).ToString & " AND "
+      Case 10 ' Consignment returns
+        m_wSQL &= "operations.OperType=" & CType(TOperType.ReturnConsignation, Integer).ToString & " AND "
+      Case 11 ' Consignments from suppliers
+        m_wSQL &= "operations.OperType=" & CType(TOperType.ConsignationBySupplier, Integer).ToString & " AND "
+      Case 12 ' Supplier consignment accounting
+        m_wSQL &= "operations.OperType=" & CType(TOperType.ReceiveConsignationBySupplier, Integer).ToString & " AND "
+      Case 13 ' Supplier consignment returns
+        m_wSQL &= "operations.OperType=" & CType(TOperType.ReceiveConsignationReturnBySupplier, Integer).ToString & " AND "
+      Case 14 ' Orders
+        m_wSQL &= "operations.OperType=" & CType(TOperType.Order, Integer).ToString & " AND "
+      Case 15 ' Claims
+        m_wSQL &= "operations.OperType=" & CType(TOperType.Refund, Integer).ToString & " AND "
+      Case 16 ' Debit notes
+        m_wSQL &= "operations.OperType=" & CType(TOperType.DebitNote, Integer).ToString & " AND "
+      Case 17 ' Credit notes
+        m_wSQL &= "operations.OperType=" & CType(TOperType.CreditNote, Integer).ToString & " AND "
     End Select
 
     If (m_wSQL = "WHERE ") Then
@@ -301,7 +301,7 @@ Public Class OperationsGrouping_DBL
     Select Case CType(Me.pOperationType.ParameterText, Integer)
       Case 0, 3, 4, 5, 11, 12, 13 : ' Incoming
         RestrictionField = "PriceIn"
-      Case 1, 6, 7, 8, 9, 10, 14 : ' Outgoing
+      Case 1, 6, 7, 8, 9, 10, 14, 15, 16, 17 : ' Outgoing
         RestrictionField = "PriceOut"
       Case 2 ' Inventory
         Select Case Config.RevisionPaymentType

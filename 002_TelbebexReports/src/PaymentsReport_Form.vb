@@ -300,16 +300,16 @@ Public Class PaymentsReport_Form
     ''' Maps a cmbOperation index to an operation type by position. Index 0 is "All", so item n maps
     ''' to availableOPerTypes(n - 1), and the array order must follow the order of items in
     ''' FillOperationCombo. For example, index 1 gives Del and index 11 (the advance payment item)
-    ''' gives IncomeCurrencyPayment.
+    ''' gives Advance.
     ''' </summary>
     Private Function SelectedOperationOperType(ByVal index As Int32) As Telbebex.Common.CommonModule.TOperType
         Dim curOperType As Telbebex.Common.CommonModule.TOperType = 0
 
         Dim availableOPerTypes() As Telbebex.Common.CommonModule.TOperType = _
             {TOperType.Del, TOperType.Sales, TOperType.Rev, TOperType.ConsignationAccounting, _
-             TOperType.ComplexSale, TOperType.DebitNote, TOperType.CreditNote, _
+             TOperType.ReceiveConsignationBySupplier, TOperType.DebitNote, TOperType.CreditNote, _
              TOperType.ReceivedDebitNote, TOperType.ReceivedCreditNote, _
-             TOperType.OUTCurrencyPayment, TOperType.IncomeCurrencyPayment}
+             TOperType.Refund, TOperType.Advance}
         ' Index 0 and any index past the array return 0, the default TOperType value.
         If index > 0 And index <= availableOPerTypes.Length Then
             curOperType = availableOPerTypes(index - 1)

@@ -104,30 +104,14 @@ Public Enum enumOperationType
 End Enum
 
 ''' <summary>
-''' Primary document kinds of the operations-grouping report (from another version). Kinds this
-''' program has no operation for are 0 (TOperType.empty), which matches no operation.
+''' Primary document kinds of the operations-grouping report's first items (deliveries, sales, revision).
 ''' </summary>
 Public Enum ePrimaryDocumentType
     Purchase = TOperType.Delivery
-    Delivery = TOperType.Delivery
     Sale = TOperType.Sale
-    RetailSale = TOperType.ComplexSale
-    ServiceSale = TOperType.empty
-    CancelledSale = TOperType.Refund
-    Destruction = TOperType.Waste
     Revision = TOperType.Revision
     ProductionOutcome = TOperType.Materials
     ProductionIncome = TOperType.Production
-    TransferOut = TOperType.StoreTransfer
-    TransferIn = TOperType.StoreReceipt
-    ServiceOut = TOperType.empty
-    ServiceIn = TOperType.empty
-    Decommission = TOperType.WriteOut
-    Engagement = TOperType.Production
-    Harvesting = TOperType.Production
-    Assembling = TOperType.ProductionProducts
-    Disassembling = TOperType.ProductionMaterials
-    Revaluation = TOperType.eChangePrice
 End Enum
 
 ''' <summary>
