@@ -246,12 +246,12 @@ Public Class Conversion
 						Case "Sum"
 							printerName = String.Empty
 						Case "Value"
-							nodeValue = GetNodeValue(documentPath, nodeName).Trim
+							nodeValue = GetNodeValue(documentPath.Substring(index), nodeName).Trim
 							If nodeValue <> String.Empty Then
 								AddDocument(entryPair.Key, nodeValue, PrintCenter.TExternalElementType.ExcelDocument)
 							End If
 						Case "CustomRpt"
-							nodeValue = GetNodeValue(documentPath, nodeName).Trim
+							nodeValue = GetNodeValue(documentPath.Substring(index), nodeName).Trim
 							If nodeValue <> String.Empty Then
 								AddDocument(entryPair.Key, nodeValue, PrintCenter.TExternalElementType.CrystalDocument)
 							End If
@@ -260,13 +260,13 @@ Public Class Conversion
 						' 0 or less adds no printer.
 						Case Else
 							printerName = nodeName
-							copies = CInt(GetNodeValue(documentPath, nodeName).Trim)
+							copies = CInt(GetNodeValue(documentPath.Substring(index), nodeName).Trim)
 							If copies > 0 Then
 								AddPrinter(entryPair.Key, printerName, copies)
 							End If
 					End Select
 					' Moves index past the closing tag of the node just handled.
-					index = documentPath.IndexOf("</" & nodeName & ">") + ("</" & nodeName & ">").Length
+					index = documentPath.IndexOf("</" & nodeName & ">", index) + ("</" & nodeName & ">").Length
 				End While
 			Catch ex As Exception
 				m_log += ex.Message + Chr(13) + Chr(10)
