@@ -402,9 +402,10 @@ Public Class DocumentSelectionForm
                 Dim nodeDetails As DocumentDetails = CType(node.Tag, DocumentDetails)
                 If nodeDetails.Path = filePath Then
                     returnNode = node
-                ElseIf node.GetNodeCount(False) > 0 Then
-                    returnNode = GetNode(filePath, node.Nodes)
                 End If
+            End If
+            If returnNode Is Nothing AndAlso node.GetNodeCount(False) > 0 Then
+                returnNode = GetNode(filePath, node.Nodes)
             End If
             If Not returnNode Is Nothing Then
                 Exit For
@@ -510,13 +511,14 @@ Public Class DocumentSelectionForm
         ShowDocuments()
         'Emulators
         LoadExternalApps()
-        'Active file
-        SetActiveDocument()
 
         m_firstLoadFlag = False
 
         ' Keep this control list in step with the one passed to Save in Closing.
         Serialization.Restore("DocumentSelectionForm.dat", Me, cmbDocumentsType, cmbVisualStyle, chbTreeView, tbSearch)
+
+        'Active file
+        SetActiveDocument()
 
         CommonModule.Busy(False)
     End Sub
