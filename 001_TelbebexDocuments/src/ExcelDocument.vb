@@ -204,10 +204,10 @@ Public Class ExcelDocument : Implements IDisposable
         'Changed for email
         If printAndSendEmail = PrintAndSendEmail.Print OrElse printAndSendEmail = PrintAndSendEmail.PrintAndSendByEmail Then
 
-            ' Prints the first workbook in the application's collection, while the PDF export
-            ' below uses m_xlsWbk. Missing From and To values print all pages. This call is
+            ' Prints the opened workbook, the same one the PDF export below uses. Missing From
+            ' and To values print all pages. This call is
             ' outside any Try, so a failure propagates before the culture is restored.
-            CType(CType(m_xlsApp, Excel._Application).Workbooks.Item(1), Excel._Workbook).PrintOut(System.Reflection.Missing.Value, _
+            CType(m_xlsWbk, Excel._Workbook).PrintOut(System.Reflection.Missing.Value, _
                                                            System.Reflection.Missing.Value, _
                                                            copies, _
                                                            System.Reflection.Missing.Value, _
@@ -443,7 +443,7 @@ Public Class ExcelDocument : Implements IDisposable
             ' "loc" at index 11. With All the prefix is empty, so only "loc" at index 3
             ' decides.
             If Not IO.Path.GetFileName(fileName).StartsWith(fileNamePart) _
-              Or fileName.Substring(fileNamePart.Length + 3, 3) = "loc" Then
+              OrElse (fileName.Length >= fileNamePart.Length + 6 AndAlso fileName.Substring(fileNamePart.Length + 3, 3) = "loc") Then
                 details = GetWorkSheetInfo(filePath, False)
             Else
                 details = GetWorkSheetInfo(filePath, True)
