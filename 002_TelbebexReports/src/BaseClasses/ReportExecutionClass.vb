@@ -112,9 +112,9 @@ Namespace BaseClasses
 
                 CommonModule.Busy(True)
 
-                ' Only the text before the first space, upper-cased, picks the path. Anything
+                ' Only the first word, upper-cased, picks the path. Anything
                 ' other than SELECT, DIRECT or OUTPUT runs as a non-query, including an empty SQL.
-                Dim command As String = SQL.Split(" "c)(0).ToUpperInvariant().Trim()
+                Dim command As String = SQL.TrimStart().Split(New Char() {" "c, Chr(9), Chr(10), Chr(13)})(0).ToUpperInvariant().Trim()
 
                 If command = "SELECT" OrElse command = "DIRECT" OrElse command = "OUTPUT" Then
                     dstGenerated = dbReplication.ExecuteDataset(SQL)
@@ -180,6 +180,8 @@ Namespace BaseClasses
                     Database.CommandTimeOut = 300
                     ExecuteReport = ExecuteReport(tableX)
                     Database.CommandTimeOut = 60
+                Else
+                    ExecuteReport = False
                 End If
 
             Catch ex As DatabaseNoSpaceException
