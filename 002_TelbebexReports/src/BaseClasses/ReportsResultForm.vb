@@ -1000,6 +1000,8 @@ Public Class ReportsResultForm
             End If
             SetEmailProperties(MIEmailBox.ExportFileFormat)
             If Not ExportToPDFAsStream(EmailProperties.Attachments(0).Stream, False, MIEmailBox.ExportFileFormat) Then
+                Busy(False)
+                current.Enabled = True
                 Exit Sub
             End If
             EmailQueue.Enqueue(EmailProperties.Clone())
@@ -1524,7 +1526,7 @@ Public Class ReportsResultForm
     ' Izbor na opciq Redaktirai Operaciqta 
     Private Sub EditOperation_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         If dvResultData.Table.Rows.Count = 0 Then Exit Sub
-        If dvResultData.Table.Columns.Contains("IsTotal") AndAlso CInt(CType(MiDataGridViewer1.Grid.SelectedRows(0).DataBoundItem, DataRowView)("IsTotal")) = 1 Then Exit Sub
+        If MiDataGridViewer1.Grid.SelectedRows.Count > 0 AndAlso dvResultData.Table.Columns.Contains("IsTotal") AndAlso CInt(CType(MiDataGridViewer1.Grid.SelectedRows(0).DataBoundItem, DataRowView)("IsTotal")) = 1 Then Exit Sub
         If MiDataGridViewer1.Grid.SelectedRows.Count < 1 OrElse Not MiDataGridViewer1.Grid.Columns.Contains("Acct") OrElse Not dvResultData.Table.Columns.Contains("OperTypeInvisible") Then Exit Sub
 
         ' A stand-alone window is closed before the documents open, while an MDI child stays open.
@@ -1532,6 +1534,7 @@ Public Class ReportsResultForm
 
         Dim listOpers As New Dictionary(Of TOperType, List(Of Integer))
         For Each row As DataGridViewRow In MiDataGridViewer1.Grid.SelectedRows
+            If dvResultData.Table.Columns.Contains("IsTotal") AndAlso CInt(CType(row.DataBoundItem, DataRowView)("IsTotal")) = 1 Then Continue For
             Dim curOpNo As Integer = CInt(row.Cells("acct").Value)
             Dim curOpType As TOperType = CType(CInt(CType(row.DataBoundItem, DataRowView)("OperTypeInvisible")), TOperType)
             ' Each (operation type, number) pair is handled once, even when several selected rows
@@ -1561,12 +1564,13 @@ Public Class ReportsResultForm
     Private Sub ReprintOperation_Click(ByVal sender As Object, ByVal e As System.EventArgs)
 
         If dvResultData.Table.Rows.Count = 0 Then Exit Sub
-        If dvResultData.Table.Columns.Contains("IsTotal") AndAlso CInt(CType(MiDataGridViewer1.Grid.SelectedRows(0).DataBoundItem, DataRowView)("IsTotal")) = 1 Then Exit Sub
+        If MiDataGridViewer1.Grid.SelectedRows.Count > 0 AndAlso dvResultData.Table.Columns.Contains("IsTotal") AndAlso CInt(CType(MiDataGridViewer1.Grid.SelectedRows(0).DataBoundItem, DataRowView)("IsTotal")) = 1 Then Exit Sub
 
         If MiDataGridViewer1.Grid.SelectedRows.Count < 1 OrElse Not MiDataGridViewer1.Grid.Columns.Contains("Acct") OrElse Not dvResultData.Table.Columns.Contains("OperTypeInvisible") Then Exit Sub
 
         Dim listOpers As New Dictionary(Of TOperType, List(Of Integer))
         For Each row As DataGridViewRow In MiDataGridViewer1.Grid.SelectedRows
+            If dvResultData.Table.Columns.Contains("IsTotal") AndAlso CInt(CType(row.DataBoundItem, DataRowView)("IsTotal")) = 1 Then Continue For
             Dim curOpNo As Integer = CInt(row.Cells("acct").Value)
             Dim curOpType As TOperType = CType(CInt(CType(row.DataBoundItem, DataRowView)("OperTypeInvisible")), TOperType)
             If listOpers.ContainsKey(curOpType) Then
@@ -1588,12 +1592,13 @@ Public Class ReportsResultForm
     Private Sub ReprintInvoice_Click(ByVal sender As Object, ByVal e As System.EventArgs)
 
         If dvResultData.Table.Rows.Count = 0 Then Exit Sub
-        If dvResultData.Table.Columns.Contains("IsTotal") AndAlso CInt(CType(MiDataGridViewer1.Grid.SelectedRows(0).DataBoundItem, DataRowView)("IsTotal")) = 1 Then Exit Sub
+        If MiDataGridViewer1.Grid.SelectedRows.Count > 0 AndAlso dvResultData.Table.Columns.Contains("IsTotal") AndAlso CInt(CType(MiDataGridViewer1.Grid.SelectedRows(0).DataBoundItem, DataRowView)("IsTotal")) = 1 Then Exit Sub
 
         If MiDataGridViewer1.Grid.SelectedRows.Count < 1 OrElse Not MiDataGridViewer1.Grid.Columns.Contains("InvoiceAcct") OrElse Not dvResultData.Table.Columns.Contains("OperTypeInvisible") Then Exit Sub
 
         Dim listOpers As New Dictionary(Of TOperType, List(Of Integer))
         For Each row As DataGridViewRow In MiDataGridViewer1.Grid.SelectedRows
+            If dvResultData.Table.Columns.Contains("IsTotal") AndAlso CInt(CType(row.DataBoundItem, DataRowView)("IsTotal")) = 1 Then Continue For
             ' Invoices are identified by InvoiceAcct, not by acct.
             Dim curInvoiceNo As Integer = CInt(row.Cells("InvoiceAcct").Value)
             Dim curOpType As TOperType = CType(CInt(CType(row.DataBoundItem, DataRowView)("OperTypeInvisible")), TOperType)
@@ -1774,7 +1779,7 @@ Public Class ReportsResultForm
     End Sub
 
     Private Sub OpenConsignation_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        If dvResultData.Table.Columns.Contains("IsTotal") AndAlso CInt(CType(MiDataGridViewer1.Grid.SelectedRows(0).DataBoundItem, DataRowView)("IsTotal")) = 1 Then Exit Sub
+        If MiDataGridViewer1.Grid.SelectedRows.Count > 0 AndAlso dvResultData.Table.Columns.Contains("IsTotal") AndAlso CInt(CType(MiDataGridViewer1.Grid.SelectedRows(0).DataBoundItem, DataRowView)("IsTotal")) = 1 Then Exit Sub
         If MiDataGridViewer1.Grid.SelectedRows.Count < 1 OrElse Not MiDataGridViewer1.Grid.Columns.Contains("Acct") OrElse Not dvResultData.Table.Columns.Contains("OperTypeInvisible") Then Exit Sub
 
         ' Only the first selected row is used, and only when it is a consignation or a
@@ -1790,10 +1795,8 @@ Public Class ReportsResultForm
         If curOpNo <= 0 Then Exit Sub
 
         With m_ReportsResult
-            ' An operation type already chosen in the consignation combo is kept.
-            If .OperType = TOperType.empty Then
-                .OperType = If(IsCreateAccounting, TOperType.ReceiveConsignationBySupplier, TOperType.ReceiveConsignation)
-            End If
+            ' The consignation combo's choice is read again, as the operation combo shares .OperType.
+            cmbConsignations_SelectedIndexChanged(cmbConsignations, EventArgs.Empty)
             .ReportID = m_ReportID
             .CommandID = If(IsCreateAccounting, ReportResultsCommands.CreateConsignationAccountingFromInvoice, ReportResultsCommands.OpenConsignation)
             .DocumentNumber = curOpNo
@@ -2191,8 +2194,8 @@ Public Class ReportsResultForm
             Case "System.Int32", "System.Double"
                 Dim dblTemp As Double = Nothing
                 If MINumericParse(filter, dblTemp) Then
-                    ' The number is inserted as typed once MINumericParse accepts it.
-                    result &= "[" & clnX.ColumnName & "] = " & filter & " OR "
+                    ' The parsed number is inserted in invariant form once MINumericParse accepts it.
+                    result &= "[" & clnX.ColumnName & "] = " & dblTemp.ToString(CultureInfo.InvariantCulture) & " OR "
                 End If
             Case "System.DateTime"
                 Dim dateTemp As DateTime = Now.Date
@@ -2390,10 +2393,10 @@ Public Class ReportsResultForm
                         Else
                             shortColumnName = MiDataGridViewer1.Grid.Columns(columnX.ColumnName).HeaderText
                         End If
-                        ' The value is shown with two decimals and cut to 10 characters. For
-                        ' example, 12345678.90 becomes "12345678.9".
+                        ' The value is shown with two decimals and cut to 10 characters, or to its
+                        ' whole part where that is longer. For example, 12345678.90 becomes "12345678.9".
                         If Format(value, "0.00").Length > 10 Then
-                            shortValue = Format(value, "0.00").Substring(0, 10)
+                            shortValue = Format(value, "0.00").Substring(0, Math.Max(10, Format(value, "0").Length))
                         Else
                             shortValue = Format(value, "0.00")
                         End If
@@ -2475,6 +2478,7 @@ Public Class ReportsResultForm
             MIMessageBox.Show(Dictionary.GetResource("strErrorGenerateingReport"), Dictionary.GetResource("strErrorCaption"),
                                 MIMessageBox.MIMessageBoxButtons.OK, MIMessageBox.MIMessageBoxIcon.Error)
             Me.Close()
+            Exit Sub
         End If
         ' The view is taken again from the table that ExecuteReport just filled. The filter box
         ' and column combo are reset to match the unfiltered view.
