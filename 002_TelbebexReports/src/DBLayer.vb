@@ -93,6 +93,11 @@ Public Class DocumentsReport_ReceivedDebitNotes_DBL
             m_ColumnCounter += 1
         End If
 
+        If pExtra.InSELECT Then
+            m_sSQL &= "documents.Recipient, "
+            m_ColumnCounter += 1
+        End If
+
         If pExtra2.InSELECT Then
             m_sSQL &= "paymenttypes.Name, "
             m_ColumnCounter += 1
@@ -286,7 +291,7 @@ Public Class DocumentsReport_ReceivedDebitNotes_DBL
         Select Case CInt(pSortBy.Parameter)
             Case 0 ' Invoice No
                 If pInvoiceNoFrom.InSELECT Then
-                    m_oSQL &= "2, "
+                    m_oSQL &= If(GoodsInSelect(), "2, ", "1, ")
                 End If
             Case 1 ' Date
                 If pDateFrom.InSELECT Then
