@@ -296,8 +296,9 @@ Public Class DocumentsReport_CreditNotes_DBL : Inherits BaseClasses.BaseDBLayer
         m_oSQL = " ORDER BY "
         Select Case CInt(pSortBy.Parameter)
             Case 0
-                If pInvoiceNoFrom.InSELECT Then
-                    ' Ordinal 2 is [NoteNo] only while CodeSort is emitted as the first column.
+                If pInvoiceNoFrom.InSELECT AndAlso GoodsInSelect() Then
+                    ' Ordinal 2 is [NoteNo] while CodeSort is emitted as the first column. Without
+                    ' CodeSort, [NoteNo] is ordinal 1, which the trailing key below already sorts by.
                     ' Adding or reordering leading SELECT columns changes what this sorts by.
                     m_oSQL += "2, "
                 End If
