@@ -303,7 +303,7 @@ Public Class DocumentsReport_DebitNotes_DBL
 
         Select Case CType(pSortBy.Parameter, Integer)
             Case 0  'Docno
-                If pInvoiceNoFrom.InSELECT Then m_oSQL += "2, "
+                If pInvoiceNoFrom.InSELECT Then m_oSQL += "[NoteNo], "
             Case 1  'Date
                 If pDateFrom.InSELECT Then m_oSQL += "documents.InvoiceDate, "
             Case 2  'Acct
