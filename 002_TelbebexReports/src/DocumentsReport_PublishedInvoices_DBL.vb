@@ -349,9 +349,9 @@ Public Class DocumentsReport_PublishedInvoices_DBL
                 End If
             Case 1
                 If pDateFrom.InSELECT Then
-                    ' Appends nothing, so the date sort relies on the fallback column 3 being
-                    ' InvoiceDate.
-                    m_oSQL &= ""
+                    ' Sorts by InvoiceDate by name, since column 3 is InvoiceDate only when the
+                    ' invoice number is shown.
+                    m_oSQL &= "documents.InvoiceDate, "
                 End If
             Case 2
                 If pDocNoFrom.InSELECT Then
