@@ -87,6 +87,11 @@ Public Class DocumentsReport_ReceivedCreditNotes_DBL
             m_ColumnCounter += 1
         End If
 
+        If pExtra.InSELECT Then
+            m_sSQL += "documents.Recipient AS [Recipient], "
+            m_ColumnCounter += 1
+        End If
+
         If pExtra2.InSELECT Then
             m_sSQL += "paymenttypes.Name AS [PaymentType],"
             m_ColumnCounter += 1
@@ -223,9 +228,9 @@ Public Class DocumentsReport_ReceivedCreditNotes_DBL
         m_oSQL = " ORDER BY "
 
         Select Case CType(pSortBy.Parameter, Integer)
-            ' This sorts by SELECT column position 2, not by name, so the column order built in
-            ' GenerateSelectStatement must stay in step with this number.
-            Case 0 : If pInvoiceNoFrom.InSELECT Then m_oSQL += "2, " 'documents.InvoiceNumber
+            ' This sorts by the numeric invoice number, the same expression as the NoteNo column
+            ' built in GenerateSelectStatement.
+            Case 0 : If pInvoiceNoFrom.InSELECT Then m_oSQL += "CAST(documents.InvoiceNumber AS float), " 'documents.InvoiceNumber
             Case 1 : If pDateFrom.InSELECT Then m_oSQL += "documents.InvoiceDate, " 'documents.InvoiceDate
             Case 2 : If pDocNoFrom.InSELECT Then m_oSQL += "documents.ExternalInvoiceNumber, " 'documents.ExternalInvoiceNumber
             Case 4 : If pGoodName.InSELECT Then m_oSQL += "goods.Name, " 'goods.Name
