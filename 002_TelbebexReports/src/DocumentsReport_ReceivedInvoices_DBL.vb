@@ -294,7 +294,7 @@ Public Class DocumentsReport_ReceivedInvoices_DBL
         Select Case CInt(pSortBy.Parameter)
 
             Case 0
-                If pInvoiceNoFrom.InSELECT Then m_oSQL += "2, "
+                If pInvoiceNoFrom.InSELECT Then m_oSQL += "CAST(documents.InvoiceNumber AS float), "
 
             Case 1
                 If pDateFrom.InSELECT Then m_oSQL += "documents.InvoiceDate, "
