@@ -106,10 +106,9 @@ Public Class ECRReceiptsReport_DBL
         Select Case CInt(pSortBy.Parameter)
 
             Case 2
-                ' In VB, Not applied to a Boolean and cast to a number gives 0 or -1. So this
-                ' yields 5 when pExtra is shown and 4 otherwise, which is Acct's position when the
-                ' Type column is present.
-                m_oSQL += CStr(5 - Math.Abs(-(Not (pExtra.InSELECT)))) + ", 2"
+                ' Acct follows ReceiptNumber, userrealtime and, when shown, Type and ecrserial,
+                ' so its position is 3 plus one for each of those shown.
+                m_oSQL += CStr(3 + If(pExtra2.InSELECT, 1, 0) + If(pExtra.InSELECT, 1, 0)) + ", 2"
             Case 3
                 m_oSQL += "1, 2"
             Case 4
