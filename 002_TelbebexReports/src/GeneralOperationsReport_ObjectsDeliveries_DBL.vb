@@ -277,7 +277,7 @@ Public Class GeneralOperationsReport_ObjectsDeliveries_DBL
             Case 0 'операция
                 If pDateFrom.InSELECT Then m_oSQL += " operations.Date DESC, "
             Case 1 'ш.код
-                If pGoodCode.InSELECT Then m_oSQL += " 2, "
+                If pGoodCode.InSELECT Then m_oSQL += " 3, "
             Case 2 'Наименование на стоката
                 If pGoodName.InSELECT Then m_oSQL += "goods.Name, "
 
