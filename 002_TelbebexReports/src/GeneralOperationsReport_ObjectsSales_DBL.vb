@@ -270,7 +270,7 @@ Public Class GeneralOperationsReport_ObjectsSales_DBL : Inherits BaseClasses.Bas
                 End If
             Case 1
                 If pGoodCode.InSELECT Then
-                    m_oSQL &= " 2, "
+                    m_oSQL &= " 3, "
                 End If
             Case 2
                 If pGoodName.InSELECT = True Then
