@@ -200,9 +200,9 @@ Public Class GeneralOperationsReport_PartnersDeliveries_DBL
         ' partner only. Partner is always the last sort key.
         Select Case CInt(pSortBy.Parameter)
             Case 0 : If pDateFrom.InSELECT Then m_oSQL += " operations.Date DESC, "
-            ' Orders by the second SELECT column by position, so adding or moving a column ahead
+            ' Orders by the third SELECT column by position, so adding or moving a column ahead
             ' of it changes what this sorts on.
-            Case 1 : If pGoodCode.InSELECT Then m_oSQL += " 2, "
+            Case 1 : If pGoodCode.InSELECT Then m_oSQL += " 3, "
             Case 2 : If pGoodName.InSELECT Then m_oSQL += "goods.Name, "
             Case 4 : If pObjectName.InSELECT Then m_oSQL += "objects.Name, "
             Case 5 : If pUserName.InSELECT Then m_oSQL += "users.Name, "
