@@ -65,6 +65,7 @@ Public Class GoodsMovesReport_Form
                     ' The group filter reads Tag, so clearing Tag here is what drops the group
                     ' from the parameters.
                     CType(sender, Controls.MITextBox).Tag = String.Empty
+                    CType(sender, Controls.MITextBox).Text = String.Empty
                     e.Handled = False
                 End If
             Case Else
