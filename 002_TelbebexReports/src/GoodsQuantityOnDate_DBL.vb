@@ -155,7 +155,11 @@ Public Class GoodsQuantityOnDate_DBL : Inherits BaseDBLayer
 
             m_sSQL &= ")"
 
-            m_sSQL &= " * objgoods.PriceIn - (SUM(ISNULL(o.Qtty * o.Sign,0)) * objgoods.PriceIn / (1+(objgoods.VatValue / 100))) As VATIn "
+            m_sSQL &= " * objgoods.PriceIn - (SUM(ISNULL(o.Qtty * o.Sign,0)) * "
+            m_sSQL &= "("
+            m_sSQL &= sSignatureVal
+            m_sSQL &= ")"
+            m_sSQL &= " * objgoods.PriceIn / (1+(objgoods.VatValue / 100))) As VATIn "
 
           Else
 
