@@ -45,7 +45,7 @@ Public Class GoodsReport_DBL
                     m_sSQL += "goods.PriceOut" & pExtra2.ParameterText & " - (goods.PriceOut" & pExtra2.ParameterText & " /(1 + (vatgroups.VATValue/100))) AS VATOut1, "
                 Else
                     m_sSQL += "goods.PriceOut" & pExtra2.ParameterText & ", "
-                    m_sSQL += "goods.PriceOut" & pExtra2.ParameterText & " * (vatgroups.VATValue/100) AS VATOut, "
+                    m_sSQL += "goods.PriceOut" & pExtra2.ParameterText & " * (vatgroups.VATValue/100) AS VATOut1, "
                 End If
             Else
                 m_sSQL += "goods.PriceOut1, goods.PriceOut2, goods.PriceOut3, goods.PriceOut4, "
