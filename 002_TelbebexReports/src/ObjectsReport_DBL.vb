@@ -147,10 +147,9 @@ Public Class ObjectsReport_DBL
 
         Select Case CType(pSortBy.Parameter, Integer)
             Case 0
-                ' Column 3 is LocationGroupCode only when the group columns are selected;
-                ' otherwise it is LocationID. Sort values other than 0 and 1 leave m_oSQL
+                ' Column 4 is the object name. Sort values other than 0 and 1 leave m_oSQL
                 ' unchanged.
-                m_oSQL = " ORDER BY 3,1,2"
+                m_oSQL = " ORDER BY 4,1,2"
             Case 1
                 m_oSQL = " ORDER BY 1,2"
         End Select
