@@ -54,7 +54,7 @@ Public Class OperationsPeriod_DBL
 
 			End While
 		Else
-			Month = CDate(pDateFrom.Parameter)
+			Month = New DateTime(CDate(pDateFrom.Parameter).Year, CDate(pDateFrom.Parameter).Month, 1)
 			While (Month <= CDate(pDateTo.Parameter))
 
 				Dim s As String = Format(Month, "01-MM-yyyy").ToString()
