@@ -170,7 +170,11 @@ Public Class OperationsReport_Consigments_DBL
 
         'Total
         If (Not Config.VATPrice) Then
-            Me.m_sSQL &= " (operations.Qtty * (operations.PriceOut + operations.VatOut)) AS [Total],"
+            If (m_isConsignBySupplier AndAlso CInt(pExtra.Parameter) = 0) Then
+                Me.m_sSQL &= " (operations.Qtty * (operations.PriceIn + operations.VatIn)) AS [Total],"
+            Else
+                Me.m_sSQL &= " (operations.Qtty * (operations.PriceOut + operations.VatOut)) AS [Total],"
+            End If
         End If
         Me.m_ColumnCounter += 1
 
