@@ -172,8 +172,8 @@ Partial Public Class OperationsReport_Form : Inherits BaseClasses.StandartReport
             Me.cmbQtty.Anchor = AnchorStyles.Top
             Me.tbQtty.Anchor = AnchorStyles.Top
             Me.chbQtty.Anchor = AnchorStyles.Top
-            subtractHeight += 24
-            Me.Height -= 24
+            subtractHeight += CInt(24F * DpiYRatio)
+            Me.Height -= CInt(24F * DpiYRatio)
         End If
         If ReportType = ReportType.RecipeRealization Or ReportType = ReportType.InternalDocument Or ReportType = ReportType.GeneralInternalDocument Or ReportType = ReportType.GeneralRecipeRealization Then
             ' The list is replaced, so the selected indexes 0 to 3 now mean these four entries, in
