@@ -126,10 +126,11 @@ Public Class OperationsReport_Revisions_Old_DBL
     End Sub
 
     Protected Overrides Sub GenerateFromStatement()
+        Dim iOffSet As Integer = Config.GetAutoIncrementOffset(Me.DBReplication)
         If Config.Lot Then
-            m_fSQL = " FROM (((((operations o1 LEFT JOIN operations o2 ON o1.OperType = o2.OperType AND o1.Acct = o2.Acct AND o2.ID = (o1.ID + 1)) LEFT JOIN goods g ON o1.GoodID = g.ID) LEFT JOIN goodsgroups ON ABS(g.GroupID) = goodsgroups.ID) LEFT JOIN objects ON o1.ObjectID = objects.ID) LEFT JOIN users ON o1.OperatorID = users.ID) LEFT JOIN lots On lots.ID = o1.LotID"
+            m_fSQL = " FROM (((((operations o1 LEFT JOIN operations o2 ON o1.OperType = o2.OperType AND o1.Acct = o2.Acct AND o2.ID = (o1.ID + " & iOffSet & ")) LEFT JOIN goods g ON o1.GoodID = g.ID) LEFT JOIN goodsgroups ON ABS(g.GroupID) = goodsgroups.ID) LEFT JOIN objects ON o1.ObjectID = objects.ID) LEFT JOIN users ON o1.OperatorID = users.ID) LEFT JOIN lots On lots.ID = o1.LotID"
         Else
-            m_fSQL = " FROM ((((operations o1 LEFT JOIN operations o2 ON o1.OperType = o2.OperType AND o1.Acct = o2.Acct AND o2.ID = (o1.ID + 1)) LEFT JOIN goods g ON o1.GoodID = g.ID) LEFT JOIN goodsgroups ON ABS(g.GroupID) = goodsgroups.ID) LEFT JOIN objects ON o1.ObjectID = objects.ID) LEFT JOIN users ON o1.OperatorID = users.ID"
+            m_fSQL = " FROM ((((operations o1 LEFT JOIN operations o2 ON o1.OperType = o2.OperType AND o1.Acct = o2.Acct AND o2.ID = (o1.ID + " & iOffSet & ")) LEFT JOIN goods g ON o1.GoodID = g.ID) LEFT JOIN goodsgroups ON ABS(g.GroupID) = goodsgroups.ID) LEFT JOIN objects ON o1.ObjectID = objects.ID) LEFT JOIN users ON o1.OperatorID = users.ID"
         End If
     End Sub
 
