@@ -172,6 +172,7 @@ Public Class PaymentsDates_Form
                 CompleteGroups(CType(sender, MITextBox))
             End If
             If e.KeyCode = Keys.Delete Then
+                CType(sender, MITextBox).Text = String.Empty
                 CType(sender, MITextBox).Tag = ""
                 e.Handled = False
             End If
