@@ -156,7 +156,7 @@ Public Class PaymentsReport_PaymentsChronology_DBL
 				End If
 
 			Case 3
-				If (pPartnerCompany.InSELECT) Then
+				If (pObjectName.InSELECT) Then
 					m_oSQL += "objects.Name, "
 				End If
 
