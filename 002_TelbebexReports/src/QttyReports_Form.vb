@@ -63,9 +63,10 @@ Public Class QttyReports_Form
             Me.CompleteFields(CType(sender, Controls.MITextBox))
         End If
 
-        ' For the date boxes only the Tag is cleared here. Good, partner and user are read from
-        ' Text, so they need no Tag reset.
+        ' For the date boxes both the text and the Tag are cleared here. Good, partner and user are
+        ' read from Text, so they need no Tag reset.
         If e.KeyCode = Keys.Delete AndAlso (CType(sender, Control).Name = "tbDateTo" Or CType(sender, Control).Name = "tbDateFrom") Then
+            DirectCast(sender, TextBox).Text = String.Empty
             CType(sender, Control).Tag = Nothing
             e.Handled = False
         End If
