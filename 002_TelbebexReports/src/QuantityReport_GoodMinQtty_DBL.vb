@@ -187,6 +187,8 @@ Public Class QuantityReport_GoodMinQtty_DBL
         m_oSQL = " ORDER BY "
 
         Select Case CType(pSortBy.Parameter, Integer)
+            Case 0
+                m_oSQL &= "CodeSort, "
             Case 1
                 m_oSQL &= "goodsobjects.GoodName, "
             Case 2
