@@ -459,7 +459,7 @@ Public Class RaportDeGestiune
                     ' First pass: lines are grouped by operation type, partner and invoice number.
                     ' Each group becomes one OperationModel, with OperNumber set to the largest
                     ' document number in the group.
-                    For Each g1 In operationData.Tables(0).AsEnumerable.Where(Function(row) row.Field(Of Integer)("OperType") <> TOperType.eComplexFinalDelivery Or Not row.Field(Of Integer)("OperType") = TOperType.eSaleJournal Or Not row.Field(Of Integer)("OperType") = TOperType.eMoveFrom Or Not row.Field(Of Integer)("OperType") = TOperType.eMoveTo).GroupBy(Function(row) New With {Key .OperType = row.Field(Of Integer)("OperType"), Key .PartnerID = row.Field(Of Integer)("PartnerID"), Key .InvoiceNumber = CInt(row.Field(Of String)("InvoiceNumber"))})
+                    For Each g1 In operationData.Tables(0).AsEnumerable.Where(Function(row) row.Field(Of Integer)("OperType") <> TOperType.eComplexFinalDelivery And Not row.Field(Of Integer)("OperType") = TOperType.eSaleJournal And Not row.Field(Of Integer)("OperType") = TOperType.eMoveFrom And Not row.Field(Of Integer)("OperType") = TOperType.eMoveTo).GroupBy(Function(row) New With {Key .OperType = row.Field(Of Integer)("OperType"), Key .PartnerID = row.Field(Of Integer)("PartnerID"), Key .InvoiceNumber = CInt(row.Field(Of String)("InvoiceNumber"))})
                         dataArgument = New OperationModel()
                         dataArgument.OperNumber = g1.Max(Function(row) row.Field(Of Integer)("OperNumber"))
                         dataArgument.InvoiceNumber = g1.Key.InvoiceNumber
@@ -557,7 +557,7 @@ Public Class RaportDeGestiune
                             dataArgument2.BalanceItems += operationRow.Field(Of Double)("AmountItems")
                             dataArgument2.BalanceItemsPacking += operationRow.Field(Of Double)("AmountItemsPacking")
                             If operationRow.Field(Of Double)("DiscountGAPItems") <> 0 Or operationRow.Field(Of Double)("DiscountGAPItemsPacking") <> 0 Then
-                                discountActionModel = New ItemAmountChangeModel(g1.Key.OperType = TOperType.eMoveTo)
+                                discountActionModel = New ItemAmountChangeModel(False)
                                 discountActionModel.OperNumber = operationRow.Field(Of Integer)("OperNumber")
                                 discountActionModel.ItemId = operationRow.Field(Of Integer)("GoodID")
                                 discountActionModel.ItemName = operationRow.Field(Of String)("GoodsName")
