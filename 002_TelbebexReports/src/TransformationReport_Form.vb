@@ -90,10 +90,11 @@ Public Class TransformationReport_Form
                                                                            TOperType.otBusinessPayment, _
                                                                            TOperType.otLeasingPayment, _
                                                                            TOperType.otTransformation)
-        cmbControl.Items.Add(Resources.Dictionary.GetResource("strAll"))
-
         Dim dtPaymentOperations As New DataTable
         dtPaymentOperations.Columns.AddRange(New DataColumn() {New DataColumn("OperName", GetType(String)), New DataColumn("OperType", GetType(TOperType))})
+        Dim drAll As DataRow = dtPaymentOperations.NewRow
+        drAll("OperName") = Resources.Dictionary.GetResource("strAll")
+        dtPaymentOperations.Rows.Add(drAll)
         While ODT.Read
             Dim iOperType As TOperType = CInt(ODT.Item(0))
             Dim drOperation As DataRow = dtPaymentOperations.NewRow
