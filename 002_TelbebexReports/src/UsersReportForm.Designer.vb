@@ -80,7 +80,7 @@ Partial Class UsersReport
         Me.chbIsVeryUsed.CheckState = System.Windows.Forms.CheckState.Checked
         Me.chbIsVeryUsed.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.chbIsVeryUsed.ImeMode = System.Windows.Forms.ImeMode.NoControl
-        Me.chbIsVeryUsed.Location = New System.Drawing.Point(333, 150)
+        Me.chbIsVeryUsed.Location = New System.Drawing.Point(333, 126)
         Me.chbIsVeryUsed.Name = "chbIsVeryUsed"
         Me.chbIsVeryUsed.Size = New System.Drawing.Size(15, 21)
         Me.chbIsVeryUsed.TabIndex = 13
@@ -166,7 +166,7 @@ Partial Class UsersReport
         Me.chbLevel.CheckState = System.Windows.Forms.CheckState.Checked
         Me.chbLevel.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.chbLevel.ImeMode = System.Windows.Forms.ImeMode.NoControl
-        Me.chbLevel.Location = New System.Drawing.Point(333, 126)
+        Me.chbLevel.Location = New System.Drawing.Point(333, 150)
         Me.chbLevel.Name = "chbLevel"
         Me.chbLevel.Size = New System.Drawing.Size(15, 21)
         Me.chbLevel.TabIndex = 12
