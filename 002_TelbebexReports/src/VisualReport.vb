@@ -246,7 +246,8 @@ Partial Public Class VisualReport
             Dim tb = CType(ParentForm.Controls("TbZoomValue"), System.Windows.Forms.TextBox)
             If tb IsNot Nothing Then
                 ' 25 to 400 is the span of the preset menu.
-                If (CInt(tb.Text.Trim)) <= 400 And (CInt(tb.Text.Trim)) >= 25 Then
+                Dim zoomValue As Integer
+                If Integer.TryParse(tb.Text.Trim, zoomValue) AndAlso zoomValue <= 400 And zoomValue >= 25 Then
                     ' 400% max   25% min
                     For Each Diag As BaseReportViewer In listDiagrams
                         Diag.repViewer.ZoomMode = ZoomMode.Percent
@@ -607,8 +608,8 @@ Partial Public Class VisualReport
             ' With no diagrams nothing is written.
             If listDiagrams.Count > 0 Then
                 Dim saveFileName As String = saveFileDial.FileName
-                ' The extension is the text after the last dot and is compared case-sensitively
-                ' below; "sales.xls" gives "xls".
+                ' The extension is the text after the last dot and is compared without regard to
+                ' case below; "sales.xls" gives "xls".
                 Dim fileExtensionFilter As String = saveFileName.Substring(saveFileName.LastIndexOf(".") + 1, saveFileName.Length - saveFileName.LastIndexOf(".") - 1)
                 ' The temp file keeps the same extension so Excel opens it by type.
                 Dim tempFileName As String = Path.Combine(Path.GetTempPath(), "TempMIReportFile." + fileExtensionFilter)
@@ -616,7 +617,7 @@ Partial Public Class VisualReport
                 Dim typeExport As String = String.Empty
                 Dim exportFormat As String = String.Empty
 
-                Select Case fileExtensionFilter
+                Select Case fileExtensionFilter.ToLower()
                     Case "pdf"
                         typeExport = "PDF"
                         exportFormat = "PDF"
@@ -729,7 +730,12 @@ Partial Public Class VisualReport
 
         Dim memStream As New MemoryStream()
 
-        exportBitmap.Save(memStream, System.Drawing.Imaging.ImageFormat.Png)
+        Dim saveFormat As System.Drawing.Imaging.ImageFormat = System.Drawing.Imaging.ImageFormat.Png
+        If Path.GetExtension(fileName).ToLower() = ".jpg" Then
+            saveFormat = System.Drawing.Imaging.ImageFormat.Jpeg
+        End If
+
+        exportBitmap.Save(memStream, saveFormat)
         Dim exportBytesArray As Byte() = memStream.ToArray()
 
         File.WriteAllBytes(fileName, exportBytesArray)
@@ -1094,7 +1100,7 @@ Partial Public Class VisualReport
 
         ' Index 7 of the full group list is its trailing empty entry, which adds nothing to the
         ' caption. The index is still passed on.
-        If cmbGroups.SelectedIndex > -1 AndAlso cmbGroups.SelectedIndex < 7 Then
+        If cmbGroups.SelectedIndex > -1 AndAlso cmbGroups.SelectedItem.ToString() <> "" Then
             tmpCapt += "; " + cmbGroups.SelectedItem.ToString()
         End If
 
