@@ -245,7 +245,7 @@ Public Class AnalysisReport_UsersByProfit_DBL
                     m_oSQL += m_ColumnCounter.ToString + " DESC, users.Name"
                 End If
             Case 2
-                If pGoodName.InSELECT Then
+                If pGoodCode.InSELECT AndAlso pGoodName.InSELECT Then
                     m_oSQL += " 2, goods.Name "
                 Else
                     m_oSQL += m_ColumnCounter.ToString + " DESC, users.Name"
