@@ -288,8 +288,8 @@ Public Class AnalysisReport_ParnersByProfit_DBL
                 End If
 
             Case 2
-                If pGoodName.InSELECT Then
-                    m_oSQL += " 2, goods.Name "
+                If pGoodCode.InSELECT AndAlso pGoodName.InSELECT Then
+                    m_oSQL += " CodeSort, goods.Name "
                 Else
                     m_oSQL += m_ColumnCounter.ToString & " DESC, partners.Company"
                 End If
