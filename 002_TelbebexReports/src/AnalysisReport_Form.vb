@@ -59,6 +59,7 @@ Public Class AnalysisReport_Form
             If e.KeyCode = Keys.Delete Then
                 ' Unlike the date boxes, Tag is reset to an empty string here, not to Nothing.
                 CType(sender, MITextBox).Tag = ""
+                CType(sender, MITextBox).Text = String.Empty
                 e.Handled = False
             End If
         Else

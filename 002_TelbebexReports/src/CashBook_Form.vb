@@ -61,9 +61,10 @@ tbDateTo.KeyPress, tbObjectGroup.KeyPress, tbObjectGroup.KeyPress
             End If
 
             If e.KeyCode = Keys.Delete Then
-                ' The group value is sent from Tag, so this empties the group filter even though
-                ' the text is left as is.
+                ' The group value is sent from Tag, so this empties the group filter; the text is
+                ' cleared with it.
                 CType(sender, MITextBox).Tag = ""
+                CType(sender, MITextBox).Text = String.Empty
                 e.Handled = False
                 Exit Sub
             End If

@@ -33,6 +33,7 @@ Public Class ProductionNestedReport_Form
             End If
             If (e.KeyCode = Keys.Delete) Then
                 CType(sender, MITextBox).Tag = String.Empty
+                CType(sender, MITextBox).Text = String.Empty
                 e.Handled = False
             End If
         Else

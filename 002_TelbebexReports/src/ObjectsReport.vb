@@ -37,9 +37,9 @@ Public Class ObjectsReport
                 Dim cont As Controls.MITextBox = CType(sender, Controls.MITextBox)
                 CompleteGroups(cont)
             Case Keys.Delete
-                ' Delete empties the stored group, and Handled stays False so the box still
-                ' deletes its text.
+                ' Delete empties the stored group and the text that shows it.
                 CType(sender, Controls.MITextBox).Tag = ""
+                CType(sender, Controls.MITextBox).Text = String.Empty
                 e.Handled = False
             Case Else
                 ' Every other key is swallowed, so a group can only be entered through F4.

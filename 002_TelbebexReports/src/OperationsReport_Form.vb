@@ -53,8 +53,9 @@ Partial Public Class OperationsReport_Form
 
             If e.KeyCode = Keys.Delete Then
                 ' The group filter is sent from Tag, so clearing Tag to "" drops the group
-                ' condition whatever the box still shows.
+                ' condition; the text is cleared with it.
                 DirectCast(sender, MITextBox).Tag = ""
+                DirectCast(sender, MITextBox).Text = String.Empty
                 e.Handled = False
             End If
         Else

@@ -52,9 +52,10 @@ Public Class PaymentsReport_Form
                 CompleteGroups(CType(sender, MITextBox))
             End If
             If e.KeyCode = Keys.Delete Then
-                ' Clears only the Tag that FillDBLayer reads. Leaving Handled False lets the key
-                ' reach the box as usual.
+                ' Clears the Tag that FillDBLayer reads, and the text with it. Leaving Handled False
+                ' lets the key reach the box as usual.
                 CType(sender, MITextBox).Tag = ""
+                CType(sender, MITextBox).Text = String.Empty
                 e.Handled = False
             End If
         Else

@@ -35,6 +35,7 @@ Public Class RevisionReport_Form
                 ' The group filter is sent from Tag, so Delete must reset it to the empty string
                 ' that InitControls also starts with.
                 CType(sender, MITextBox).Tag = ""
+                CType(sender, MITextBox).Text = String.Empty
                 e.Handled = False
             End If
         Else
