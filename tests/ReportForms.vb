@@ -424,6 +424,14 @@ Public Class ReportFormsTests
         Assert.Null(ErrorReport.LastError)
     End Sub
 
+    ' Document transformations with the dialog's defaults: "All" of each operation list, so each transformation of the period.
+    <Fact>
+    Public Sub TransformationsOfAllOperationsByDefault()
+        Dim config = ReportFormDriver.NewConfig()
+        Dim run = ReportFormDriver.RunForm(New TransformationReport_Form(ReportsData.Db(), ReportsData.Db(), config), CType(325, ReportType))
+        Assert.Equal(2, run.Rows().Count(Function(r) CInt(r("RootDocNumber")) = 9108))
+    End Sub
+
     ' The application log sorted by message with the user column off: the sort list is Date, Message, Source and the
     ' data layer numbers Date 1, User 2, Message 3 (the dialog sent 2 = user before).
     <Fact>

@@ -168,7 +168,10 @@ Public Class ReportsOperationsTests
         Dim dbl As BaseDBLayer = ReportsData.Prep(Make("OperationsReport_Consigments_DBL", bySupplier))
         ReportsData.SetP(dbl, "pOperationType", "0")
         ReportsData.SetP(dbl, "pExtra", "0")
-        Assert.Equal(rows, ReportsData.Run(dbl).Rows.Count)
+        Dim consigned As DataTable = ReportsData.Run(dbl)
+        Assert.Equal(rows, consigned.Rows.Count)
+        ' A supplier's consignment is totalled at its purchase prices, as its price and sum.
+        If bySupplier Then Assert.Equal(32.4, ReportsData.Sum(consigned, "Total"), 6)
 
         Dim flow As BaseDBLayer = ReportsData.Prep(Make("ConsigmentFlowReport_DBL", bySupplier), inSelect:=False)
         ReportsData.SetP(flow, "pExtra", "0")
@@ -250,6 +253,11 @@ Public Class ReportsOperationsTests
         Dim table As DataTable = ReportsData.Run(dbl)
         Dim month As DataColumn = table.Columns(table.Columns.Count - 2)
         Assert.Equal(15.0, ReportsData.Sum(table, month.ColumnName))
+        ' From mid-February to the 10th of March: March still has its column.
+        dbl.pDateFrom = New ReportParameterRestrictClass(New Date(2031, 2, 15), GetType(Date), True, ">=")
+        dbl.pDateTo = New ReportParameterRestrictClass(New Date(2031, 3, 10), GetType(Date), True, "<=")
+        table = ReportsData.Run(dbl)
+        Assert.Equal(15.0, ReportsData.Sum(table, table.Columns(table.Columns.Count - 2).ColumnName))
     End Sub
 
     ''' <summary>GoodsMovesReport_Form: stock moves per goods and location; goods type 2 is Product.</summary>

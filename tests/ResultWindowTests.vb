@@ -124,7 +124,15 @@ Public Class ResultWindowTests
         Try
             InWindow(NewConfig(), {ReportResultsCommands.ReprintInvoice, ReportResultsCommands.ReprintOperation},
                      Sub(window)
-                         SelectRows(window, "Apples", "Pears")
+                         ' The totals row selected before them is passed over; with nothing selected nothing is handed.
+                         SelectRows(window)
+                         Grid(window).Rows.Cast(Of DataGridViewRow)().Single(Function(r) CInt(CType(r.DataBoundItem, DataRowView)("IsTotal")) = 1).Selected = True
+                         For Each row As DataGridViewRow In Grid(window).Rows
+                             If CInt(CType(row.DataBoundItem, DataRowView)("IsTotal")) = 0 AndAlso CStr(CType(row.DataBoundItem, DataRowView)("GoodName")) <> "Plums" Then row.Selected = True
+                         Next
+                         Click(window, "llReprintOperation")
+                         Click(window, "llReprintInvoice")
+                         Grid(window).ClearSelection()
                          Click(window, "llReprintOperation")
                          Click(window, "llReprintInvoice")
                      End Sub)
@@ -198,10 +206,14 @@ Public Class ResultWindowTests
 
     <Fact>
     Public Sub OpenConsignationHandsTheConsignationWithTheChosenOperation()
-        ' the consignation combo sits in the create-operation box; its second choice is the return
+        ' the consignation combo sits in the create-operation box; its second choice is the return, kept when an
+        ' operation is chosen in the other combo afterwards
         Dim handed As List(Of ReportsResultStructure) = RunCommand("lblConsignation", {"Plums"},
             {ReportResultsCommands.CreateOperation, ReportResultsCommands.OpenConsignation},
-            Sub(window) CType(Find(window, "cmbConsignations"), ComboBox).SelectedIndex = 1)
+            Sub(window)
+                CType(Find(window, "cmbConsignations"), ComboBox).SelectedIndex = 1
+                CType(Find(window, "cmbOperType"), ComboBox).SelectedIndex = 1
+            End Sub)
         Dim result As ReportsResultStructure = Assert.Single(handed)
         Assert.Equal(ReportResultsCommands.OpenConsignation, result.CommandID)
         Assert.Equal(1003, result.DocumentNumber)
