@@ -93,6 +93,39 @@ Public Class VisualRaportDeGestiuneTests
         Assert.Equal(model.EndDayBalanceItems, model.StartDayBalanceItems + purchases + model.RevaluationItems + sales + model.IncreaseDecreaseAmountItems, 6)
     End Sub
 
+    ''' <summary>
+    ''' A location of its own with 10 apples set at 10; on the day 3 come in and 2 go out by transfer at 9: each
+    ''' transfer's price gap balances its stock move.
+    ''' </summary>
+    <Fact>
+    Public Sub TransfersBalanceTheirPriceGaps()
+        ObjectID()
+        Dim db As Telbebex.Data.Database = TestDb.Open()
+        db.ExecuteNonQuery("INSERT INTO objects (Code, Name, GroupID) VALUES ('RDT', 'RDT Transfers', 1)")
+        Dim obj As Integer = IdOf("objects", "Name", "RDT Transfers")
+        Dim apples As Integer = IdOf("goods", "Name", "RDG Mere")
+        Dim client As Integer = IdOf("partners", "Company", "RDG Client")
+        ' OperType, Acct, Qtty, Sign, PriceOut, Date
+        For Each r As Object() In {New Object() {100, 93401, 0.0, 0, 10.0, ReportDay.AddDays(-9)},
+                                   New Object() {1, 93402, 10.0, 1, 10.0, ReportDay.AddDays(-8)},
+                                   New Object() {7, 93403, 3.0, 1, 9.0, ReportDay},
+                                   New Object() {8, 93404, 2.0, -1, 9.0, ReportDay}}
+            db.ExecuteNonQuery("INSERT INTO operations (OperType, Acct, GoodID, PartnerID, ObjectID, OperatorID, UserID, Qtty, Sign, PriceOut, `Date`) " &
+                               "VALUES (?, ?, ?, ?, ?, 1, 1, ?, ?, ?, ?)", r(0), r(1), apples, client, obj, r(2), r(3), r(4), r(5))
+        Next
+        Dim report As New RaportDeGestiune(db)
+        report.ObjectID = obj
+        report.ObjectName = "RDT Transfers"
+        report.ReportDate = ReportDay.AddHours(15)
+        report.PrepareReportData(False)
+        Dim model As RaportDeGestiuneModel = report.BaseReportData.Single()
+        Assert.Equal(100.0, model.StartDayBalanceItems, 6)
+        Assert.Equal(110.0, model.EndDayBalanceItems, 6)
+        Dim purchases As Double = report.PurchasesData.Sum(Function(o) o.BalanceItems)
+        Dim sales As Double = report.SalesData.Sum(Function(o) o.BalanceItems)
+        Assert.Equal(model.EndDayBalanceItems, model.StartDayBalanceItems + purchases + model.RevaluationItems + sales + model.IncreaseDecreaseAmountItems, 6)
+    End Sub
+
     <Fact>
     Public Sub PurchasesAndSalesOfTheDay()
         Dim report As RaportDeGestiune = Prepared()
