@@ -232,6 +232,30 @@ Public Class DocumentsWindowsTests
         Assert.Equal("Receipt.rpt", SavedDocuments(1))
     End Sub
 
+    ''' <summary>An entry's document opened twice in the selection window, which was left in its tree view the first time:
+    ''' the document is the one chosen in the tree the second time (the saved view rebuilt the tree after the choice).</summary>
+    <Fact>
+    Public Sub DocumentOpenedAgainIsChosenInTheTreeView()
+        Dim chosen As New List(Of String)
+        Assert.Null(InSettings(
+            Sub(form)
+                Dim documents As DataGridView = Find(Of DataGridView)(form, "dgDocuments")
+                For Each pass As Integer In {1, 2}
+                    GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(documents, {New DataGridViewCellEventArgs(0, 0)})
+                Next
+            End Sub,
+            Sub(form)
+                If Not TypeOf form Is DocumentSelectionForm Then Return
+                Dim node As TreeNode = Find(Of TreeView)(form, "tvDocuments").SelectedNode
+                chosen.Add(If(node Is Nothing, "-", node.Text))
+                Find(Of CheckBox)(form, "chbTreeView").Checked = True
+                Find(Of Button)(form, "btnCancel").PerformClick()
+            End Sub))
+        Assert.Equal(2, chosen.Count)
+        Assert.NotEqual("-", chosen(0))
+        Assert.Equal(chosen(0), chosen(1))
+    End Sub
+
     ''' <summary>The selection window cancelled on the empty row of an entry point that holds two documents, then Save: no
     ''' document without a file is saved (the settings then could not be opened and nothing printed).</summary>
     <Fact>
