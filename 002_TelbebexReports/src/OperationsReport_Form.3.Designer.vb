@@ -1,4 +1,0 @@
-Partial Class OperationsReport_Form
-    Inherits Telbebex.Reports.BaseClasses.StandartReportsFilterForm
-
-End Class
