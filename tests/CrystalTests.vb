@@ -1,4 +1,4 @@
-' Crystal output (jobs R90-R92) through the plain Crystal stand-in (stubs/CrystalEngine.vb): a plain XML template in
+' Crystal output through the plain Crystal stand-in (stubs/CrystalEngine.vb): a plain XML template in
 ' an .rpt file, CrystalReportsDocument (data, parameters, translation, details, decimals), CrystalReportsForm and its
 ' MICrystalViewer, and ReportsLauncher's Crystal overloads. No printer is needed.
 Imports System.IO
@@ -232,7 +232,7 @@ End Class
 <Collection(TestDb.Collection)>
 Public Class CrystalLauncherDbTests
 
-    ' R90: the filter dialog's query (sales of March 2031) on dbApplication, shown in the Crystal preview.
+    ' The filter dialog's query (sales of March 2031) on dbApplication, shown in the Crystal preview.
     <Fact>
     Public Sub LauncherFilterFormOverloadPreviewsTheDialogsRows()
         Dim config As Telbebex.Setup.Configuration = ReportFormDriver.NewConfig()

@@ -1,4 +1,4 @@
-' The print centre (jobs D1-D3, D5, D6, D10) through the stand-ins: an entry point configured with a Crystal template
+' The print centre through the stand-ins: an entry point configured with a Crystal template
 ' (previewed), an Excel template (printed through its macro) and an external program (a script that logs its
 ' arguments), the user's choice, the PDF streams, e-mail to the local SMTP sink, the settings file and the
 ' upgrade of old settings. Printing goes to a printer that is not installed, so no test needs one.

@@ -1,4 +1,4 @@
-' DocumentsSource (job D4) on MariaDB rows: the print data of an invoice, a payment, an advance payment and a price
+' DocumentsSource on MariaDB rows: the print data of an invoice, a payment, an advance payment and a price
 ' revaluation, in the tables and columns the templates bind to (DocumentData, ChangePricesDataSet).
 Imports System.Globalization
 Imports System.Threading

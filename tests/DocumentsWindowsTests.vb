@@ -1,4 +1,4 @@
-' The print settings window (job D5) and the document selection window (D7) used the way the main menu opens them:
+' The print settings window and the document selection window used the way the main menu opens them:
 ' an entry point's document set to preview, a second document (an Excel template) added through the selection
 ' window with two copies, saved; then the print centre produces that entry point's documents with those settings
 ' (both previewed, so nothing goes to a printer).

@@ -1,4 +1,4 @@
-' Issue #5: the filter dialogs complete their boxes from the nomenclatures (F4 or a double-click opens the picker, the
+' The filter dialogs complete their boxes from the nomenclatures (F4 or a double-click opens the picker, the
 ' choice fills the box's Text and Tag and filters the report), lock an Employee to their location, and the result
 ' window's goods, partner and location links open an edit window whose change shows after the refresh. The dialogs
 ' are opened as the start opens them and answered by WindowScript; the rows are NomenclatureData's.

@@ -154,7 +154,7 @@ End Class
 <Collection(TestDb.Collection)>
 Public Class ReportFormsTests
 
-    ' §1.2 operations family: sales of March 2031 (OperType 2 and 16), one line per goods row.
+    ' Operations family: sales of March 2031 (OperType 2 and 16), one line per goods row.
     <Fact>
     Public Sub OperationsSalesThroughTheDialog()
         Dim config = ReportFormDriver.NewConfig()
@@ -190,7 +190,7 @@ Public Class ReportFormsTests
         Assert.All(run.Rows(), Sub(r) Assert.Equal(9101, CInt(r("Acct"))))
     End Sub
 
-    ' §1.3 analysis, §1.4 general operations, §1.5 documents, §1.6: the dialog of each family with one of its types.
+    ' Analysis, general operations, documents and payments: the dialog of each family with one of its types.
     <Fact>
     Public Sub AnalysisGoodsByProfit()
         Dim config = ReportFormDriver.NewConfig()
@@ -304,7 +304,7 @@ Public Class ReportFormsTests
         Assert.All(texts, Sub(text) Assert.True(CInt(ReportsData.Db().ExecuteScalar("SELECT COUNT(*) FROM operationtype WHERE EN LIKE ?", text & "%")) > 0, text))
     End Sub
 
-    ' §1.7 dialogs chosen by a constructor flag.
+    ' Dialogs chosen by a constructor flag.
     <Theory>
     <InlineData(False)>
     <InlineData(True)>
@@ -323,7 +323,7 @@ Public Class ReportFormsTests
         Assert.Null(ErrorReport.LastError)
     End Sub
 
-    ' R110 from the start's menu: Consignments given offers OpenConsignation, which hands the selected consignation over.
+    ' From the start's menu: Consignments given offers OpenConsignation, which hands the selected consignation over.
     <Fact>
     Public Sub ConsignmentsGivenFromTheMenuHandTheConsignationOver()
         Dim handed As New List(Of ReportsResultStructure)
@@ -383,7 +383,7 @@ Public Class ReportFormsTests
         Assert.Empty(offered("Consignments due"))
     End Sub
 
-    ' §1.8 single-purpose dialogs: every one opens, runs and shows its grid without an error.
+    ' Single-purpose dialogs: every one opens, runs and shows its grid without an error.
     <Theory>
     <InlineData("AdvancePaymentReport")>
     <InlineData("ApplicationLogReport_Form")>
@@ -448,7 +448,7 @@ Public Class ReportFormsTests
         Assert.Equal(messages.OrderBy(Function(m) m, StringComparer.Ordinal).ToList(), messages)
     End Sub
 
-    ' R82: the nested production dialog gives text, not a grid.
+    ' The nested production dialog gives text, not a grid.
     <Fact>
     Public Sub NestedProductionShowsText()
         Dim config = ReportFormDriver.NewConfig()

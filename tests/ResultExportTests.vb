@@ -1,4 +1,4 @@
-' Export of a result grid (job R103): ExportReport.Export's Excel layout and the grid's sort and filter; ReadBack reads
+' Export of a result grid: ExportReport.Export's Excel layout and the grid's sort and filter; ReadBack reads
 ' a file of every format the result window's menu offers (Excel 2003 and 2010, Word, TXT, CSV, PDF, XML, HTML, ODS)
 ' back. Opening the file (Process.Start) finds no program here and only warns. The class runs
 ' in the non-parallel collection: windows made on two test threads at once crash Mono's drawing library.

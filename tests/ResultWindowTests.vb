@@ -1,4 +1,4 @@
-' What the user does with a result window (jobs R99, R102-R111): column layout, docking, print preview, export, e-mail to
+' What the user does with a result window: column layout, docking, print preview, export, e-mail to
 ' the local SMTP sink (stubs/SmtpSink) and the task-pane commands, each handing the selected rows to its framework
 ' delegate. The result is a query on the test database; dialogs are answered by a timer, so nothing waits for a user.
 Imports System.Diagnostics
@@ -235,7 +235,7 @@ Public Class ResultWindowTests
 #Region "Layout and docking"
 
     ''' <summary>A column header dragged onto another's (the grid's own mouse handlers), a width and the layout frame's
-    ''' check boxes, saved (R99), come back when the report is opened again.</summary>
+    ''' check boxes, saved, come back when the report is opened again.</summary>
     <Fact>
     Public Sub LayoutComesBackOnReopening()
         Dim file As String = ControlState.FullPath("Report_9606.Dat")
@@ -285,7 +285,7 @@ Public Class ResultWindowTests
         Next
     End Sub
 
-    ''' <summary>Dock (R105) of a result the launcher replays: the window goes into the main window as it was loaded.</summary>
+    ''' <summary>Dock of a result the launcher replays: the window goes into the main window as it was loaded.</summary>
     <Fact>
     Public Sub DockingKeepsTheLoadedWindow()
         Dim main As New Form() With {.IsMdiContainer = True, .ShowInTaskbar = False}

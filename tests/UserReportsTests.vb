@@ -1,4 +1,4 @@
-' User reports (jobs R87, R88 and §5 of shared/reference/jobs.md): XML definitions (tests/UserReports/*.xml and the
+' User reports: XML definitions (tests/UserReports/*.xml and the
 ' shipped 002_TelbebexReports/src/UsersReports/SalesByGoods.xml) opened the way the start's menu opens them:
 ' New MetaDocument(path, config) and ReportsLauncher.LaunchReport(document, path[, noFilters]). The filter dialog
 ' (UsersReportsFilterForm, shown with ShowDialog) is driven by a timer: its boxes are set as the pickers set them and
@@ -230,7 +230,7 @@ Public Class UserReportsTests
         UserReportDriver.SelectItem(UserReportDriver.Inputs(dialog, "Kind")(0), "all")
     End Sub
 
-    ' R87: the dialog built from the definition, its values set, OK: the rows those values select, with the
+    ' The dialog built from the definition, its values set, OK: the rows those values select, with the
     ' definition's column captions, totals and result command.
     <Fact>
     Public Sub DialogValuesSelectTheRows()
@@ -338,7 +338,7 @@ Public Class UserReportsTests
         Assert.Null(ErrorReport.LastError)
     End Sub
 
-    ' R88: noFilters runs at once, with no dialog and no filter: every sale of the UR goods.
+    ' noFilters runs at once, with no dialog and no filter: every sale of the UR goods.
     <Fact>
     Public Sub WithoutFiltersRunsAtOnce()
         Dim config = UserReportsData.NewConfig()
@@ -422,7 +422,7 @@ Public Class UserReportsTests
         Assert.Null(ErrorReport.LastError)
     End Sub
 
-    ' §5: a definition with a user number list runs only on an installation whose user number is in it. Nothing sets
+    ' A definition with a user number list runs only on an installation whose user number is in it. Nothing sets
     ' that number here (CommonModule.UserNumber stays 0), so the definition is refused: it is not read, the user is
     ' told, and nothing runs.
     <Fact>
@@ -449,7 +449,7 @@ Public Class UserReportsTests
         Assert.Null(ErrorReport.LastError)
     End Sub
 
-    ' §5: an encrypted *.mur definition can't be read here (its cipher is not in the code): opening it says so.
+    ' An encrypted *.mur definition can't be read here (its cipher is not in the code): opening it says so.
     <Fact>
     Public Sub EncryptedDefinitionCannotBeRead()
         Dim config = UserReportsData.NewConfig()
