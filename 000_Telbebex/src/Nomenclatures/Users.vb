@@ -93,7 +93,7 @@ Namespace Nomenclatures
         ''' </summary>
         Public ReadOnly Property UserLevel() As CommonModule.UserLevel
             Get
-                If TypeOf m_row("UserLevel") Is DBNull Then Return CType(0, CommonModule.UserLevel)
+                If TypeOf m_row("UserLevel") Is DBNull Then Return CommonModule.UserLevel.Seller
                 Return CType(Convert.ToInt32(m_row("UserLevel")), CommonModule.UserLevel)
             End Get
         End Property
