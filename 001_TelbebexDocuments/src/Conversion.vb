@@ -12,7 +12,7 @@ Public Class Conversion
 	Private m_dsConfig As DataSet
 
 
-	Public ReadOnly Property ConvеrsionLog() As String
+	Public ReadOnly Property ConversionLog() As String
 		Get
 			Return m_log
 		End Get
@@ -195,16 +195,16 @@ Public Class Conversion
 		m_dsConfig.Tables("Printer").Clear()
 
 		'set 'Print Preview'
-		Dim printPreview As Integer = 0
+		Dim printPreview As Integer = PrintCenter.TDocumentAction.Print
 		If m_config.PrintPreview Then
-			printPreview = 1
+			printPreview = PrintCenter.TDocumentAction.Preview
 		End If
 
 		Dim documentStyle As TDocStyles = m_config.DocStyle
 		For Each dr As DataRow In m_dsConfig.Tables("Document").Rows
-			' Action 1 in the defaults follows the old Print Preview option: 1 when on, 0 when
-			' off.
-			If CInt(dr("Action")) = 1 Then
+			' Action Preview in the defaults follows the old Print Preview option: Preview when
+			' on, Print when off.
+			If CInt(dr("Action")) = PrintCenter.TDocumentAction.Preview Then
 				dr("Action") = printPreview
 			End If
 			dr("FilePath") = GetStyledDocumentName(CStr(dr("FilePath")), documentStyle)
@@ -275,15 +275,15 @@ Public Class Conversion
 	End Sub
 
 	Public Function DefaultConfigStream() As Stream
-		Dim dsEntryPoints As Stream = Nothing
+		Dim resourceStream As Stream = Nothing
 		Try
 			' The resource name is namespace-qualified, built from the active country's
 			' abbreviation.
-			dsEntryPoints = Me.GetType().Assembly.GetManifestResourceStream("Telbebex.Documents." & m_config.ActiveCountryAbbreviation() & ".xml")
+			resourceStream = Me.GetType().Assembly.GetManifestResourceStream("Telbebex.Documents." & m_config.ActiveCountryAbbreviation() & ".xml")
 			' if the default config could not be loaded by the country
 			' we load the XML Version of Bulgaria !
-			If dsEntryPoints Is Nothing Then
-				dsEntryPoints = Me.GetType().Assembly.GetManifestResourceStream("Telbebex.Documents.BG.xml")
+			If resourceStream Is Nothing Then
+				resourceStream = Me.GetType().Assembly.GetManifestResourceStream("Telbebex.Documents.BG.xml")
 			End If
 		Catch ex As Exception
 			ErrorReport.ShowError( _
@@ -291,7 +291,7 @@ Public Class Conversion
 				"Telbebex.Documents.PrintCenter.Conversion.DefaultConfigStream()", "")
 		End Try
 		' This returns Nothing if both lookups fail or an error was reported.
-		Return dsEntryPoints
+		Return resourceStream
 	End Function
 #End Region
 
@@ -366,7 +366,7 @@ Public Class Conversion
 		Dim drDocument As DataRow = Nothing
 		Dim drPrinter As DataRow = Nothing
 
-		Dim action As Integer = 1
+		Dim action As Integer = PrintCenter.TDocumentAction.Preview
 		drDocument = m_dsConfig.Tables("Document").NewRow()
 		drDocument("EntryID") = CStr(entryID)
 		drDocument("FilePath") = documentPath
@@ -396,7 +396,7 @@ Public Class Conversion
 				Dim newPrinterRow As DataRow = m_dsConfig.Tables("Printer").NewRow()
 				newPrinterRow("Document_Id") = dvDocuments(i)("Document_Id")
 				If i = 0 Then
-					newPrinterRow("Path") = CStr(printerName)
+					newPrinterRow("Path") = printerName
 					newPrinterRow("Copies") = copies
 				Else
 					newPrinterRow("Path") = "0"
@@ -573,7 +573,7 @@ Public Class Conversion
 			.Item("Type") = CStr(CInt(documentType))
 			.Item("EntryID") = entryID
 			.Item("UserID") = 0
-			.Item("Action") = 1
+			.Item("Action") = CInt(PrintCenter.TDocumentAction.Preview)
 		End With
 		m_dsConfig.Tables("Document").Rows.Add(drDocument)
 
