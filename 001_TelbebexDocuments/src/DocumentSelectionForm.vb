@@ -46,8 +46,8 @@ Public Class DocumentSelectionForm
         ' Set the data view
         Dim documentsView As DataView = New DataView(m_documentsTable)
         documentsView.RowFilter = filter
-        Dim View1 As DocumentDetails
-        Dim DataRowView As DataRowView
+        Dim details As DocumentDetails
+        Dim rowView As DataRowView
 
         ' Browse all records
         If documentsView.Count > 0 Then
@@ -60,32 +60,32 @@ Public Class DocumentSelectionForm
 
             tvDocuments.Nodes.Clear()
 
-            View1 = New DocumentDetails
+            details = New DocumentDetails
 
-            For Each DataRowView In documentsView
-                View1.Path = DataRowView("Path")
-                View1.Name = DataRowView("Name")
-                View1.Group = DataRowView("Group")
-                View1.Description = DataRowView("Description")
+            For Each rowView In documentsView
+                details.Path = rowView("Path")
+                details.Name = rowView("Name")
+                details.Group = rowView("Group")
+                details.Description = rowView("Description")
 
                 ' Set the document type
-                Select Case CInt(DataRowView("DocumentType"))
+                Select Case CInt(rowView("DocumentType"))
                     ' The DocumentType column holds 0 to 3; this maps them to the enum.
-                    Case 0
-                        View1.DocumentType = TExternalElementType.CrystalDocument
-                    Case 1
-                        View1.DocumentType = TExternalElementType.ExcelDocument
-                    Case 2
-                        View1.DocumentType = TExternalElementType.ExternalApplication
-                    Case 3
-                        View1.DocumentType = TExternalElementType.UserReportsDocument
+                    Case TExternalElementType.CrystalDocument
+                        details.DocumentType = TExternalElementType.CrystalDocument
+                    Case TExternalElementType.ExcelDocument
+                        details.DocumentType = TExternalElementType.ExcelDocument
+                    Case TExternalElementType.ExternalApplication
+                        details.DocumentType = TExternalElementType.ExternalApplication
+                    Case TExternalElementType.UserReportsDocument
+                        details.DocumentType = TExternalElementType.UserReportsDocument
                 End Select
 
-                View1.VisualStyle = CType(CInt(DataRowView("VisualStyle")), CommonModule.TDocStyles)
+                details.VisualStyle = CType(CInt(rowView("VisualStyle")), CommonModule.TDocStyles)
 
                 ' Rows with VisualStyle 100 stay in the table but are never put in the tree.
-                If View1.VisualStyle <> 100 Then
-                    FillTree(tvDocuments, Nothing, TranslatedDetails(View1), chbTreeView.Checked)
+                If details.VisualStyle <> 100 Then
+                    FillTree(tvDocuments, Nothing, TranslatedDetails(details), chbTreeView.Checked)
                 End If
             Next
 
@@ -171,15 +171,15 @@ Public Class DocumentSelectionForm
         Return translatedGroups
     End Function
 
-    Private Sub FillTree(ByRef tvControl As MITreeView, ByVal tnBase As TreeNode, ByVal viewX As DocumentDetails, ByVal treeViewMode As Boolean)
+    Private Sub FillTree(ByRef tvControl As MITreeView, ByVal tnBase As TreeNode, ByVal details As DocumentDetails, ByVal treeViewMode As Boolean)
         Dim tnTemp As New TreeNode
 
         ' In flat mode the group is ignored and every document goes to the root.
-        If viewX.Group.Trim = "" Or viewX.Group.Trim = "\" Or Not treeViewMode Then
-            tnTemp.Text = viewX.Name
-            tnTemp.Name = viewX.Name
+        If details.Group.Trim = "" Or details.Group.Trim = "\" Or Not treeViewMode Then
+            tnTemp.Text = details.Name
+            tnTemp.Name = details.Name
 
-            Select Case viewX.DocumentType
+            Select Case details.DocumentType
                 Case TExternalElementType.CrystalDocument
                     tnTemp.ImageIndex = 3
                 Case TExternalElementType.ExcelDocument
@@ -190,7 +190,7 @@ Public Class DocumentSelectionForm
                     tnTemp.ImageIndex = 5
             End Select
 
-            tnTemp.Tag = viewX
+            tnTemp.Tag = details
 
             If tnBase Is Nothing Then
                 tvControl.Nodes.Add(tnTemp)
@@ -202,14 +202,14 @@ Public Class DocumentSelectionForm
             ' Peel off the first group segment and recurse with the rest, one tree level per
             ' segment. Example: "Sales\Monthly\" yields folder "Sales", then "Monthly", then the
             ' remainder is empty and the document is added as a leaf.
-            Dim lngPosBackSlash As Integer = viewX.Group.IndexOf("\")
+            Dim lngPosBackSlash As Integer = details.Group.IndexOf("\")
             Dim strGroup As String
             If lngPosBackSlash > -1 Then
-                strGroup = viewX.Group.Substring(0, lngPosBackSlash)
-                viewX.Group = viewX.Group.Substring(lngPosBackSlash + 1)
+                strGroup = details.Group.Substring(0, lngPosBackSlash)
+                details.Group = details.Group.Substring(lngPosBackSlash + 1)
             Else
-                strGroup = viewX.Group
-                viewX.Group = ""
+                strGroup = details.Group
+                details.Group = ""
             End If
 
             Dim tnNodes() As TreeNode
@@ -222,7 +222,7 @@ Public Class DocumentSelectionForm
             End If
 
             If tnNodes.Length > 0 Then
-                FillTree(tvControl, tnNodes(0), viewX, treeViewMode)
+                FillTree(tvControl, tnNodes(0), details, treeViewMode)
             Else
                 tnTemp.Text = strGroup
                 tnTemp.Name = strGroup
@@ -237,7 +237,7 @@ Public Class DocumentSelectionForm
                 Else
                     tnBase.Nodes.Add(tnTemp)
                 End If
-                FillTree(tvControl, tnTemp, viewX, treeViewMode)
+                FillTree(tvControl, tnTemp, details, treeViewMode)
             End If
         End If
     End Sub
