@@ -469,7 +469,7 @@ Public Class PrintCenter
             Dim action As TDocumentAction = CType(CInt(dtDocuments.Rows(index)("Action")), TDocumentAction)
 
             ' Only Crystal layouts can be turned into streams here. Other types are skipped.
-            If type = 0 AndAlso action <> TDocumentAction.None Then
+            If type = TExternalElementType.CrystalDocument AndAlso action <> TDocumentAction.None Then
                 Dim document As CrystalReportsDocument
                 ' Set default value before print.
                 SetSourceDataSetIsOriginalValue(True)
@@ -1045,7 +1045,7 @@ Public Class PrintCenter
         Dim documentName As String
         If File.Exists(name) Then
 
-            Dim visualStyle As Commonmodule.TDocStyles = 0
+            Dim visualStyle As Commonmodule.TDocStyles = Commonmodule.TDocStyles.None
             Dim details As DocumentDetails
 
             Select Case type
@@ -1251,117 +1251,117 @@ Public Class PrintCenter
     End Function
 
     Private Sub SetEmailProperties()
-        Dim monthCode As String = String.Empty
+        Dim numberSuffix As String = String.Empty
         If dsSource.Tables.Contains("OperationHeader") Then
             ' The account number must convert to a Long. It is padded to ten digits, so "123"
             ' becomes " 0000000123" and entry 2 then gives "Sale 0000000123.pdf". Without an
             ' OperationHeader table the suffix is empty and the result is "Sale.pdf".
-            monthCode = " " & Format(CLng(GetOperationAcct()), "0000000000")
+            numberSuffix = " " & Format(CLng(GetOperationAcct()), "0000000000")
         End If
         EmailProperties.IsMessageBox = False
         ' Entry IDs not listed keep whatever file name and subject EmailProperties already held.
         Select Case m_entryID
             Case 1
-                EmailProperties.AttachmentFileName = String.Format("Purchase{0}.pdf", monthCode)
+                EmailProperties.AttachmentFileName = String.Format("Purchase{0}.pdf", numberSuffix)
                 EmailProperties.Subject = Resources.Dictionary.GetResource("strDeliveryOp")
             Case 2
-                EmailProperties.AttachmentFileName = String.Format("Sale{0}.pdf", monthCode)
+                EmailProperties.AttachmentFileName = String.Format("Sale{0}.pdf", numberSuffix)
                 EmailProperties.Subject = Resources.Dictionary.GetResource("strSaleOp")
             Case 3
-                EmailProperties.AttachmentFileName = String.Format("Waste{0}.pdf", monthCode)
+                EmailProperties.AttachmentFileName = String.Format("Waste{0}.pdf", numberSuffix)
                 EmailProperties.Subject = Resources.Dictionary.GetResource("strWasteOp")
             Case 4
-                EmailProperties.AttachmentFileName = String.Format("Stock Taking{0}.pdf", monthCode)
+                EmailProperties.AttachmentFileName = String.Format("Stock Taking{0}.pdf", numberSuffix)
                 EmailProperties.Subject = Resources.Dictionary.GetResource("strRevisionTooltip")
             Case 5
-                EmailProperties.AttachmentFileName = String.Format("Manufacture{0}.pdf", monthCode)
+                EmailProperties.AttachmentFileName = String.Format("Manufacture{0}.pdf", numberSuffix)
                 EmailProperties.Subject = Resources.Dictionary.GetResource("ProductionCustomForm.Text")
             Case 6
-                EmailProperties.AttachmentFileName = String.Format("Complex Manufacture{0}.pdf", monthCode)
+                EmailProperties.AttachmentFileName = String.Format("Complex Manufacture{0}.pdf", numberSuffix)
                 EmailProperties.Subject = Resources.Dictionary.GetResource("strComplexProductionTooltip")
             Case 7
-                EmailProperties.AttachmentFileName = String.Format("Total Production{0}.pdf", monthCode)
+                EmailProperties.AttachmentFileName = String.Format("Total Production{0}.pdf", numberSuffix)
                 EmailProperties.Subject = Resources.Dictionary.GetResource("mnuEditAdminAutoProduce.Text")
             Case 8
-                EmailProperties.AttachmentFileName = String.Format("Transfer{0}.pdf", monthCode)
+                EmailProperties.AttachmentFileName = String.Format("Transfer{0}.pdf", numberSuffix)
                 EmailProperties.Subject = Resources.Dictionary.GetResource("strTransferTooltip")
             Case 9
-                EmailProperties.AttachmentFileName = String.Format("Write-Off{0}.pdf", monthCode)
+                EmailProperties.AttachmentFileName = String.Format("Write-Off{0}.pdf", numberSuffix)
                 EmailProperties.Subject = Resources.Dictionary.GetResource("strWriteoff")
             Case 10
-                EmailProperties.AttachmentFileName = String.Format("Request for Purchase{0}.pdf", monthCode)
+                EmailProperties.AttachmentFileName = String.Format("Request for Purchase{0}.pdf", numberSuffix)
                 EmailProperties.Subject = Resources.Dictionary.GetResource("strRPTRequest")
             Case 11
-                EmailProperties.AttachmentFileName = String.Format("Offer{0}.pdf", monthCode)
+                EmailProperties.AttachmentFileName = String.Format("Offer{0}.pdf", numberSuffix)
                 EmailProperties.Subject = Resources.Dictionary.GetResource("strRPTOffer")
             Case 12
-                EmailProperties.AttachmentFileName = String.Format("Proforma Invoice{0}.pdf", monthCode)
+                EmailProperties.AttachmentFileName = String.Format("Proforma Invoice{0}.pdf", numberSuffix)
                 EmailProperties.Subject = Resources.Dictionary.GetResource("strProform")
             Case 13
-                EmailProperties.AttachmentFileName = String.Format("Consignment{0}.pdf", monthCode)
+                EmailProperties.AttachmentFileName = String.Format("Consignment{0}.pdf", numberSuffix)
                 EmailProperties.Subject = Resources.Dictionary.GetResource("strConsigGivingTooltip")
             Case 14
-                EmailProperties.AttachmentFileName = String.Format("Sales on Consignment{0}.pdf", monthCode)
+                EmailProperties.AttachmentFileName = String.Format("Sales on Consignment{0}.pdf", numberSuffix)
                 EmailProperties.Subject = Resources.Dictionary.GetResource("strHelpConsigAcct")
             Case 15
-                EmailProperties.AttachmentFileName = String.Format("Consignment return{0}.pdf", monthCode)
+                EmailProperties.AttachmentFileName = String.Format("Consignment return{0}.pdf", numberSuffix)
                 EmailProperties.Subject = Resources.Dictionary.GetResource("strConsignmentReturn")
             Case 16
-                EmailProperties.AttachmentFileName = String.Format("Order{0}.pdf", monthCode)
+                EmailProperties.AttachmentFileName = String.Format("Order{0}.pdf", numberSuffix)
                 EmailProperties.Subject = Resources.Dictionary.GetResource("strOrderOp")
             Case 17
-                EmailProperties.AttachmentFileName = String.Format("Warranty Card{0}.pdf", monthCode)
+                EmailProperties.AttachmentFileName = String.Format("Warranty Card{0}.pdf", numberSuffix)
                 EmailProperties.Subject = Resources.Dictionary.GetResource("strWarrantyCard")
             Case 18
-                EmailProperties.AttachmentFileName = String.Format("Refund{0}.pdf", monthCode)
+                EmailProperties.AttachmentFileName = String.Format("Refund{0}.pdf", numberSuffix)
                 EmailProperties.Subject = Resources.Dictionary.GetResource("mnuOperRefund.Text")
             Case 19
-                EmailProperties.AttachmentFileName = String.Format("Invoice{0}.pdf", monthCode)
+                EmailProperties.AttachmentFileName = String.Format("Invoice{0}.pdf", numberSuffix)
                 EmailProperties.Subject = Resources.Dictionary.GetResource("strInvoice")
             Case 20
-                EmailProperties.AttachmentFileName = String.Format("Issued Debit Note{0}.pdf", monthCode)
+                EmailProperties.AttachmentFileName = String.Format("Issued Debit Note{0}.pdf", numberSuffix)
                 EmailProperties.Subject = Resources.Dictionary.GetResource("mnuOperDebitNote.Text")
             Case 21
-                EmailProperties.AttachmentFileName = String.Format("Issued Credit Note{0}.pdf", monthCode)
+                EmailProperties.AttachmentFileName = String.Format("Issued Credit Note{0}.pdf", numberSuffix)
                 EmailProperties.Subject = Resources.Dictionary.GetResource("strCreditNote")
             Case 22
-                EmailProperties.AttachmentFileName = String.Format("Change Prices{0}.pdf", monthCode)
+                EmailProperties.AttachmentFileName = String.Format("Change Prices{0}.pdf", numberSuffix)
                 EmailProperties.Subject = Resources.Dictionary.GetResource("strChangePricesTooltip")
             Case 23
-                EmailProperties.AttachmentFileName = String.Format("Lot list{0}.pdf", monthCode)
+                EmailProperties.AttachmentFileName = String.Format("Lot list{0}.pdf", numberSuffix)
                 EmailProperties.Subject = Resources.Dictionary.GetResource("strLotList")
             Case 24
-                EmailProperties.AttachmentFileName = String.Format("Payment{0}.pdf", monthCode)
+                EmailProperties.AttachmentFileName = String.Format("Payment{0}.pdf", numberSuffix)
                 EmailProperties.Subject = Resources.Dictionary.GetResource("btnPay.Text")
             Case 25
-                EmailProperties.AttachmentFileName = String.Format("Аdvance payment{0}.pdf", monthCode)
+                EmailProperties.AttachmentFileName = String.Format("Аdvance payment{0}.pdf", numberSuffix)
                 EmailProperties.Subject = Resources.Dictionary.GetResource("AdvancePaymentForm.Text")
             Case 26, 30
-                EmailProperties.AttachmentFileName = String.Format("Receive invoice{0}.pdf", monthCode)
+                EmailProperties.AttachmentFileName = String.Format("Receive invoice{0}.pdf", numberSuffix)
                 EmailProperties.Subject = Resources.Dictionary.GetResource("strHelpReceiveInvoice")
             Case 27
-                EmailProperties.AttachmentFileName = String.Format("Credit cash order{0}.pdf", monthCode)
+                EmailProperties.AttachmentFileName = String.Format("Credit cash order{0}.pdf", numberSuffix)
                 EmailProperties.Subject = Resources.Dictionary.GetResource("strRPTCreditOrder")
             Case 28
-                EmailProperties.AttachmentFileName = String.Format("Debit cash order{0}.pdf", monthCode)
+                EmailProperties.AttachmentFileName = String.Format("Debit cash order{0}.pdf", numberSuffix)
                 EmailProperties.Subject = Resources.Dictionary.GetResource("strRPTExpenseOrder")
             Case 29
-                EmailProperties.AttachmentFileName = String.Format("Revaluation{0}.pdf", monthCode)
+                EmailProperties.AttachmentFileName = String.Format("Revaluation{0}.pdf", numberSuffix)
                 EmailProperties.Subject = Resources.Dictionary.GetResource("strHelpRevaluation")
             Case 31
-                EmailProperties.AttachmentFileName = String.Format("Price change after purchase{0}.pdf", monthCode)
+                EmailProperties.AttachmentFileName = String.Format("Price change after purchase{0}.pdf", numberSuffix)
                 EmailProperties.Subject = Resources.Dictionary.GetResource("strPurchasePriceChange")
             Case 32
-                EmailProperties.AttachmentFileName = String.Format("Received Credit Note{0}.pdf", monthCode)
+                EmailProperties.AttachmentFileName = String.Format("Received Credit Note{0}.pdf", numberSuffix)
                 EmailProperties.Subject = Resources.Dictionary.GetResource("strReceivedCreditNote")
             Case 33
-                EmailProperties.AttachmentFileName = String.Format("Received Debit Note{0}.pdf", monthCode)
+                EmailProperties.AttachmentFileName = String.Format("Received Debit Note{0}.pdf", numberSuffix)
                 EmailProperties.Subject = Resources.Dictionary.GetResource("strReceivedDebitNote")
             Case 34
-                EmailProperties.AttachmentFileName = String.Format("Group payment{0}.pdf", monthCode)
+                EmailProperties.AttachmentFileName = String.Format("Group payment{0}.pdf", numberSuffix)
                 EmailProperties.Subject = Resources.Dictionary.GetResource("strGroupPayments")
             Case 35
-                EmailProperties.AttachmentFileName = String.Format("Input control{0}.pdf", monthCode)
+                EmailProperties.AttachmentFileName = String.Format("Input control{0}.pdf", numberSuffix)
                 EmailProperties.Subject = Resources.Dictionary.GetResource("mnuOperManagementInputControl.Text")
         End Select
         EmailProperties.Body = EmailProperties.Subject & ControlChars.NewLine & EmailProperties.AttachmentFileName
