@@ -38,7 +38,7 @@ Public Class DocumentsSource
         ' define invoice numbers and operator ID list
         Dim docNumbers As New List(Of Integer)
         Dim dates As New List(Of DateTime)
-        Dim operatorIDColumn As Nullable(Of Integer)
+        Dim operatorID As Nullable(Of Integer)
         ' define parameters array
         Dim paramValues() As Object
         Dim partnerID As New List(Of Integer)
@@ -86,14 +86,14 @@ Public Class DocumentsSource
             Next
             ' get operator ID which created the invoice
             If (docNumbers.Count = 1) Then
-                operatorIDColumn = currentOperatorID
+                operatorID = currentOperatorID
             End If
         Catch ex As Exception
 
         End Try
         ' get document data
         Return GetDocumentData(operType, docNumbers.ToArray(), dates.ToArray(), _
-            partnerID.ToArray(), True, groupData, docNumber, operatorIDColumn)
+            partnerID.ToArray(), True, groupData, docNumber, operatorID)
     End Function
 
     ''' <summary>
@@ -105,7 +105,7 @@ Public Class DocumentsSource
         ' define invoice numbers and operator ID list
         Dim docNumbers As New List(Of Integer)
         Dim dates As New List(Of DateTime)
-        Dim operatorIDColumn As Nullable(Of Integer)
+        Dim operatorID As Nullable(Of Integer)
         ' define parameters array
         Dim paramValues() As Object
         Dim partnerIDList As New List(Of Integer)
@@ -143,14 +143,14 @@ Public Class DocumentsSource
             Next
             ' get operator ID which created the invoice
             If (docNumbers.Count = 1) Then
-                operatorIDColumn = currentOperatorID
+                operatorID = currentOperatorID
             End If
         Catch ex As Exception
 
         End Try
         ' get document data
         Return GetDocumentData(operType, docNumbers.ToArray(), dates.ToArray(), _
-            partnerIDList.ToArray(), True, groupData, docNumber, operatorIDColumn)
+            partnerIDList.ToArray(), True, groupData, docNumber, operatorID)
     End Function
 
     ' For all receipt document types besides invoices
@@ -164,16 +164,16 @@ Public Class DocumentsSource
                 Return GetUSADocumentData(operType, docNumber)
         End Select
 
-        Dim docDate As Date, operatorIDColumn As Nullable(Of Integer)
+        Dim docDate As Date, operatorID As Nullable(Of Integer)
         Dim partnerid As Integer
         ' get the document date
         docDate = CDate(dbConnection.ExecuteScalar("SELECT [Date] FROM operations WHERE OperType = ? AND Acct = ?", CInt(operType), docNumber))
         partnerid = CInt(dbConnection.ExecuteScalar("SELECT PartnerID FROM operations WHERE OperType = ? AND Acct = ?", CInt(operType), docNumber))
         ' The operator ID always has a value here, so the company data follows the document's
         ' creator rather than the active user.
-        operatorIDColumn = CInt(dbConnection.ExecuteScalar("SELECT OperatorID FROM operations WHERE OperType = ? AND Acct = ?", CInt(operType), docNumber))
+        operatorID = CInt(dbConnection.ExecuteScalar("SELECT OperatorID FROM operations WHERE OperType = ? AND Acct = ?", CInt(operType), docNumber))
         'get the data and return it to the user
-        Return GetDocumentData(operType, New Integer() {docNumber}, New Date() {docDate}, New Integer() {partnerid}, False, False, String.Empty, operatorIDColumn)
+        Return GetDocumentData(operType, New Integer() {docNumber}, New Date() {docDate}, New Integer() {partnerid}, False, False, String.Empty, operatorID)
     End Function
 
     ' For payment documents
@@ -193,14 +193,14 @@ Public Class DocumentsSource
                 Return GetUSADocumentData(operType, docNumber)
         End Select
 
-        Dim docDate As Date, operatorIDColumn As Nullable(Of Integer)
+        Dim docDate As Date, operatorID As Nullable(Of Integer)
         Dim partnerid As Integer
         ' get the document date
         docDate = CDate(dbConnection.ExecuteScalar("SELECT [Date] FROM operations WHERE OperType = ? AND Acct = ?", CInt(operType), docNumber))
         partnerid = CInt(dbConnection.ExecuteScalar("SELECT PartnerID FROM operations WHERE OperType = ? AND Acct = ?", CInt(operType), docNumber))
-        operatorIDColumn = CInt(dbConnection.ExecuteScalar("SELECT OperatorID FROM operations WHERE OperType = ? AND Acct = ?", CInt(operType), docNumber))
+        operatorID = CInt(dbConnection.ExecuteScalar("SELECT OperatorID FROM operations WHERE OperType = ? AND Acct = ?", CInt(operType), docNumber))
         'get the data and return it to the user
-        Return GetDocumentData(operType, New Integer() {docNumber}, New Date() {docDate}, New Integer() {partnerid}, False, False, String.Empty, operatorIDColumn)
+        Return GetDocumentData(operType, New Integer() {docNumber}, New Date() {docDate}, New Integer() {partnerid}, False, False, String.Empty, operatorID)
     End Function
 
     ' For advance payment receipt(type 36)
@@ -209,7 +209,7 @@ Public Class DocumentsSource
         ' GetPaymentData call set. Advance payments take no country branch, so every country
         ' uses the standard layout.
         Me.paidAmount = paidAmount
-        Dim docDate As Date, partnerid As Integer, operatorIDColumn As Nullable(Of Integer)
+        Dim docDate As Date, partnerid As Integer, operatorID As Nullable(Of Integer)
 
         ' get the document partner id
         partnerid = CInt(dbConnection.ExecuteScalar("SELECT PartnerID FROM payments WHERE OperType = ? AND Acct = ?", CInt(TOperType.Advance), docNumber))
@@ -217,9 +217,9 @@ Public Class DocumentsSource
         docDate = CDate(dbConnection.ExecuteScalar("SELECT [Date] FROM operations WHERE OperType = ? AND Acct = ?", CInt(TOperType.Advance), docNumber))
         ' The partner is read from payments, while the date and operator are read from
         ' operations for the same Advance number.
-        operatorIDColumn = CInt(dbConnection.ExecuteScalar("SELECT OperatorID FROM operations WHERE OperType = ? AND Acct = ?", CInt(TOperType.Advance), docNumber))
+        operatorID = CInt(dbConnection.ExecuteScalar("SELECT OperatorID FROM operations WHERE OperType = ? AND Acct = ?", CInt(TOperType.Advance), docNumber))
         'get the data and return it to the user
-        Return GetDocumentData(TOperType.Advance, New Integer() {docNumber}, New Date() {docDate}, New Integer() {partnerid}, False, False, String.Empty, operatorIDColumn)
+        Return GetDocumentData(TOperType.Advance, New Integer() {docNumber}, New Date() {docDate}, New Integer() {partnerid}, False, False, String.Empty, operatorID)
     End Function
 
     ' get the data for printing changed prices
@@ -532,7 +532,7 @@ Public Class DocumentsSource
         ' partner, header and payments. dates needs an entry for every entry in docNumbers.
         Dim totalValue As Double, totalWithoutDiscAmount As Double
         Dim dataSet As New DataSet
-        Dim fromStatement As String, joinStatement As String, operatorStatement As String, regCriteria As String
+        Dim fromStatement As String, groupByStatement As String, operatorStatement As String, regCriteria As String
         ' Sized from the input arrays so the CopyTo calls below fill them exactly. Only the
         ' length matters for the placeholder string built next.
         Dim paramValues(docNumbers.GetLength(0) - 1) As Object, partnerIDValues(partnerID.GetLength(0) - 1) As Object
@@ -631,7 +631,7 @@ Public Class DocumentsSource
 
         ' get vat total amount in words
         Dim vatString As String = String.Empty
-        ' Advance documents build their header from payments and never use partnerStatement.
+        ' Advance documents build their header from payments and never use headerStatement.
         ' That is why an empty vatString here never reaches the SQL text.
         If (operType <> TOperType.Advance) Then
             vatString = "'" & dbConnection.ParseInputParameter(NumberToText.Convert(Math.Abs(VATSum(operType, paramValues)), config.Language, config.Country), False) & "'"
@@ -689,7 +689,7 @@ Public Class DocumentsSource
         End Try
 
         ' create the operation header statement
-        Dim partnerStatement As String = String.Format("SELECT {11} AS OperationName, o.OperType, o.Acct AS ReceiptNo," & _
+        Dim headerStatement As String = String.Format("SELECT {11} AS OperationName, o.OperType, o.Acct AS ReceiptNo," & _
             " CONVERT(char, o.Date, 104) AS ReceiptDate, {0} obj.Code AS ObjectCode," & _
             " obj.Name2 AS ObjectName, u.Code AS OperatorCode, u.Name2 AS OperatorName, {9} AS SrcDocID," & _
             " {1} AS Total, {2} AS ToWords, {10} AS ToWordsNoDiscount, '{3}' AS ToWordsEnglish," & _
@@ -706,7 +706,7 @@ Public Class DocumentsSource
         ' expression is MIN(o.Note) or a constant, and SrcDocID is MIN(o.SrcDocID) or a
         ' constant. d.Provider and d.Place are listed because operatorStatement and
         ' objectStatement default to them.
-        joinStatement = " GROUP BY o.OperType, o.Acct, o.Date, " & _
+        groupByStatement = " GROUP BY o.OperType, o.Acct, o.Date, " & _
             "obj.Code, obj.Name2, u.Code, u.Name2, " & _
             "d.InvoiceNumber, d.InvoiceDate, d.TaxDate, d.ExternalInvoiceNumber, d.ExternalInvoiceDate, " & _
             "d.Recipient, d.EGN, d.Provider, d.Reason, d.Description, d.Place"
@@ -727,7 +727,7 @@ Public Class DocumentsSource
                 "WHERE o.OperatorID = u.ID AND o.ObjectID = obj.ID AND d.DocOperType = o.OperType " & _
                 "AND d.DocNo = o.Acct AND " & GetOperTypeStatement("o", operType, True) & _
                 " AND o.Acct IN (" & GetParamsStatement(paramValues) & _
-                ") AND InvoiceNumber = ? {2}", partnerStatement, fromStatement, joinStatement)
+                ") AND InvoiceNumber = ? {2}", headerStatement, fromStatement, groupByStatement)
             ' The parameter order must follow the SQL: the document numbers for the IN list
             ' come first, then the invoice number. Example: three documents give four
             ' parameters. A Nothing invoice number is sent as an empty string.
@@ -743,7 +743,7 @@ Public Class DocumentsSource
                     " LEFT JOIN objects obj ON o.ObjectID = obj.ID) LEFT JOIN {1} " & _
                     "ON (d.DocOperType = o.OperType AND d.DocNo = o.Acct) WHERE " & _
                     GetOperTypeStatement("o", operType, True) & _
-                    " AND o.Acct = ? {2}", partnerStatement, fromStatement, joinStatement)
+                    " AND o.Acct = ? {2}", headerStatement, fromStatement, groupByStatement)
             Else
                 sqlString = String.Format( _
                                 "SELECT paym.OperType, paym.Acct AS ReceiptNo," & _
@@ -803,10 +803,9 @@ Public Class DocumentsSource
             End If
             ' In Visual Basic, True converts to -1, so Math.Abs turns each flag into 0 or 1
             ' for the SQL text.
-            Dim vatIncludedFlag As Integer = Math.Abs(CInt(CBool(valueIsVATIncluded)))
             sqlString = String.Format("SELECT {0} AS IsVATIncluded, {1} AS IsPriceInHidden, " & _
                 "{2} AS CurrentUserID, {3} AS IsLotsEnabled FROM [system]", _
-                      vatIncludedFlag, Math.Abs(CInt(config.HideDeliveryPrices)), _
+                      valueIsVATIncluded, Math.Abs(CInt(config.HideDeliveryPrices)), _
                       config.ActiveUserID, Math.Abs(CInt(config.Lot)))
         Else
             ' get the VATPrice value from the Configuration
@@ -1260,12 +1259,12 @@ Public Class DocumentsSource
 
     ' get the object from which the store transfer takes place
     Private Function GetObjectFromStatement(ByVal docNumber As Integer) As String
-        ' Returns a quoted SQL literal rather than a column. The operation type is fixed at 8,
-        ' whatever document type is passed.
+        ' Returns a quoted SQL literal rather than a column. The operation type is fixed at
+        ' StoreTransfer, whatever document type is passed.
         Dim objectName As String
         Dim options As String = "SELECT obj.Name2 FROM objects obj, operations o WHERE" & _
             " obj.ID = o.ObjectID AND o.OperType = ? AND o.Acct = ? GROUP BY obj.Name2"
-        objectName = CStr(dbConnection.ExecuteScalar(options, 8, docNumber))
+        objectName = CStr(dbConnection.ExecuteScalar(options, CInt(TOperType.StoreTransfer), docNumber))
         Return "'" & dbConnection.ParseInputParameter(objectName, False) & "'"
     End Function
 
@@ -1289,7 +1288,7 @@ Public Class DocumentsSource
                 End If
             Case TOperType.Revision
                 Select Case config.RevisionPaymentType
-                    Case 0 ' usual case
+                    Case TRevisionPaymentType.PurchasePrice ' usual case
                         If config.VATPrice Then
                             priceValue = "PriceIn"
                         Else
@@ -1365,7 +1364,7 @@ Public Class DocumentsSource
                         Return 0
                     End If
                 Case TOperType.Revision
-                    If (config.HideDeliveryPrices AndAlso config.RevisionPaymentType = 0) Then
+                    If (config.HideDeliveryPrices AndAlso config.RevisionPaymentType = TRevisionPaymentType.PurchasePrice) Then
                         Return 0
                     End If
             End Select
@@ -1481,7 +1480,7 @@ Public Class DocumentsSource
         ElseIf (operType = TOperType.Revision) Then
             Dim afterStartOffset As Integer
             Select Case config.RevisionPaymentType
-                Case 0 ' usual case
+                Case TRevisionPaymentType.PurchasePrice ' usual case
                     ' Uses the same ID pairing as the revision branch of
                     ' GetOperationDetailsSQL. For SrcDocID other than 0, Price and
                     ' CurrencyPrice come from the paired row's PriceIn, so the offset must
@@ -1548,7 +1547,7 @@ Public Class DocumentsSource
                 Return "PriceIn"
             Case TOperType.Revision
                 Select Case config.RevisionPaymentType
-                    Case 0 ' usual case
+                    Case TRevisionPaymentType.PurchasePrice ' usual case
                         If (isVat) Then
                             Return "VatIn"
                         End If
@@ -1668,9 +1667,9 @@ Public Class DocumentsSource
             sqlString = String.Empty
 
             sqlString &= " SELECT COUNT(1) FROM operations"
-            ' The string is compared numerically; for 2 or 16, both Sale and Invoice rows are
-            ' counted.
-            If ((operType = 2) Or (operType = 16)) Then
+            ' The string is compared numerically; for Sale or Invoice, both Sale and Invoice
+            ' rows are counted.
+            If ((operType = CInt(TOperType.Sale)) Or (operType = CInt(TOperType.Invoice))) Then
                 sqlString &= " WHERE (OperType = " & CByte(TOperType.Sale) & " OR OperType = " & _
                CByte(TOperType.Invoice) & ")"
             Else
@@ -1710,7 +1709,7 @@ Public Class DocumentsSource
             Dim rowsCount As Integer, sqlString As String, result As String
             sqlString = String.Empty
             sqlString &= " SELECT SUM(qtty) FROM operations"
-            If ((operType = 2) Or (operType = 16)) Then
+            If ((operType = CInt(TOperType.Sale)) Or (operType = CInt(TOperType.Invoice))) Then
                 sqlString &= " WHERE (OperType = " & CByte(TOperType.Sale) & " OR OperType = " & _
                CByte(TOperType.Invoice) & ")"
             Else
