@@ -417,14 +417,14 @@ Public Class DocumentDetailsCache : Implements IDisposable
                     If documentDetailsCacheTable.Columns.Contains("VisualStyle") Then
                         .VisualStyle = CType(CInt(documentDetailsCacheRow("VisualStyle")), CommonModule.TDocStyles)
                     Else
-                        .VisualStyle = CType(0, CommonModule.TDocStyles)
+                        .VisualStyle = CommonModule.TDocStyles.None
                     End If
 
                     'in some situation documentDetailsCacheTable does not contain column "DatabaseType"
                     If documentDetailsCacheTable.Columns.Contains("DatabaseType") Then
                         .DatabaseType = CType(CInt(documentDetailsCacheRow("DatabaseType")), DatabaseType)
                     Else
-                        .DatabaseType = CType(-1, DatabaseType)
+                        .DatabaseType = DatabaseType.unKnown
                     End If
 
                     If documentDetailsCacheTable.Columns.Contains("UserLevel") Then
@@ -619,7 +619,6 @@ Public Class DocumentDetailsCache : Implements IDisposable
         Dim docsPropertiesRow As DataRow
         Dim docsPropertiesTable As DataTable
         Dim SerialFolder As String
-        Dim ci As Date
 
         Try
             SerialFolder = IO.Path.Combine(Serialization.SerializationFolder, Serialization.SerializationIndex)
@@ -649,8 +648,7 @@ Public Class DocumentDetailsCache : Implements IDisposable
             ' A version of 3 is written as "3". ValideTemplateXMLSchema reads it back with
             ' CDbl.
             docsPropertiesRow("Version") = CStr(DocumentDetailsCacheVersion)
-            ci = Now
-            docsPropertiesRow("LastUpdate") = ci.ToString(TimeStampDateTimeFormat)
+            docsPropertiesRow("LastUpdate") = Now.ToString(TimeStampDateTimeFormat)
             docsPropertiesTable.Rows.Add(docsPropertiesRow)
 
             docsDetailsDataSet.Tables.Add(docsPropertiesTable)
@@ -665,13 +663,12 @@ Public Class DocumentDetailsCache : Implements IDisposable
     End Sub
 
     Private Function ValideTemplateXMLSchema() As Boolean
-        Dim dealersScheme As XmlSchema
+        Dim cacheSchema As XmlSchema
         Dim tempScheme As Byte()
         Dim vdsValidSettings As XmlReaderSettings
         Dim msValidationStream As MemoryStream
         Dim srXMLStream As XmlReader
         Dim vsdFileVersionValue As Double
-        Dim vsdTemplateSchema As Double
         Dim vsdCurrentElement As String
         Dim memTemplateDetailsCache As Stream
 
@@ -686,22 +683,21 @@ Public Class DocumentDetailsCache : Implements IDisposable
                 Dim schemaSet As New DataSet
                 memTemplateDetailsCache = Me.GetType.Assembly.GetManifestResourceStream("Telbebex.Documents.DefaultDocumentDetailsCache.xml")
                 schemaSet.ReadXml(memTemplateDetailsCache)
-                Dim strXMLSchema As String = schemaSet.GetXmlSchema
                 schemaSet.Dispose()
 
-                'Validate the XLM Schema
+                'Validate the XML Schema
                 msValidationStream = New MemoryStream
                 tempScheme = Text.Encoding.Unicode.GetBytes(schemaSet.GetXmlSchema)
                 msValidationStream.Write(tempScheme, 0, tempScheme.Length)
 
                 msValidationStream.Flush()
                 msValidationStream.Position = 0
-                dealersScheme = XmlSchema.Read(msValidationStream, Nothing)
+                cacheSchema = XmlSchema.Read(msValidationStream, Nothing)
                 msValidationStream.Close()
 
                 msValidationStream.Dispose()
                 vdsValidSettings = New XmlReaderSettings
-                vdsValidSettings.Schemas.Add(dealersScheme)
+                vdsValidSettings.Schemas.Add(cacheSchema)
                 vdsValidSettings.ValidationType = ValidationType.Schema
                 vdsValidSettings.ValidationFlags = vdsValidSettings.ValidationFlags _
                     Or System.Xml.Schema.XmlSchemaValidationFlags.ReportValidationWarnings
@@ -728,10 +724,9 @@ Public Class DocumentDetailsCache : Implements IDisposable
                 srXMLStream.Close()
                 srXMLStream = Nothing
 
-                vsdTemplateSchema = DocumentDetailsCacheVersion
                 ' A file written with a lower version than DocumentDetailsCacheVersion is
                 ' rejected and rebuilt. An equal or higher version is accepted.
-                If vsdTemplateSchema > vsdFileVersionValue Then
+                If DocumentDetailsCacheVersion > vsdFileVersionValue Then
                     m_cacheSchemaMatch = False
                 End If
             Catch xmlEx As XmlException
@@ -757,7 +752,7 @@ Public Class DocumentDetailsCache : Implements IDisposable
                                          .Description = value.Description, _
                                          .DocumentType = PrintCenter.TExternalElementType.ExcelDocument, _
                                          .Country = value.Country, .VisualStyle = value.VisualStyle, _
-                                         .DatabaseType = CType(-1, DatabaseType), .UserLevel = 0, .ID = 0, _
+                                         .DatabaseType = DatabaseType.unKnown, .UserLevel = 0, .ID = 0, _
                                          .Author = value.Author}
     End Function
 
@@ -766,7 +761,7 @@ Public Class DocumentDetailsCache : Implements IDisposable
                                          .Description = value.Description, _
                                          .DocumentType = PrintCenter.TExternalElementType.CrystalDocument, _
                                          .Country = value.Country, .VisualStyle = value.VisualStyle, _
-                                         .DatabaseType = CType(-1, DatabaseType), .UserLevel = 0, .ID = 0, _
+                                         .DatabaseType = DatabaseType.unKnown, .UserLevel = 0, .ID = 0, _
                                          .Author = value.Author}
     End Function
 
@@ -782,7 +777,7 @@ Public Class DocumentDetailsCache : Implements IDisposable
         Return New PrintCenter.DocumentDetails With {.Name = value.Caption, .Path = value.FilePath, .Group = value.Type, _
                                          .Description = value.Description, _
                                          .DocumentType = PrintCenter.TExternalElementType.UsersReport, _
-                                         .Country = value.Country, .VisualStyle = CType(0, CommonModule.TDocStyles), _
+                                         .Country = value.Country, .VisualStyle = CommonModule.TDocStyles.None, _
                                          .DatabaseType = value.DatabaseType, .UserLevel = value.UserLevel, .ID = 0, _
                                          .Author = value.Author}
     End Function
