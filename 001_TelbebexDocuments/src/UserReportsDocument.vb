@@ -41,8 +41,7 @@ Public Class UserReportsDocument
         ' File.Exists check fails and construction throws.
         If reportFilePath.ToLower.EndsWith("xml") Or _
             reportFilePath.ToLower.EndsWith("mur") Then
-            documentFilePath = CType(reportFilePath.Substring _
-                                         (0, reportFilePath.Length - 3), String) & "rpt"
+            documentFilePath = reportFilePath.Substring(0, reportFilePath.Length - 3) & "rpt"
         End If
 
         ' The definition file is checked first, so only the first missing file is reported.
@@ -83,13 +82,13 @@ Public Class UserReportsDocument
     ''' <param name="copies">Copies count</param>
     ''' <param name="exportPDFFilePath">PDF document Path</param>
     ''' <remarks></remarks>
-    Public Sub Print(ByVal printerName As String, ByVal copies As Integer, Optional ByVal exportPDFFilePath As String = "", Optional ByRef printAndSendEmail As PrintAndSendEmail = 0)
+    Public Sub Print(ByVal printerName As String, ByVal copies As Integer, Optional ByVal exportPDFFilePath As String = "", Optional ByRef printAndSendEmail As PrintAndSendEmail = CommonModule.PrintAndSendEmail.None)
         Dim myCrystalReportsDocument As CrystalReportsDocument
         myCrystalReportsDocument = Nothing
 
         Try
-            ' A printAndSendEmail of 3 returns before any dialog, query or output.
-            If printAndSendEmail = 3 Then Exit Sub
+            ' A printAndSendEmail of None_Exit returns before any dialog, query or output.
+            If printAndSendEmail = PrintAndSendEmail.None_Exit Then Exit Sub
 
             Busy(True)
 
@@ -110,7 +109,7 @@ Public Class UserReportsDocument
                 .DinamicColumns = metadocument.Columns
                 ' As in Preview, the query runs only after OK with SQL to run; otherwise nothing
                 ' is printed.
-                If .ShowDialog() <> DialogResult.OK OrElse CType(.ExecutedSQL, String) = String.Empty Then Exit Sub
+                If .ShowDialog() <> DialogResult.OK OrElse .ExecutedSQL = String.Empty Then Exit Sub
             End With
 
             ' Busy is set again after the modal filter dialog closes, before the query runs.
@@ -118,9 +117,7 @@ Public Class UserReportsDocument
             '!- Se formeaza raportul-rezultat
 
             ' Table result
-            Dim resultDataset As DataSet = _
-                New DataSet("ReportsResult")
-            resultDataset = m_database.ExecuteDataset(CType(filterForm.ExecutedSQL, String))
+            Dim resultDataset As DataSet = m_database.ExecuteDataset(filterForm.ExecutedSQL)
 
             ' Tables(0) throws if the query returned no result set. The Catch below then reports
             ' it.
@@ -128,15 +125,16 @@ Public Class UserReportsDocument
 
             myCrystalReportsDocument = New CrystalReportsDocument(documentFilePath, resultDataset, m_config)
 
-            ' Values 0 and 2 print. Values 1 and 2 e-mail below, so 2 does both.
-            If printAndSendEmail = 2 OrElse printAndSendEmail = 0 Then myCrystalReportsDocument.PrintDocument(printerName, copies)
+            ' None and PrintAndSend print. Send and PrintAndSend e-mail below, so PrintAndSend
+            ' does both.
+            If printAndSendEmail = PrintAndSendEmail.PrintAndSend OrElse printAndSendEmail = PrintAndSendEmail.None Then myCrystalReportsDocument.PrintDocument(printerName, copies)
 
-            If printAndSendEmail = 2 OrElse printAndSendEmail = 1 Then
+            If printAndSendEmail = PrintAndSendEmail.PrintAndSend OrElse printAndSendEmail = PrintAndSendEmail.Send Then
                 ' A report with parameter fields is shown modally before the PDF export, so the
                 ' export uses the values set there.
                 If myCrystalReportsDocument.ReportDocument.ParameterFields.Count > 0 Then
-                    Using reportRresultForm As CrystalReportsForm = New CrystalReportsForm(myCrystalReportsDocument, "")
-                        reportRresultForm.ShowDialog()
+                    Using reportResultForm As CrystalReportsForm = New CrystalReportsForm(myCrystalReportsDocument, "")
+                        reportResultForm.ShowDialog()
                     End Using
                 End If
                 EmailProperties.AttachmentStream = ExportCrystalReport(myCrystalReportsDocument.ReportDocument, CrystalDecisions.Shared.ExportFormatType.PortableDocFormat)
@@ -144,7 +142,7 @@ Public Class UserReportsDocument
                 ' A clone is queued and EmailProperties is then replaced. This keeps the queued
                 ' message from changing with later edits, and the next send starts from empty
                 ' fields. The clone must come before the reset.
-                EmailQueue.Enqueue(CType(EmailProperties.Clone, EmailFields))
+                EmailQueue.Enqueue(EmailProperties.Clone)
                 EmailProperties = New EmailFields
 
                 ' Sending runs on a thread-pool thread, so failures while sending do not reach
@@ -168,13 +166,13 @@ Public Class UserReportsDocument
     ''' Preview report-result document
     ''' </summary>
     ''' <remarks></remarks>
-    Public Sub Preview(Optional ByVal printTable As DataTable = Nothing, Optional ByRef printAndSendEmail As PrintAndSendEmail = 0)
+    Public Sub Preview(Optional ByVal printTable As DataTable = Nothing, Optional ByRef printAndSendEmail As PrintAndSendEmail = CommonModule.PrintAndSendEmail.None)
         Dim filterForm As UsersReportsFilterForm = Nothing
         Dim myCrystalReportsForm As CrystalReportsForm = Nothing
         Dim myCrystalReportsDocument As CrystalReportsDocument = Nothing
 
         Try
-            If printAndSendEmail = 3 Then Exit Sub
+            If printAndSendEmail = PrintAndSendEmail.None_Exit Then Exit Sub
 
             Busy(True)
 
@@ -200,14 +198,12 @@ Public Class UserReportsDocument
 
             ' With no OK or with empty SQL, the method ends quietly without raising an error.
             If result = DialogResult.OK AndAlso _
-                CType(filterForm.ExecutedSQL, String) <> String.Empty Then
+                filterForm.ExecutedSQL <> String.Empty Then
 
                 '!- Se formeaza raportul-rezultat
 
                 ' Result
-                Dim resultDataset As DataSet = _
-                    New DataSet("ReportsResult")
-                resultDataset = m_database.ExecuteDataset(CType(filterForm.ExecutedSQL, String))
+                Dim resultDataset As DataSet = m_database.ExecuteDataset(filterForm.ExecutedSQL)
 
                 ' Tables(0) throws if the query returned no result set.
                 resultDataset.Tables(0).TableName = "SourceTable"
@@ -222,17 +218,17 @@ Public Class UserReportsDocument
                     myCrystalReportsForm = New CrystalReportsForm(myCrystalReportsDocument, printTable)
                 End If
 
-                ' Values 0 and 2 show the viewer.
-                If printAndSendEmail = 0 OrElse printAndSendEmail = 2 Then myCrystalReportsForm.ShowDialog()
+                ' None and PrintAndSend show the viewer.
+                If printAndSendEmail = PrintAndSendEmail.None OrElse printAndSendEmail = PrintAndSendEmail.PrintAndSend Then myCrystalReportsForm.ShowDialog()
 
-                If printAndSendEmail = 2 OrElse printAndSendEmail = 1 Then
-                    ' Mode 2 already showed the viewer above. Mode 1 shows it only when there are
-                    ' parameter fields to fill before the export.
-                    If printAndSendEmail = 1 AndAlso myCrystalReportsDocument.ReportDocument.ParameterFields.Count > 0 Then
+                If printAndSendEmail = PrintAndSendEmail.PrintAndSend OrElse printAndSendEmail = PrintAndSendEmail.Send Then
+                    ' PrintAndSend already showed the viewer above. Send shows it only when there
+                    ' are parameter fields to fill before the export.
+                    If printAndSendEmail = PrintAndSendEmail.Send AndAlso myCrystalReportsDocument.ReportDocument.ParameterFields.Count > 0 Then
                         myCrystalReportsForm.ShowDialog()
                     End If
                     EmailProperties.AttachmentStream = ExportCrystalReport(myCrystalReportsDocument.ReportDocument, CrystalDecisions.Shared.ExportFormatType.PortableDocFormat)
-                    EmailQueue.Enqueue(CType(EmailProperties.Clone, EmailFields))
+                    EmailQueue.Enqueue(EmailProperties.Clone)
                     EmailProperties = New EmailFields
 
                     ThreadPool.QueueUserWorkItem(AddressOf Email.SendMailTask)
