@@ -488,7 +488,7 @@ Public Class ReportFormsTests
         Assert.Equal(4, first.Rows().Length)
         Assert.Equal(1, launcher.ReportQueue.Count)
         Dim entry As ReportElement = CType(launcher.ReportQueue.Peek(), ReportElement)
-        Assert.Equal(ReportFormDriver.Commands, entry.ТaskPaneResultCommands)
+        Assert.Equal(ReportFormDriver.Commands, entry.TaskPaneResultCommands)
 
         Dim replay As New ReportFormDriver()
         replay.Run(Sub() launcher.LaunchReport(0))

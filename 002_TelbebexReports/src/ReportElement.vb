@@ -78,10 +78,9 @@ Public Class ReportElement
     End Property
 
     ''' <summary>
-    ''' The result window's task-pane commands. The first letter of the name is the Cyrillic
-    ''' capital Te (U+0422), as ReportsLauncher writes it.
+    ''' The result window's task-pane commands.
     ''' </summary>
-    Public Property ТaskPaneResultCommands() As ReportResultsCommands()
+    Public Property TaskPaneResultCommands() As ReportResultsCommands()
         Get
             Return m_taskPaneResultCommands
         End Get

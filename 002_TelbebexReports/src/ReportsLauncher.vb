@@ -64,11 +64,11 @@ Public Class ReportsLauncher
     End Sub
 
 
-    Public Sub LaunchReport(ByVal frmReport As StandartReportsFilterForm, ByVal reportID As ReportType, ByVal ТaskPaneResultCommands() As ReportResultsCommands, Optional ByVal PostProcessor As IDataTablePostProcessor = Nothing)
+    Public Sub LaunchReport(ByVal frmReport As StandartReportsFilterForm, ByVal reportID As ReportType, ByVal TaskPaneResultCommands() As ReportResultsCommands, Optional ByVal PostProcessor As IDataTablePostProcessor = Nothing)
 
         Try
             frmReport.ReportID = reportID
-            frmReport.TaskPaneResultCommands = ТaskPaneResultCommands
+            frmReport.TaskPaneResultCommands = TaskPaneResultCommands
             frmReport.ShowDialog()
             Dim repX As ReportElement
             repX = New ReportElement
@@ -77,7 +77,7 @@ Public Class ReportsLauncher
             repX.SQL = frmReport.ExecutedSQL
             repX.Description = String.Empty
             repX.colExpresion = frmReport.DBLayer.ExtraColumns
-            repX.ТaskPaneResultCommands = ТaskPaneResultCommands
+            repX.TaskPaneResultCommands = TaskPaneResultCommands
             repX.PostProcessor = PostProcessor
             ' An empty ExecutedSQL means the dialog produced no query, so nothing is recorded.
             If repX.SQL <> String.Empty Then
@@ -120,7 +120,7 @@ Public Class ReportsLauncher
             ' Entries from saved report definitions carry no expression columns and no
             ' post-processor when they are replayed.
             repX.colExpresion = Nothing
-            repX.ТaskPaneResultCommands = xmlDocument.DinamicCommands
+            repX.TaskPaneResultCommands = xmlDocument.DinamicCommands
             If repX.SQL <> String.Empty Then
                 If m_reportQueue.Count >= MaxElements Then m_reportQueue.Dequeue()
                 m_reportQueue.Enqueue(repX)
@@ -153,7 +153,7 @@ Public Class ReportsLauncher
     Public Sub LaunchReport(ByVal reportId As ReportType, _
                             ByVal reportName As String, _
                             ByVal DBLayer As BaseDBLayer, _
-                            ByVal ТaskPaneResultCommands() As ReportResultsCommands, _
+                            ByVal TaskPaneResultCommands() As ReportResultsCommands, _
                             Optional ByVal PostProcessor As IDataTablePostProcessor = Nothing)
 
         Try
@@ -162,7 +162,7 @@ Public Class ReportsLauncher
             repX.ID = reportId
             repX.Name = reportName
             repX.SQL = DBLayer.SQL
-            repX.ТaskPaneResultCommands = ТaskPaneResultCommands
+            repX.TaskPaneResultCommands = TaskPaneResultCommands
             repX.colExpresion = DBLayer.ExtraColumns
             repX.Description = String.Empty
             repX.PostProcessor = PostProcessor
@@ -225,14 +225,13 @@ Public Class ReportsLauncher
 
     Private Sub DirectExecution(ByVal repX As ReportElement)
 
-        Dim dsX As New DataSet
         Try
             Dim execObj As New ReportExecutionClass(m_dbApplication, m_dbReplication)
             execObj.SQL = repX.SQL
             execObj.ExpressionColumns = repX.colExpresion
             execObj.PostProcessor = repX.PostProcessor
             Dim frmX As New ReportsResultForm(repX.ID, repX.Name, execObj, m_config)
-            frmX.ExtraTaskPaneCommands = repX.ТaskPaneResultCommands
+            frmX.ExtraTaskPaneCommands = repX.TaskPaneResultCommands
             frmX.ShowDialog()
             ' ShowDialog has returned by this point. With MakeMDIChild set, the form is shown
             ' again without a modal loop and stays alive, so it must not be disposed.
