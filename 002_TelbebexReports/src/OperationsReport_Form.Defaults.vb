@@ -62,19 +62,19 @@ Partial Public Class OperationsReport_Form
                 ccbOperation.SetItemChecked(0, True, True)
                 cmbReportType.Enabled = False
 
-            Case Common.CommonModule.ReportType.OperationsReport_AccountReches ''' #1023
+            Case Common.CommonModule.ReportType.OperationsReport_AccountReches
                 ccbOperation.SetItemChecked(0, True, True)
                 cmbReportType.Enabled = False
 
-            Case Common.CommonModule.ReportType.OperationsReport_PKO_for_CompletenessOfSale  ''' #1088
+            Case Common.CommonModule.ReportType.OperationsReport_PKO_for_CompletenessOfSale
                 ccbOperation.SetItemChecked(9, True, True)
                 ccbOperation.Enabled = False
 
-            Case Common.CommonModule.ReportType.OperationsReport_CPKO_for_CompletenessOfSale   ''' #1088
+            Case Common.CommonModule.ReportType.OperationsReport_CPKO_for_CompletenessOfSale
                 ccbOperation.SetItemChecked(10, True, True)
                 ccbOperation.Enabled = False
 
-            Case Common.CommonModule.ReportType.OperationReport_Bussiness_Offer  ''' for task #1217
+            Case Common.CommonModule.ReportType.OperationReport_Bussiness_Offer
                 ccbOperation.SetItemChecked(11, True, True)
                 ccbOperation.Enabled = False
 
@@ -85,11 +85,9 @@ Partial Public Class OperationsReport_Form
 
             Case Common.CommonModule.ReportType.OperationReport_Bussiness_Offer_for_Service
             Case Common.CommonModule.ReportType.OperationsReport_Returns_Goods
-                '''CHANGE tfs#2283
             Case Common.CommonModule.ReportType.OperationsReport_Returns_Goods_dogovor
             Case Common.CommonModule.ReportType.OperationsReport_Returns_Services_dogovor
             Case Common.CommonModule.ReportType.OperationsReport_Returns_Services
-                '/CHANGE tfs#2283
         End Select
     End Sub
 

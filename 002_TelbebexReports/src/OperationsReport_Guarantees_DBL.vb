@@ -21,7 +21,7 @@ Public Class OperationsReport_Guarantees_DBL
             m_sSQL &= "goods.Code AS [Code], "
             m_ColumnCounter += 1 ' for Column Code
         End If
-        'add goodID for color lines #3459
+        'add goodID for color lines
         m_sSQL &= " goods.ID AS [ItemID],"
         m_ColumnCounter += 1
 
