@@ -245,7 +245,7 @@ Public Class AnalysisReport_UsersByTurnover_DBL
         End If
 
         '---Finally...
-        m_wSQL += "(operations.OperType = " & 2 & " OR operations.OperType = " & 16 & ")"
+        m_wSQL += "(operations.OperType = " & Telbebex.Common.CommonModule.TOperType.Sale & " OR operations.OperType = " & Telbebex.Common.CommonModule.TOperType.ConsignationAccounting & ")"
         ' The OperType condition is added last without a trailing AND, so every filter above
         ' must end with "AND ".
         If (m_wSQL.Substring(m_wSQL.Length - 4)).Contains("AND") Then

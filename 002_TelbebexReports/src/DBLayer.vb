@@ -205,7 +205,7 @@ Public Class DocumentsReport_ReceivedDebitNotes_DBL
             m_wSQL &= " documents.PaymentType >= 0 AND "
         End If
 
-        m_wSQL &= "operations.OperType = " & 37
+        m_wSQL &= "operations.OperType = " & Telbebex.Common.CommonModule.TOperType.ReceivedDebitNote
 
         If m_wSQL.Substring(m_wSQL.Length - 4).Contains("AND") Then
             m_wSQL = m_wSQL.Substring(0, m_wSQL.Length - 4)

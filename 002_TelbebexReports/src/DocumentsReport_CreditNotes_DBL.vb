@@ -227,7 +227,7 @@ Public Class DocumentsReport_CreditNotes_DBL : Inherits BaseClasses.BaseDBLayer
 
         ' Only type-27 operations are reported. This clause comes last because it is the only one
         ' that does not end in " AND ".
-        m_wSQL += "operations.OperType = " & 27
+        m_wSQL += "operations.OperType = " & Telbebex.Common.CommonModule.TOperType.CreditNote
 
         If m_wSQL.Substring(m_wSQL.Length - 4).Contains("AND") Then m_wSQL = m_wSQL.Substring(0, m_wSQL.Length - 4)
     End Sub

@@ -216,7 +216,7 @@ Public Class DocumentsReport_DebitNotes_DBL
             m_wSQL += " documents.PaymentType >= 0 AND "
         End If
 
-        m_wSQL += "operations.OperType = " & 26
+        m_wSQL += "operations.OperType = " & Telbebex.Common.CommonModule.TOperType.DebitNote
 
         ' Trim the SQL query from the eventual last "AND " before the closing WHERE statement
         If m_wSQL.Substring(m_wSQL.Length - 4).Contains("AND") Then

@@ -193,7 +193,7 @@ Public Class GeneralOperationsReport_ObjectsSales_DBL : Inherits BaseClasses.Bas
             End If
         End If
 
-        m_wSQL &= "(operations.OperType = " & 2 & " OR " & "operations.OperType = " & 16 & ")"
+        m_wSQL &= "(operations.OperType = " & Telbebex.Common.CommonModule.TOperType.Sale & " OR " & "operations.OperType = " & Telbebex.Common.CommonModule.TOperType.ConsignationAccounting & ")"
 
         If m_wSQL.Substring(m_wSQL.Length - 4).Contains("AND") Then
             m_wSQL = m_wSQL.Substring(0, m_wSQL.Length - 4)

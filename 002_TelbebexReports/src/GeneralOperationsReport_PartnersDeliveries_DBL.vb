@@ -160,7 +160,7 @@ Public Class GeneralOperationsReport_PartnersDeliveries_DBL
 
         ' Always appended last, so the WHERE clause never ends in a dangling AND and always limits
         ' rows to operation types 1 and 42.
-        m_wSQL += "(operations.OperType = " & 1 & " OR operations.OperType = " & 42 & ")"
+        m_wSQL += "(operations.OperType = " & Telbebex.Common.CommonModule.TOperType.Delivery & " OR operations.OperType = " & Telbebex.Common.CommonModule.TOperType.ReceiveConsignationBySupplier & ")"
 
         ' Removes a trailing "AND " of four characters if one is present.
         If m_wSQL.Substring(m_wSQL.Length - 4).Contains("AND") Then m_wSQL = m_wSQL.Substring(0, m_wSQL.Length - 4)

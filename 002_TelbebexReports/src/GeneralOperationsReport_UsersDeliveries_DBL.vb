@@ -133,7 +133,7 @@ Public Class GeneralOperationsReport_UsersDeliveries_DBL
             If Not pLotEndDateTo.Empty Then m_wSQL += " lots.EndDate <= '" & m_dbApplication.ParseInputParameter(pLotEndDateTo.ParameterText, False) & "' AND"
         End If
 
-        m_wSQL += " (operations.OperType = " & 1 & " OR operations.OperType = " & 42 & ")"
+        m_wSQL += " (operations.OperType = " & Telbebex.Common.CommonModule.TOperType.Delivery & " OR operations.OperType = " & Telbebex.Common.CommonModule.TOperType.ReceiveConsignationBySupplier & ")"
 
         If m_wSQL.Substring(m_wSQL.Length - 4).Contains("AND") Then
             m_wSQL = m_wSQL.Substring(0, m_wSQL.Length - 4)

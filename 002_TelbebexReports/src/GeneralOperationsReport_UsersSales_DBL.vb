@@ -210,7 +210,7 @@ Public Class GeneralOperationsReport_UsersSales_DBL
         End If
 
         ' Appended last, with no trailing AND, so every earlier filter can end with " AND ".
-        m_wSQL += "(operations.OperType = " & 2 & " OR operations.OperType = " & 16 & ")"
+        m_wSQL += "(operations.OperType = " & Telbebex.Common.CommonModule.TOperType.Sale & " OR operations.OperType = " & Telbebex.Common.CommonModule.TOperType.ConsignationAccounting & ")"
 
         ' remove last AND if present
         If m_wSQL.Substring(m_wSQL.Length - 4).Contains("AND") Then

@@ -146,8 +146,8 @@ Public Class GoodsInvoice_DBL
         If pOperationType IsNot Nothing Then
             Select Case CInt(pOperationType.Parameter)
                 Case Is = 0
-                    m_wSQL &= "operations.Acct IN (SELECT acct FROM documents WHERE documents.opertype IN (" & 1 & "," & 42 & ")) " & _
-                              "AND (operations.OperType IN (" & 1 & "," & 42 & ")) AND "
+                    m_wSQL &= "operations.Acct IN (SELECT acct FROM documents WHERE documents.opertype IN (" & Telbebex.Common.CommonModule.TOperType.Delivery & "," & Telbebex.Common.CommonModule.TOperType.ReceiveConsignationBySupplier & ")) " & _
+                              "AND (operations.OperType IN (" & Telbebex.Common.CommonModule.TOperType.Delivery & "," & Telbebex.Common.CommonModule.TOperType.ReceiveConsignationBySupplier & ")) AND "
                 Case Is = 1
                     m_wSQL &= "operations.Acct IN (SELECT acct FROM documents WHERE documents.opertype = 2 OR documents.opertype = 16) " & _
                               "AND (operations.OperType = 2 OR operations.opertype = 16) AND "

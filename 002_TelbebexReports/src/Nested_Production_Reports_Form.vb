@@ -140,29 +140,29 @@ Public Class QttyBalance_DBL
 
         Select Case CInt(pOperationType.Parameter)
             Case 0
-                m_wSQL += "operations.OperType IN (" & 1 & "," & 42 & ") AND "
+                m_wSQL += "operations.OperType IN (" & TOperType.Delivery & "," & TOperType.ReceiveConsignationBySupplier & ") AND "
             Case 1
-                m_wSQL += "operations.OperType IN (" & 2 & "," & 16 & ") AND "
+                m_wSQL += "operations.OperType IN (" & TOperType.Sale & "," & TOperType.ConsignationAccounting & ") AND "
             Case 2
-                m_wSQL += "operations.OperType=" & 4 & " AND "
+                m_wSQL += "operations.OperType=" & TOperType.Revision & " AND "
             Case 3
-                m_wSQL += "operations.OperType=" & 3 & " AND "
+                m_wSQL += "operations.OperType=" & TOperType.Waste & " AND "
             Case 4
-                m_wSQL += "operations.OperType=" & 11 & " AND "
+                m_wSQL += "operations.OperType=" & TOperType.WriteOut & " AND "
             Case 5
-                m_wSQL += "operations.OperType=" & 12 & " AND "
+                m_wSQL += "operations.OperType=" & TOperType.Request & " AND "
             Case 6
-                m_wSQL += "operations.OperType=" & 13 & " AND "
+                m_wSQL += "operations.OperType=" & TOperType.Offer & " AND "
             Case 7
-                m_wSQL += "operations.OperType=" & 14 & " AND "
+                m_wSQL += "operations.OperType=" & TOperType.ProformaInvoice & " AND "
             Case 8
-                m_wSQL += "operations.OperType=" & 15 & " AND "
+                m_wSQL += "operations.OperType=" & TOperType.Consignation & " AND "
             Case 9
-                m_wSQL += "operations.OperType=" & 17 & " AND "
+                m_wSQL += "operations.OperType=" & TOperType.ReturnConsignation & " AND "
             Case 10
-                m_wSQL += "operations.OperType=" & 41 & " AND "
+                m_wSQL += "operations.OperType=" & TOperType.ConsignationBySupplier & " AND "
             Case 11
-                m_wSQL += "operations.OperType=" & 43 & " AND "
+                m_wSQL += "operations.OperType=" & TOperType.ReceiveConsignationReturnBySupplier & " AND "
         End Select
 
 

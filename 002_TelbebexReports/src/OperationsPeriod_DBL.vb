@@ -45,7 +45,6 @@ Public Class OperationsPeriod_DBL
 			Day = CDate(pDateFrom.Parameter)
 			While (Day <= CDate(pDateTo.Parameter))
 
-				Dim s As String = Format(Day, "yyyy-MM-dd").ToString()
 				Dim s2 As String = Day.ToString("dd_MMM_yyyy", CultureInfo.CurrentUICulture.DateTimeFormat)
 				' Column names come from the current UI culture, so they change with the interface
 				' language; the brackets allow names that are not plain identifiers.
@@ -57,7 +56,6 @@ Public Class OperationsPeriod_DBL
 			Month = New DateTime(CDate(pDateFrom.Parameter).Year, CDate(pDateFrom.Parameter).Month, 1)
 			While (Month <= CDate(pDateTo.Parameter))
 
-				Dim s As String = Format(Month, "01-MM-yyyy").ToString()
 				Dim s2 As String = Month.ToString("MMMM_yyyy", CultureInfo.CurrentUICulture.DateTimeFormat)
 				m_sSQL += "SUM(CASE WHEN MONTH(operations.Date) = " & Month.Month & " AND YEAR(operations.Date) = " & Month.Year & " THEN operations.Qtty ELSE 0 END) AS " & s2 & ", "
 				Month = Month.AddMonths(1)
@@ -99,10 +97,10 @@ Public Class OperationsPeriod_DBL
 		' Maps the chosen list index to the stored OperType code (0→1, 1→2, 2→4, 3→3); any other
 		' index adds no type filter.
 		Select Case CInt(pOperationType.Parameter)
-			Case 0 : m_wSQL += "operations.OperType = " & 1 & " AND "
-			Case 1 : m_wSQL += "operations.OperType = " & 2 & " AND "
-			Case 2 : m_wSQL += "operations.OperType = " & 4 & " AND "
-			Case 3 : m_wSQL += "operations.OperType = " & 3 & " AND "
+			Case 0 : m_wSQL += "operations.OperType = " & Telbebex.Common.CommonModule.TOperType.Delivery & " AND "
+			Case 1 : m_wSQL += "operations.OperType = " & Telbebex.Common.CommonModule.TOperType.Sale & " AND "
+			Case 2 : m_wSQL += "operations.OperType = " & Telbebex.Common.CommonModule.TOperType.Revision & " AND "
+			Case 3 : m_wSQL += "operations.OperType = " & Telbebex.Common.CommonModule.TOperType.Waste & " AND "
 		End Select
 
 		' The comparison operator comes from the parameter's own Sign.

@@ -234,13 +234,13 @@ Public Class OperationsReport_AllOperations_DBL
                 Case 0
                     m_wSQL &= " operations.Opertype < 1000 "
                 Case 5
-                    m_wSQL &= " (operations.OperType = " & 5 & " OR operations.OperType = " & 6 & ")"
+                    m_wSQL &= " (operations.OperType = " & Telbebex.Common.CommonModule.TOperType.Materials & " OR operations.OperType = " & Telbebex.Common.CommonModule.TOperType.Production & ")"
                 Case 24
-                    m_wSQL &= " (operations.OperType = " & 24 & " OR operations.OperType = " & 25 & ")"
+                    m_wSQL &= " (operations.OperType = " & Telbebex.Common.CommonModule.TOperType.ProductionProducts & " OR operations.OperType = " & Telbebex.Common.CommonModule.TOperType.ProductionMaterials & ")"
                 Case 20
-                    m_wSQL &= " (operations.OperType = " & 20 & " OR operations.OperType = " & 21 & ")"
+                    m_wSQL &= " (operations.OperType = " & Telbebex.Common.CommonModule.TOperType.RecipeIn & " OR operations.OperType = " & Telbebex.Common.CommonModule.TOperType.RecipeOut & ")"
                 Case 22
-                    m_wSQL &= " (operations.OperType = " & 22 & " OR operations.OperType = " & 23 & ")"
+                    m_wSQL &= " (operations.OperType = " & Telbebex.Common.CommonModule.TOperType.ComplexRecipeIn & " OR operations.OperType = " & Telbebex.Common.CommonModule.TOperType.ComplexRecipeOut & ")"
                 Case Else
                     m_wSQL &= " operations.OperType = " & tempValue & " "
             End Select

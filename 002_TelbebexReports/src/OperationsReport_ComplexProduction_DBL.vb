@@ -99,7 +99,7 @@ Public Class OperationsReport_ComplexProduction_DBL
         End If
         m_sSQL &= " operations.PriceIN AS [PriceDelivery], " & _
             "(operations.Qtty * operations.PriceIn) AS [SumDelivery], " & _
-            "CASE operations.OperType WHEN " & 24 & " THEN '" & Dictionary.GetResource("strProductionIn") & "' ELSE '" & Dictionary.GetResource("strProductionOut") & "' END AS [Type],"
+            "CASE operations.OperType WHEN " & Telbebex.Common.CommonModule.TOperType.ProductionProducts & " THEN '" & Dictionary.GetResource("strProductionIn") & "' ELSE '" & Dictionary.GetResource("strProductionOut") & "' END AS [Type],"
         If pNote.InSELECT Then
             m_sSQL &= " operations.Note,"
             m_ColumnCounter += 1
@@ -156,7 +156,7 @@ Public Class OperationsReport_ComplexProduction_DBL
         If Not pGoodCode.Empty Then
             If CInt(pExtra.Parameter) = 1 Then
                 m_wSQL &= " operations.Acct IN (SELECT Acct FROM operations, goods WHERE (" & _
-                    "operations.OperType = " & 24 & " OR operations.OperType = " & 25 & ") AND " & _
+                    "operations.OperType = " & Telbebex.Common.CommonModule.TOperType.ProductionProducts & " OR operations.OperType = " & Telbebex.Common.CommonModule.TOperType.ProductionMaterials & ") AND " & _
                     "operations.GoodID = goods.ID AND " & _
                     "goods.Code LIKE '" & m_dbApplication.ParseInputParameter(pGoodCode.ParameterText, False) & "%' GROUP BY Acct) AND"
             Else
@@ -167,7 +167,7 @@ Public Class OperationsReport_ComplexProduction_DBL
         If Not pGoodName.Empty Then
             If CInt(pExtra.Parameter) = 1 Then
                 m_wSQL &= " operations.Acct IN (SELECT Acct FROM operations, goods WHERE (" & _
-                    "operations.OperType = " & 24 & " OR operations.OperType = " & 25 & ") AND " & _
+                    "operations.OperType = " & Telbebex.Common.CommonModule.TOperType.ProductionProducts & " OR operations.OperType = " & Telbebex.Common.CommonModule.TOperType.ProductionMaterials & ") AND " & _
                     "operations.GoodID = goods.ID AND " & _
                     "goods.Name LIKE '" & m_dbApplication.ParseInputParameter(pGoodName.ParameterText, False) & "%' GROUP BY Acct) AND"
             Else
@@ -178,7 +178,7 @@ Public Class OperationsReport_ComplexProduction_DBL
         If Not pGoodBarCode.Empty Then
             If CInt(pExtra.Parameter) = 1 Then
                 m_wSQL &= " operations.Acct IN (SELECT Acct FROM operations, goods WHERE (" & _
-                    "operations.OperType = " & 24 & " OR operations.OperType = " & 25 & ") AND " & _
+                    "operations.OperType = " & Telbebex.Common.CommonModule.TOperType.ProductionProducts & " OR operations.OperType = " & Telbebex.Common.CommonModule.TOperType.ProductionMaterials & ") AND " & _
                     "operations.GoodID = goods.ID AND " & _
                     "(goods.Barcode1 LIKE '" & m_dbApplication.ParseInputParameter(pGoodBarCode.ParameterText, False) & "%' OR " & _
                     "goods.Barcode2 LIKE '" & m_dbApplication.ParseInputParameter(pGoodBarCode.ParameterText, False) & "%' OR " & _
@@ -193,7 +193,7 @@ Public Class OperationsReport_ComplexProduction_DBL
         If Not pGoodCatalog.Empty Then
             If CInt(pExtra.Parameter) = 1 Then
                 m_wSQL &= " operations.Acct IN (SELECT Acct FROM operations, goods WHERE (" & _
-                    "operations.OperType = " & 24 & " OR operations.OperType = " & 25 & ") AND " & _
+                    "operations.OperType = " & Telbebex.Common.CommonModule.TOperType.ProductionProducts & " OR operations.OperType = " & Telbebex.Common.CommonModule.TOperType.ProductionMaterials & ") AND " & _
                     "operations.GoodID = goods.ID AND " & _
                     "(goods.Catalog1 LIKE '" & m_dbApplication.ParseInputParameter(pGoodCatalog.ParameterText, False) & "%' OR " & _
                     "goods.Catalog2 LIKE '" & m_dbApplication.ParseInputParameter(pGoodCatalog.ParameterText, False) & "%' OR " & _
@@ -255,11 +255,11 @@ Public Class OperationsReport_ComplexProduction_DBL
         End If
         Select Case CInt(pExtra.Parameter)
             Case 0, 1
-                m_wSQL &= " (operations.OperType = " & 24 & " OR operations.OperType = " & 25 & ") AND"
+                m_wSQL &= " (operations.OperType = " & Telbebex.Common.CommonModule.TOperType.ProductionProducts & " OR operations.OperType = " & Telbebex.Common.CommonModule.TOperType.ProductionMaterials & ") AND"
             Case 2
-                m_wSQL &= " operations.OperType = " & 25 & " AND"
+                m_wSQL &= " operations.OperType = " & Telbebex.Common.CommonModule.TOperType.ProductionMaterials & " AND"
             Case 3
-                m_wSQL &= " operations.OperType = " & 24 & " AND"
+                m_wSQL &= " operations.OperType = " & Telbebex.Common.CommonModule.TOperType.ProductionProducts & " AND"
         End Select
         Select Case CInt(pExtra3.Parameter)
             Case 1

@@ -197,7 +197,7 @@ Public Class OperationsReport_InputControl_DBL
             m_wSQL &= " LTRIM(RIGHT(lots.Location, 127)) LIKE '" & m_dbApplication.ParseInputParameter(pManufacturer.ParameterText, False) & "%' AND"
         End If
 
-        m_wSQL &= " operations.OperType = " & 40
+        m_wSQL &= " operations.OperType = " & Telbebex.Common.CommonModule.TOperType.InputControl
 
         If m_wSQL.Substring(m_wSQL.Length - 4).Contains("AND") Then m_wSQL = m_wSQL.Substring(0, m_wSQL.Length - 4)
     End Sub

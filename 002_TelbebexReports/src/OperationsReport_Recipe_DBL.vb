@@ -108,7 +108,7 @@ Public Class OperationsReport_Recipe_DBL
             m_ColumnCounter += 2
         End If
 
-        m_sSQL &= " goods.PriceIn AS [PriceDelivery], (operations.Qtty * goods.PriceIn) AS [SumDelivery], CASE operations.OperType WHEN " & 20 & " THEN '" + Resources.Dictionary.GetResource("strRecipeIn") + "' ELSE '" + Resources.Dictionary.GetResource("strRecipeOut") + "' END AS [Type],"
+        m_sSQL &= " goods.PriceIn AS [PriceDelivery], (operations.Qtty * goods.PriceIn) AS [SumDelivery], CASE operations.OperType WHEN " & Telbebex.Common.CommonModule.TOperType.RecipeIn & " THEN '" + Resources.Dictionary.GetResource("strRecipeIn") + "' ELSE '" + Resources.Dictionary.GetResource("strRecipeOut") + "' END AS [Type],"
 
         If pNote.InSELECT Then
             m_sSQL &= " operations.Note,"
@@ -151,7 +151,7 @@ Public Class OperationsReport_Recipe_DBL
 
         If Not pGoodCode.Empty Then
             If CInt(pExtra.Parameter) = 1 Then
-                m_wSQL &= " operations.Acct IN (SELECT Acct FROM operations, goods WHERE (operations.OperType = " & 20 & " OR operations.OperType = " & 21 & ") AND operations.GoodID = goods.ID AND goods.Code LIKE '" + m_dbApplication.ParseInputParameter(pGoodCode.ParameterText, False) + "%' GROUP BY Acct) AND"
+                m_wSQL &= " operations.Acct IN (SELECT Acct FROM operations, goods WHERE (operations.OperType = " & Telbebex.Common.CommonModule.TOperType.RecipeIn & " OR operations.OperType = " & Telbebex.Common.CommonModule.TOperType.RecipeOut & ") AND operations.GoodID = goods.ID AND goods.Code LIKE '" + m_dbApplication.ParseInputParameter(pGoodCode.ParameterText, False) + "%' GROUP BY Acct) AND"
             Else
                 m_wSQL &= " goods.Code LIKE '" + m_dbApplication.ParseInputParameter(pGoodCode.ParameterText, False) + "%' AND"
             End If
@@ -159,7 +159,7 @@ Public Class OperationsReport_Recipe_DBL
 
         If Not pGoodName.Empty Then
             If CInt(pExtra.Parameter) = 1 Then
-                m_wSQL &= " operations.Acct IN (SELECT Acct FROM operations, goods WHERE (operations.OperType = " & 20 & " OR operations.OperType = " & 21 & ") AND operations.GoodID = goods.ID AND goods.Name LIKE '" + m_dbApplication.ParseInputParameter(pGoodName.ParameterText, False) + "%' GROUP BY Acct) AND"
+                m_wSQL &= " operations.Acct IN (SELECT Acct FROM operations, goods WHERE (operations.OperType = " & Telbebex.Common.CommonModule.TOperType.RecipeIn & " OR operations.OperType = " & Telbebex.Common.CommonModule.TOperType.RecipeOut & ") AND operations.GoodID = goods.ID AND goods.Name LIKE '" + m_dbApplication.ParseInputParameter(pGoodName.ParameterText, False) + "%' GROUP BY Acct) AND"
             Else
                 m_wSQL &= " goods.Name LIKE '" + m_dbApplication.ParseInputParameter(pGoodName.ParameterText, False) + "%' AND"
             End If
@@ -168,7 +168,7 @@ Public Class OperationsReport_Recipe_DBL
 
         If Not pGoodBarCode.Empty Then
             If CInt(pExtra.Parameter) = 1 Then
-                m_wSQL &= " operations.Acct IN (SELECT Acct FROM operations, goods WHERE (operations.OperType = " & 20 & " OR operations.OperType = " & 21 & ") AND operations.GoodID = goods.ID AND (goods.Barcode1 LIKE '" + m_dbApplication.ParseInputParameter(pGoodBarCode.ParameterText, False) + "%' OR goods.Barcode2 LIKE '" + m_dbApplication.ParseInputParameter(pGoodBarCode.ParameterText, False) + "%' OR goods.Barcode3 LIKE '%" + m_dbApplication.ParseInputParameter(pGoodBarCode.ParameterText, False) + "%') GROUP BY Acct) AND"
+                m_wSQL &= " operations.Acct IN (SELECT Acct FROM operations, goods WHERE (operations.OperType = " & Telbebex.Common.CommonModule.TOperType.RecipeIn & " OR operations.OperType = " & Telbebex.Common.CommonModule.TOperType.RecipeOut & ") AND operations.GoodID = goods.ID AND (goods.Barcode1 LIKE '" + m_dbApplication.ParseInputParameter(pGoodBarCode.ParameterText, False) + "%' OR goods.Barcode2 LIKE '" + m_dbApplication.ParseInputParameter(pGoodBarCode.ParameterText, False) + "%' OR goods.Barcode3 LIKE '%" + m_dbApplication.ParseInputParameter(pGoodBarCode.ParameterText, False) + "%') GROUP BY Acct) AND"
             Else
                 m_wSQL &= "(goods.Barcode1 LIKE '" + m_dbApplication.ParseInputParameter(pGoodBarCode.ParameterText, False) + "%' OR goods.Barcode2 LIKE '" + m_dbApplication.ParseInputParameter(pGoodBarCode.ParameterText, False) + "%' OR goods.Barcode3 LIKE '%" + m_dbApplication.ParseInputParameter(pGoodBarCode.ParameterText, False) + "%') AND"
             End If
@@ -176,7 +176,7 @@ Public Class OperationsReport_Recipe_DBL
 
         If Not pGoodCatalog.Empty Then
             If CInt(pExtra.Parameter) = 1 Then
-                m_wSQL &= " operations.Acct IN (SELECT Acct FROM operations, goods WHERE (operations.OperType = " & 20 & " OR operations.OperType = " & 21 & ") AND operations.GoodID = goods.ID AND (goods.Catalog1 LIKE '" + m_dbApplication.ParseInputParameter(pGoodCatalog.ParameterText, False) + "%' OR goods.Catalog2 LIKE '" + m_dbApplication.ParseInputParameter(pGoodCatalog.ParameterText, False) + "%' OR goods.Catalog3 LIKE '" + m_dbApplication.ParseInputParameter(pGoodCatalog.ParameterText, False) + "%') GROUP BY Acct) AND"
+                m_wSQL &= " operations.Acct IN (SELECT Acct FROM operations, goods WHERE (operations.OperType = " & Telbebex.Common.CommonModule.TOperType.RecipeIn & " OR operations.OperType = " & Telbebex.Common.CommonModule.TOperType.RecipeOut & ") AND operations.GoodID = goods.ID AND (goods.Catalog1 LIKE '" + m_dbApplication.ParseInputParameter(pGoodCatalog.ParameterText, False) + "%' OR goods.Catalog2 LIKE '" + m_dbApplication.ParseInputParameter(pGoodCatalog.ParameterText, False) + "%' OR goods.Catalog3 LIKE '" + m_dbApplication.ParseInputParameter(pGoodCatalog.ParameterText, False) + "%') GROUP BY Acct) AND"
             Else
                 m_wSQL &= "(goods.Catalog1 LIKE '" + m_dbApplication.ParseInputParameter(pGoodCatalog.ParameterText, False) + "%' OR goods.Catalog2 LIKE '" + m_dbApplication.ParseInputParameter(pGoodCatalog.ParameterText, False) + "%' OR goods.Catalog3 LIKE '" + m_dbApplication.ParseInputParameter(pGoodCatalog.ParameterText, False) + "%') AND"
             End If
@@ -200,20 +200,20 @@ Public Class OperationsReport_Recipe_DBL
 
         Select Case CInt(pExtra.Parameter)
             Case 0, 1
-                m_wSQL &= " (operations.OperType = " & 20 & " OR operations.OperType = " & 21 & ") AND"
+                m_wSQL &= " (operations.OperType = " & Telbebex.Common.CommonModule.TOperType.RecipeIn & " OR operations.OperType = " & Telbebex.Common.CommonModule.TOperType.RecipeOut & ") AND"
             Case 2
-                m_wSQL &= " operations.OperType = " & 21 & " AND"
+                m_wSQL &= " operations.OperType = " & Telbebex.Common.CommonModule.TOperType.RecipeOut & " AND"
             Case 3
-                m_wSQL &= " operations.OperType = " & 20 & " AND"
+                m_wSQL &= " operations.OperType = " & Telbebex.Common.CommonModule.TOperType.RecipeIn & " AND"
         End Select
 
         Select Case CInt(pExtra3.Parameter)
             Case 1
-                m_wSQL &= " operations.Acct IN (SELECT Acct FROM operations, goods WHERE operations.OperType = " & 21 & " AND operations.GoodID = goods.ID AND goods.Deleted = 0 GROUP BY Acct) AND"
+                m_wSQL &= " operations.Acct IN (SELECT Acct FROM operations, goods WHERE operations.OperType = " & Telbebex.Common.CommonModule.TOperType.RecipeOut & " AND operations.GoodID = goods.ID AND goods.Deleted = 0 GROUP BY Acct) AND"
             Case 2
-                m_wSQL &= " operations.Acct IN (SELECT Acct FROM operations, goods WHERE operations.OperType = " & 21 & " AND operations.GoodID = goods.ID AND goods.Deleted = 0 AND goods.IsVeryUsed = -1 GROUP BY Acct) AND"
+                m_wSQL &= " operations.Acct IN (SELECT Acct FROM operations, goods WHERE operations.OperType = " & Telbebex.Common.CommonModule.TOperType.RecipeOut & " AND operations.GoodID = goods.ID AND goods.Deleted = 0 AND goods.IsVeryUsed = -1 GROUP BY Acct) AND"
             Case 3
-                m_wSQL &= " operations.Acct IN (SELECT Acct FROM operations, goods WHERE operations.OperType = " & 21 & " AND operations.GoodID = goods.ID AND goods.Deleted = -1 GROUP BY Acct) AND"
+                m_wSQL &= " operations.Acct IN (SELECT Acct FROM operations, goods WHERE operations.OperType = " & Telbebex.Common.CommonModule.TOperType.RecipeOut & " AND operations.GoodID = goods.ID AND goods.Deleted = -1 GROUP BY Acct) AND"
         End Select
 
         If m_wSQL.Substring(m_wSQL.Length - 3).EndsWith("AND") Then

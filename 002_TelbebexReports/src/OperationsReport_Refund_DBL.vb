@@ -234,7 +234,7 @@ Public Class OperationsReport_Refund_DBL
 		If Not pGoodPrice.Empty Then
 			m_wSQL &= " operations.PriceOut " & pGoodPrice.Sign & " " & NumericLiteral(pGoodPrice.ParameterText) & " AND"
 		End If
-		m_wSQL &= " (operations.OperType = " & 34 & ")"
+		m_wSQL &= " (operations.OperType = " & Telbebex.Common.CommonModule.TOperType.Refund & ")"
 	End Sub
 
 	Protected Overrides Sub GenerateOrderbyStatement()

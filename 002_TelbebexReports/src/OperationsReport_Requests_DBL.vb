@@ -231,7 +231,7 @@ Public Class OperationsReport_Requests_DBL
 
         If Not pNote.Empty Then m_wSQL &= " operations.Note LIKE '" & m_dbApplication.ParseInputParameter(pNote.ParameterText, False) & "%' AND"
 
-        m_wSQL &= " operations.OperType = " & 12
+        m_wSQL &= " operations.OperType = " & Telbebex.Common.CommonModule.TOperType.Request
 
     End Sub
 

@@ -304,14 +304,14 @@ Public Class PaymentsReport_Form
     ''' gives Advance.
     ''' </summary>
     Private Function SelectedOperationOperType(ByVal index As Int32) As Telbebex.Common.CommonModule.TOperType
-        Dim curOperType As Telbebex.Common.CommonModule.TOperType = 0
+        Dim curOperType As Telbebex.Common.CommonModule.TOperType = TOperType.empty
 
         Dim availableOPerTypes() As Telbebex.Common.CommonModule.TOperType = _
             {TOperType.Del, TOperType.Sales, TOperType.Rev, TOperType.ConsignationAccounting, _
              TOperType.ReceiveConsignationBySupplier, TOperType.DebitNote, TOperType.CreditNote, _
              TOperType.ReceivedDebitNote, TOperType.ReceivedCreditNote, _
              TOperType.Refund, TOperType.Advance}
-        ' Index 0 and any index past the array return 0, the default TOperType value.
+        ' Index 0 and any index past the array return TOperType.empty, the default value.
         If index > 0 And index <= availableOPerTypes.Length Then
             curOperType = availableOPerTypes(index - 1)
         End If

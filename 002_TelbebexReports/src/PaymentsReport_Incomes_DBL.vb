@@ -62,7 +62,7 @@ Public Class PaymentsReport_Incomes_DBL
 		If pOperationType.InSELECT Then
 			' Operation type 36 is labelled as an advance payment from resources; all others take
 			' the operation name from the culture column.
-			m_sSQL &= "CASE payments.OperType WHEN " & 36 & " THEN '" & _
+			m_sSQL &= "CASE payments.OperType WHEN " & Telbebex.Common.CommonModule.TOperType.Advance & " THEN '" & _
 					  Resources.Dictionary.GetResource("strAdvancePayment") & "' ELSE operationtype." & _
 					  Config.CultureAbbreviation(False) & " END AS [Operation], "
 			m_ColumnCounter += 1
@@ -167,7 +167,7 @@ Public Class PaymentsReport_Incomes_DBL
 		End If
 
 		' Check just Incomes and advance payments
-		m_wSQL &= " (payments.Mode = 1 OR payments.OperType = " & 36 & ")"
+		m_wSQL &= " (payments.Mode = 1 OR payments.OperType = " & Telbebex.Common.CommonModule.TOperType.Advance & ")"
 
 	End Sub
 

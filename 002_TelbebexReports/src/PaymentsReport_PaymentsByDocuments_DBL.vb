@@ -126,7 +126,7 @@ Public Class PaymentsReport_PaymentsByDocuments_DBL
 				 " AND paymheader.PartnerID = p.ID AND paymheader.ObjectID = obj.ID AND paymheader.UserID = u.ID" & _
 				 " AND paymdetail.Type = pt.ID AND ABS(p.GroupID) = pg.ID" & _
 				 " AND paymheader.OperType = ot.ID" & _
-				 " AND paymheader.OperType <> " & 36
+				 " AND paymheader.OperType <> " & Telbebex.Common.CommonModule.TOperType.Advance
 
 		If Not pDocNoFrom.Empty Then
 			m_wSQL &= " AND paymheader.Acct >= " & CLng(pDocNoFrom.ParameterText).ToString

@@ -164,7 +164,7 @@ Public Class RaportDeGestiune
                 ) i1 ON i1.ID = o2.ID
             ) AS price ON oper.GoodID = price.GoodID
             JOIN Goods g ON g.ID = oper.GoodID
-            WHERE g.Type IN ({3})", 8, 8, CInt(TOperType.eChangePrice), supportedItemTypes), IIf(isStartDay, Me.baseData(0).ReportDate.Date, Me.baseData(0).ReportDate.Date.AddDays(1)), Me.baseData(0).ObjectId, IIf(isStartDay, Me.baseData(0).ReportDate.Date, Me.baseData(0).ReportDate.Date.AddDays(1)), Me.baseData(0).ObjectId).Tables(0)
+            WHERE g.Type IN ({3})", GoodsType.Packing, GoodsType.Packing, CInt(TOperType.eChangePrice), supportedItemTypes), IIf(isStartDay, Me.baseData(0).ReportDate.Date, Me.baseData(0).ReportDate.Date.AddDays(1)), Me.baseData(0).ObjectId, IIf(isStartDay, Me.baseData(0).ReportDate.Date, Me.baseData(0).ReportDate.Date.AddDays(1)), Me.baseData(0).ObjectId).Tables(0)
         Catch ex As DatabaseConnectionException
             WriteError(ex, "RaportDeGestiune.GetBalanceData.DatabaseConnectionException")
         Catch ex As DatabaseNoSpaceException
@@ -310,10 +310,10 @@ Public Class RaportDeGestiune
                 g.Type IN ({13})
             ORDER BY 
                 GoodID, 
-                ID", 8, 8, 8, 8,
+                ID", GoodsType.Packing, GoodsType.Packing, GoodsType.Packing, GoodsType.Packing,
             CInt(TOperType.eChangePrice), Telbebex.Nomenclatures.Revaluation.RevaluationKey,
-            CInt(TOperType.eChangePrice), supportedItemTypes, 8, 8,
-            8, 8, CInt(TOperType.eChangePrice), supportedItemTypes),
+            CInt(TOperType.eChangePrice), supportedItemTypes, GoodsType.Packing, GoodsType.Packing,
+            GoodsType.Packing, GoodsType.Packing, CInt(TOperType.eChangePrice), supportedItemTypes),
             baseData(0).ObjectId, baseData(0).ObjectId, baseData(0).ReportDate.Date, baseData(0).ReportDate.Date.AddDays(1), baseData(0).ObjectId, baseData(0).ReportDate.Date, baseData(0).ObjectId, baseData(0).ReportDate.Date, baseData(0).ObjectId)
                 Dim dataArgument As ItemAmountChangeModel
                 If reevaluationOperationData.Tables.Count > 0 Then
@@ -444,9 +444,9 @@ Public Class RaportDeGestiune
             INNER JOIN Objects obj ON mainOper.ObjectID = obj.ID
             LEFT JOIN Documents d ON (mainOper.Acct = d.Acct AND mainOper.OperType = d.OperType)
             ORDER BY mainOper.ID ASC
-                    ", 8, 8, 8, 8,
-            8, 8, 8, 8,
-            8, 8,
+                    ", GoodsType.Packing, GoodsType.Packing, GoodsType.Packing, GoodsType.Packing,
+            GoodsType.Packing, GoodsType.Packing, GoodsType.Packing, GoodsType.Packing,
+            GoodsType.Packing, GoodsType.Packing,
             Telbebex.Nomenclatures.Revaluation.RevaluationKey, supportedItemTypes),
             Me.baseData(0).ObjectId, Me.baseData(0).ReportDate.Date, Me.baseData(0).ObjectId)
                 If operationData.Tables.Count > 0 Then

@@ -249,7 +249,7 @@ Public Class OperationsReport_CreditNotes_DBL
             m_wSQL += " operations.PriceOut " & pGoodPrice.Sign & " " & pGoodPrice.ParameterText & " AND"
         End If
 
-        m_wSQL += " operations.OperType = " & 27
+        m_wSQL += " operations.OperType = " & Telbebex.Common.CommonModule.TOperType.CreditNote
     End Sub
 
 
