@@ -56,8 +56,8 @@ Public Class CashBook_DBL
         m_fSQL &= " LEFT JOIN users ON cashbook.UserID = users.ID"
     End Sub
     Protected Overrides Sub GenerateWhereStatement()
-        Dim temps As String = ""
-        Dim tempe As String = ""
+        Dim incomeFilter As String = ""
+        Dim expenseFilter As String = ""
 
         m_wSQL = " WHERE "
         If Not pDateFrom.Empty Then
@@ -71,19 +71,19 @@ Public Class CashBook_DBL
         End If
 
         If Not pQuantity.Empty Then
-            temps = " (cashbook.Profit" & pQuantity.Sign & pQuantity.ParameterText & " AND cashbook.Sign=1) "
+            incomeFilter = " (cashbook.Profit" & pQuantity.Sign & pQuantity.ParameterText & " AND cashbook.Sign=1) "
         End If
         If Not pGoodPrice.Empty Then
-            tempe = " (cashbook.Profit" & pGoodPrice.Sign & pGoodPrice.ParameterText & " AND cashbook.Sign=-1) "
+            expenseFilter = " (cashbook.Profit" & pGoodPrice.Sign & pGoodPrice.ParameterText & " AND cashbook.Sign=-1) "
         End If
-        If temps <> "" And tempe <> "" Then
-            m_wSQL &= " (" & temps & " OR " & tempe & ") AND "
+        If incomeFilter <> "" And expenseFilter <> "" Then
+            m_wSQL &= " (" & incomeFilter & " OR " & expenseFilter & ") AND "
         Else
-            If temps <> "" Then
-                m_wSQL &= temps & " AND "
+            If incomeFilter <> "" Then
+                m_wSQL &= incomeFilter & " AND "
             End If
-            If tempe <> "" Then
-                m_wSQL &= tempe & " AND "
+            If expenseFilter <> "" Then
+                m_wSQL &= expenseFilter & " AND "
             End If
         End If
 

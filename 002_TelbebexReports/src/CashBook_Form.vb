@@ -38,8 +38,7 @@ tbDateTo.KeyPress, tbObjectGroup.KeyPress, tbObjectGroup.KeyPress
     Private Sub TextBoxes_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles tbDateFrom.KeyDown, tbDateTo.KeyDown, tbUser.KeyDown
 
         If e.KeyCode = Keys.F4 Then
-            Dim neObject As MITextBox =  DirectCast(sender,MITextBox)
-            CompleteFields(neObject)
+            CompleteFields(DirectCast(sender, MITextBox))
         End If
 
         ' Clearing Tag as well as Text matters because FillDBLayer reads the dates from Tag, not
@@ -56,8 +55,7 @@ tbDateTo.KeyPress, tbObjectGroup.KeyPress, tbObjectGroup.KeyPress
         If e.KeyCode = Keys.F4 Or e.KeyCode = Keys.Delete Then
 
             If e.KeyCode = Keys.F4 Then
-                Dim neObject As MITextBox = DirectCast(sender, MITextBox)
-                CompleteGroups(neObject)
+                CompleteGroups(DirectCast(sender, MITextBox))
             End If
 
             If e.KeyCode = Keys.Delete Then
@@ -93,8 +91,8 @@ tbDateTo.KeyPress, tbObjectGroup.KeyPress, tbObjectGroup.KeyPress
     End Sub
 
     Protected Overrides Sub FillDBLayer()
-        DBLayer.pDateFrom = New ReportParameterRestrictClass(CType(CType(tbDateFrom, Control).Tag, String), GetType(Date), ">=")
-        DBLayer.pDateTo = New ReportParameterRestrictClass(CType(CType(tbDateTo, Control).Tag, String), GetType(Date), "<=")
+        DBLayer.pDateFrom = New ReportParameterRestrictClass(CType(tbDateFrom.Tag, String), GetType(Date), ">=")
+        DBLayer.pDateTo = New ReportParameterRestrictClass(CType(tbDateTo.Tag, String), GetType(Date), "<=")
         DBLayer.pGoodDescription = New ReportParameterClass(tbDescription.Text, GetType(String))
         ' The operator is passed as the SelectedIndex of the compare combo, so the item order set
         ' by CompareComboFill must match the data layer.
@@ -107,7 +105,7 @@ tbDateTo.KeyPress, tbObjectGroup.KeyPress, tbObjectGroup.KeyPress
         Else
             DBLayer.pObjectName = New ReportParameterClass("", GetType(String), chbObject.Checked)
         End If
-        DBLayer.pObjectGroup = New ReportParameterClass(CType(CType(tbObjectGroup, Control).Tag, String), GetType(String), chbGroup.Checked)
+        DBLayer.pObjectGroup = New ReportParameterClass(CType(tbObjectGroup.Tag, String), GetType(String), chbGroup.Checked)
         DBLayer.pUserName = New ReportParameterClass(tbUser.Text, GetType(String), chbUser.Checked)
         DBLayer.pExtra = New ReportParameterClass(cmbReportType.SelectedIndex.ToString, GetType(Integer), chbType.Checked)
         ' The sort is sent as an index. Index 0 is date, 1 is description, 2 is income, 3 is

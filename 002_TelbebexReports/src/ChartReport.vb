@@ -1609,10 +1609,10 @@ Partial Public Class ChartReport
             Dim itemArray = DirectCast(data, Object())
             resultArray = New String(itemArray.Length - 1) {}
 
-            Dim contoller As Integer = 0
+            Dim index As Integer = 0
             For Each item As Telbebex.Common.ComboItem In itemArray
-                resultArray(contoller) = item.Value.ToString
-                contoller += 1
+                resultArray(index) = item.Value.ToString
+                index += 1
             Next
         ElseIf dataType = GetType(System.Data.DataTable) Then
             Dim tableItem = DirectCast(data, System.Data.DataTable)

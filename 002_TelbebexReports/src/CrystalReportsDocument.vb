@@ -101,7 +101,7 @@ Public Class CrystalReportsDocument
         ' Log-on details are applied only when the configured database type is Excel. Otherwise
         ' every table keeps the log-on stored in the template. m_config must be set at this point.
         If m_config.DatabaseType = TDBAccessType.dtExcel Then
-            ' bug 59225 - Crystal Reports хвърля грешки при опит за отваряне на Excel таблици
+            ' Crystal Reports хвърля грешки при опит за отваряне на Excel таблици
             ' set "ApplyLogOnInfo" only for tables that are not linked to some Excel table
             For k As Integer = 0 To m_document.Database.Tables.Count - 1 Step 1
                 Dim crTableLogonInfo As New CrystalDecisions.Shared.TableLogOnInfo
@@ -310,11 +310,9 @@ Public Class CrystalReportsDocument
     End Function
 
     Public Function GetFullFilePath() As String
-        Dim result As String = String.Empty
         ' With ApplicationPath "App" and m_filePath "inv.rpt" this gives "App\Documents\inv.rpt".
         ' A rooted m_filePath is returned unchanged by Path.Combine.
-        result = Path.Combine(Path.Combine(m_config.ApplicationPath, "Documents"), m_filePath)
-        Return result
+        Return Path.Combine(Path.Combine(m_config.ApplicationPath, "Documents"), m_filePath)
     End Function
 
     ''' <summary>

@@ -159,19 +159,19 @@ Public Class DocumentsReport_PublishedInvoices_DBL
         m_wSQL = " WHERE "
 
         If Not pInvoiceNoFrom.Empty Then
-            m_wSQL &= "CAST(documents.InvoiceNumber AS float) " & pInvoiceNoFrom.Sign & " " & NumericParameter(CStr(pInvoiceNoFrom.ParameterText)) & " AND "
+            m_wSQL &= "CAST(documents.InvoiceNumber AS float) " & pInvoiceNoFrom.Sign & " " & NumericParameter(pInvoiceNoFrom.ParameterText) & " AND "
         End If
 
         If Not pInvoiceNoTo.Empty Then
-            m_wSQL &= "CAST(documents.InvoiceNumber AS float) " & pInvoiceNoTo.Sign & " " & NumericParameter(CStr(pInvoiceNoTo.ParameterText)) & " AND "
+            m_wSQL &= "CAST(documents.InvoiceNumber AS float) " & pInvoiceNoTo.Sign & " " & NumericParameter(pInvoiceNoTo.ParameterText) & " AND "
         End If
 
         If Not pDocNoFrom.Empty Then
-            m_wSQL &= "operations.Acct " & pDocNoFrom.Sign & " " & NumericParameter(CStr(pDocNoFrom.ParameterText)) & " AND "
+            m_wSQL &= "operations.Acct " & pDocNoFrom.Sign & " " & NumericParameter(pDocNoFrom.ParameterText) & " AND "
         End If
 
         If Not pDocNoTo.Empty Then
-            m_wSQL &= "operations.Acct " & pDocNoTo.Sign & " " & NumericParameter(CStr(pDocNoTo.ParameterText)) & " AND "
+            m_wSQL &= "operations.Acct " & pDocNoTo.Sign & " " & NumericParameter(pDocNoTo.ParameterText) & " AND "
         End If
 
         If Not pDateFrom.Empty Then
@@ -227,7 +227,7 @@ Public Class DocumentsReport_PublishedInvoices_DBL
         End If
 
         If Not pExtra2.Empty Then
-            m_wSQL &= " documents.PaymentType = " & NumericParameter(CStr(pExtra2.ParameterText)) & " AND "
+            m_wSQL &= " documents.PaymentType = " & NumericParameter(pExtra2.ParameterText) & " AND "
         Else
             ' This test always runs, so operations with no matching document have a NULL
             ' PaymentType and are dropped despite the LEFT JOIN.

@@ -325,12 +325,12 @@ Public Class DocumentsReport_ReceivedInvoices_DBL
     ''' </summary>
     Protected Overrides Sub ExpColumns()
 
-        Dim expDefTests As New System.Data.DataColumn("Type", GetType(System.String))
-        expDefTests.DefaultValue = " "
-        expDefTests.Expression = "IIF(DocType = 0, '" & Telbebex.Resources.Dictionary.GetResource("strInvoice") & "',IIF(DocType = 100, '" & Telbebex.Resources.Dictionary.GetResource("strInvoiceTax") & "',IIF(DocType = 103, '" & Telbebex.Resources.Dictionary.GetResource("strInvoiceNoTax") & "',IIF(DocType = 1, '" & Telbebex.Resources.Dictionary.GetResource("strDebitNote") & "',IIF(DocType = 101, '" & Telbebex.Resources.Dictionary.GetResource("strDebitNoteTax") & "',IIF(DocType = 104, '" & Telbebex.Resources.Dictionary.GetResource("strDebitNoteNoTax") & "',IIF(DocType = 2, '" & Telbebex.Resources.Dictionary.GetResource("strCreditNote") & "',IIF(DocType = 102, '" & Telbebex.Resources.Dictionary.GetResource("strCreditNoteTax") & "',IIF(DocType = 105, '" & Telbebex.Resources.Dictionary.GetResource("strCreditNoteNoTax") & "',' ')))))))))"
+        Dim typeColumn As New System.Data.DataColumn("Type", GetType(System.String))
+        typeColumn.DefaultValue = " "
+        typeColumn.Expression = "IIF(DocType = 0, '" & Telbebex.Resources.Dictionary.GetResource("strInvoice") & "',IIF(DocType = 100, '" & Telbebex.Resources.Dictionary.GetResource("strInvoiceTax") & "',IIF(DocType = 103, '" & Telbebex.Resources.Dictionary.GetResource("strInvoiceNoTax") & "',IIF(DocType = 1, '" & Telbebex.Resources.Dictionary.GetResource("strDebitNote") & "',IIF(DocType = 101, '" & Telbebex.Resources.Dictionary.GetResource("strDebitNoteTax") & "',IIF(DocType = 104, '" & Telbebex.Resources.Dictionary.GetResource("strDebitNoteNoTax") & "',IIF(DocType = 2, '" & Telbebex.Resources.Dictionary.GetResource("strCreditNote") & "',IIF(DocType = 102, '" & Telbebex.Resources.Dictionary.GetResource("strCreditNoteTax") & "',IIF(DocType = 105, '" & Telbebex.Resources.Dictionary.GetResource("strCreditNoteNoTax") & "',' ')))))))))"
 
         Dim arrExtraColumns(0) As DataColumn
-        arrExtraColumns(0) = expDefTests
+        arrExtraColumns(0) = typeColumn
 
         m_arrExtraColumns = arrExtraColumns
     End Sub

@@ -717,8 +717,6 @@ Partial Public Class ExportReport
 
     Private Shared Sub ExportToXML(ByVal fullpath As String)
 
-        Dim ds As DataSet = New DataSet("DataGridExport")
-
         Try
             Init()
             If m_DataView.Table.Columns.Contains("IsTotal") Then m_ColCount -= 1

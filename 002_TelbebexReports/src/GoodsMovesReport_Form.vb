@@ -79,7 +79,7 @@ Public Class GoodsMovesReport_Form
         If ControlOnFocus.Count > 0 Then
             ' Enter can fire again for the control already on top. This check keeps it from being
             ' pushed twice.
-            If CType(ControlOnFocus.Peek, Object).GetHashCode <> sender.GetHashCode Then
+            If ControlOnFocus.Peek.GetHashCode <> sender.GetHashCode Then
                 ControlOnFocus.Push(sender)
             End If
         Else : ControlOnFocus.Push(sender)

@@ -125,34 +125,34 @@ Public Class OperationsPeriod_Form
         DBLayer.pDateFrom = New ReportParameterRestrictClass(ReportDateFrom, GetType(System.DateTime), True, ">=")
         DBLayer.pDateTo = New ReportParameterRestrictClass(ReportDateTo, GetType(System.DateTime), True, "<=")
 
-        DBLayer.pGoodCode = New ReportParameterClass(CStr(tbGoodCode.Text), GetType(String))
-        DBLayer.pGoodName = New ReportParameterClass(CStr(tbGood.Text), GetType(String))
+        DBLayer.pGoodCode = New ReportParameterClass(tbGoodCode.Text, GetType(String))
+        DBLayer.pGoodName = New ReportParameterClass(tbGood.Text, GetType(String))
 
-        DBLayer.pGoodBarCode = New ReportParameterClass(CStr(tbBarCode.Text), GetType(String), _
+        DBLayer.pGoodBarCode = New ReportParameterClass(tbBarCode.Text, GetType(String), _
                                                         chbBarcode.Checked)
-        DBLayer.pGoodCatalog = New ReportParameterClass(CStr(tbCatalog.Text), GetType(String), _
+        DBLayer.pGoodCatalog = New ReportParameterClass(tbCatalog.Text, GetType(String), _
                                                         chbCatalog.Checked)
 
         ' Index 0 is never sent as a site name; an empty name is passed instead.
         If cmbObject.SelectedIndex > 0 Then
-            DBLayer.pObjectName = New ReportParameterClass(CStr(cmbObject.Text), GetType(String))
+            DBLayer.pObjectName = New ReportParameterClass(cmbObject.Text, GetType(String))
         Else
             DBLayer.pObjectName = New ReportParameterClass("", GetType(String))
         End If
 
-        DBLayer.pUserName = New ReportParameterClass(CStr(tbUser.Text), GetType(String))
-        DBLayer.pPartnerCompany = New ReportParameterClass(CStr(tbPartner.Text), GetType(String))
+        DBLayer.pUserName = New ReportParameterClass(tbUser.Text, GetType(String))
+        DBLayer.pPartnerCompany = New ReportParameterClass(tbPartner.Text, GetType(String))
 
         ' The operation type and sort order are sent as item indexes. Their meaning depends on the
         ' order of the items added in InitControls.
         DBLayer.pOperationType = New ReportParameterClass(cmbOperationType.SelectedIndex(), GetType(Integer))
-        DBLayer.pSortBy = New ReportParameterClass(CStr(cmbSort.SelectedIndex.ToString), GetType(Integer))
+        DBLayer.pSortBy = New ReportParameterClass(cmbSort.SelectedIndex.ToString, GetType(Integer))
 
         ' Lot restrictions are set only when lots are enabled, which matches the panel being
         ' hidden in SpecifyDesign.
         If m_Config.Lot Then
-            DBLayer.pExtra = New ReportParameterClass(CStr(tbLot.Text), GetType(String), chbLot.Checked)
-            DBLayer.pLotSerial = New ReportParameterClass(CStr(tbSerial.Text), GetType(String), chbSerial.Checked)
+            DBLayer.pExtra = New ReportParameterClass(tbLot.Text, GetType(String), chbLot.Checked)
+            DBLayer.pLotSerial = New ReportParameterClass(tbSerial.Text, GetType(String), chbSerial.Checked)
 
             DBLayer.pLotProductionDateFrom = New ReportParameterRestrictClass(tbProductionDateFrom.Tag, GetType(System.DateTime), chbProductionDate.Checked, ">=")
             DBLayer.pLotProductionDateTo = New ReportParameterRestrictClass(tbProductionDateTo.Tag, GetType(System.DateTime), chbProductionDate.Checked, "<=")
@@ -160,7 +160,7 @@ Public Class OperationsPeriod_Form
             DBLayer.pLotEndDateFrom = New ReportParameterRestrictClass(tbEndDateFrom.Tag, GetType(System.DateTime), chbEndDate.Checked, ">=")
             DBLayer.pLotEndDateTo = New ReportParameterRestrictClass(tbEndDateTo.Tag, GetType(System.DateTime), chbEndDate.Checked, "<=")
 
-            DBLayer.pLotLocation = New ReportParameterClass(CStr(tbLocation.Text), GetType(String), chbLocation.Checked)
+            DBLayer.pLotLocation = New ReportParameterClass(tbLocation.Text, GetType(String), chbLocation.Checked)
         End If
         ' CHANGED AT 27.07.2010
         DBLayer.pExtra2 = New ReportParameterClass(cbReportType.SelectedIndex.ToString, GetType(Integer))

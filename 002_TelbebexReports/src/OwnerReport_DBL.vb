@@ -36,28 +36,28 @@ Public Class OwnerReport_DBL
                     Case OwnerReports.InCaseOnDay
                         m_SQL = "SELECT Sum(Qtty * Mode) AS [Sum] FROM payments, paymenttypes " & _
                                 "WHERE payments.Date = '" & _
-                                Format(DateTime.Today, "yyyy-MM-dd").ToString & "' " & _
+                                Format(DateTime.Today, "yyyy-MM-dd") & "' " & _
                                 " AND payments.Type = paymenttypes.ID AND (Mode = 1 OR OperType = 36) " & _
                                 "AND OperType IN (2,16,36, 26" & _
                                 ") AND paymenttypes.PaymentMethod = 1"
                     Case OwnerReports.InBankOnDay
                         m_SQL = "SELECT Sum(Qtty * Mode) AS [Sum] FROM payments, paymenttypes " & _
                                 "WHERE payments.Date = '" & _
-                                Format(DateTime.Today, "yyyy-MM-dd").ToString & "' " & _
+                                Format(DateTime.Today, "yyyy-MM-dd") & "' " & _
                                 " AND payments.Type = paymenttypes.ID AND (Mode = 1 OR OperType = 36) " & _
                                 "AND OperType IN (2,16,36, 26" & _
                                 ") AND paymenttypes.PaymentMethod = 2"
                     Case OwnerReports.InPOSOnDay
                         m_SQL = "SELECT Sum(Qtty * Mode) AS [Sum] FROM payments, paymenttypes " & _
                                 "WHERE payments.Date = '" & _
-                                Format(DateTime.Today, "yyyy-MM-dd").ToString & "' " & _
+                                Format(DateTime.Today, "yyyy-MM-dd") & "' " & _
                                 " AND payments.Type = paymenttypes.ID AND (Mode = 1 OR OperType = 36) " & _
                                 "AND OperType IN (2,16,36, 26" & _
                                 ") AND paymenttypes.PaymentMethod = 3"
                     Case OwnerReports.OtherPaymentsForToday
                         m_SQL = "SELECT Sum(Qtty * Mode) AS [Sum] FROM payments, paymenttypes " & _
                                 "WHERE payments.Date = '" & _
-                                Format(DateTime.Today, "yyyy-MM-dd").ToString & "' " & _
+                                Format(DateTime.Today, "yyyy-MM-dd") & "' " & _
                                 " AND payments.Type = paymenttypes.ID AND (Mode = 1 OR OperType = 36) " & _
                                 "AND OperType IN (2,16,36, 26" & _
                                 ") AND paymenttypes.PaymentMethod IN (4,5)"
@@ -68,7 +68,7 @@ Public Class OwnerReport_DBL
                                 "SUM(payments.Qtty * payments.Mode * - 1) AS Remaining, " & _
                                 "payments.OperType AS OperType " & _
                                 " FROM payments, operationtype   WHERE ((payments.Date)= '" & _
-                                Format(DateTime.Today, "yyyy-MM-dd").ToString & "') " & _
+                                Format(DateTime.Today, "yyyy-MM-dd") & "') " & _
                                 "AND payments.OperType <> 36 AND payments.OperType = operationtype.ID " & _
                                 "  GROUP BY Acct , operationtype." & lang & ", payments.OperType " & _
                                 " HAVING  SUM(payments.Qtty * payments.Mode * - 1)>0 " & _
@@ -86,9 +86,9 @@ Public Class OwnerReport_DBL
                                 "payments.OperType AS OperType " & _
                                 " FROM payments, operationtype  " & _
                                 " WHERE ((payments.Date)>= '" & _
-                                Format(dtmFrom, "yyyy-MM-dd").ToString & "')" & _
+                                Format(dtmFrom, "yyyy-MM-dd") & "')" & _
                                 " AND ((payments.Date)<= '" & _
-                                Format(dtmTo, "yyyy-MM-dd").ToString & "')  " & _
+                                Format(dtmTo, "yyyy-MM-dd") & "')  " & _
                                 "AND payments.OperType <> 36" & _
                                 " AND payments.OperType = operationtype.ID  " & _
                                 " GROUP BY Acct , operationtype." & lang & ", payments.OperType " & _
@@ -110,9 +110,9 @@ Public Class OwnerReport_DBL
                                 " (SELECT CONCAT(Acct, '|', OperType) " & _
                                 " FROM operations " & _
                                 " WHERE Date>= '" & _
-                                Format(dtmFrom, "yyyy-MM-dd").ToString & "' " & _
+                                Format(dtmFrom, "yyyy-MM-dd") & "' " & _
                                 " AND Date<= '" & _
-                                Format(dtmTo, "yyyy-MM-dd").ToString & "'  " & _
+                                Format(dtmTo, "yyyy-MM-dd") & "'  " & _
                                 " AND OperType <> 36" & _
                                 " GROUP BY CONCAT(Acct, '|', OperType)) " & _
                                 " GROUP BY payments.Acct, payments.EndDate, operationtype." & lang & "  " & _
@@ -122,44 +122,44 @@ Public Class OwnerReport_DBL
                         m_SQL = "SELECT  SUM(Qtty * Mode) AS [Sum] " & _
                                          "FROM payments " & _
                                          "WHERE Date= '" & _
-                                         Format(DateTime.Today, "yyyy-MM-dd").ToString & _
+                                         Format(DateTime.Today, "yyyy-MM-dd") & _
                                          "' AND (Mode = 1 OR OperType = 36) " & _
                                          "AND OperType IN (2,16,36)"
                     Case OwnerReports.OtherIncomeOnDay
                         m_SQL = "SELECT  SUM(Qtty) AS [Sum] FROM payments WHERE Date= '" & _
-                                  Format(DateTime.Today, "yyyy-MM-dd").ToString & _
+                                  Format(DateTime.Today, "yyyy-MM-dd") & _
                                   "' AND Mode = 1 AND OperType IN(36, 26)"
                     Case OwnerReports.AllIncomeOnDay
                         m_SQL = "SELECT  SUM(Qtty * Mode) AS [Sum] " & _
                                 "FROM payments WHERE Date= '" & _
-                                Format(DateTime.Today, "yyyy-MM-dd").ToString & _
+                                Format(DateTime.Today, "yyyy-MM-dd") & _
                                 "' AND (Mode = 1 OR OperType = 36) " & _
                                 "AND OperType IN (2,16,36, 26)"
                     Case OwnerReports.DeliveryOnDay
                         'nakladna razhod
                         m_SQL = "SELECT  SUM(Qtty) AS [Sum] FROM payments WHERE Date= '" & _
-                                  Format(DateTime.Today, "yyyy-MM-dd").ToString & _
+                                  Format(DateTime.Today, "yyyy-MM-dd") & _
                                   "' AND Mode=1 And OperType IN (1, 42)"
                     Case OwnerReports.OtherDrainOnDay
                         'drug razhod
                         m_SQL = "SELECT  SUM(Qtty) AS [Sum] FROM payments WHERE Date= '" & _
-                                  Format(DateTime.Today, "yyyy-MM-dd").ToString & _
+                                  Format(DateTime.Today, "yyyy-MM-dd") & _
                                   "' AND Mode = 1 AND OperType = 27"
                     Case OwnerReports.AllDrainOnDay
                         'vkupen razhod
                         m_SQL = "SELECT  SUM(Qtty) AS [Sum] FROM payments WHERE Date= '" & _
-                                  Format(DateTime.Today, "yyyy-MM-dd").ToString & _
+                                  Format(DateTime.Today, "yyyy-MM-dd") & _
                                   "' AND Mode = 1 AND OperType IN (1, 42, 27)"
                     Case OwnerReports.DayTurnover
                         m_SQL = "SELECT SUM(Qtty) AS [Sum] FROM payments " & _
                                 "WHERE Date= '" & _
-                                Format(DateTime.Today, "yyyy-MM-dd").ToString & _
+                                Format(DateTime.Today, "yyyy-MM-dd") & _
                                 "' AND Mode=1 And (OperType = 2 OR OperType = 16)"
                     Case OwnerReports.UsersTurnover
                         m_SQL = "SELECT users.Name, Sum(Qtty) AS [Sum] FROM payments " & _
                                 "LEFT JOIN users ON payments.UserID=users.ID " & _
                                 "WHERE Date='" & _
-                                Format(DateTime.Today, "yyyy-MM-dd").ToString & "' " & _
+                                Format(DateTime.Today, "yyyy-MM-dd") & "' " & _
                                 "And Mode=1 And (OperType=2 OR OperType=16) " & _
                                 "GROUP BY users.Name"
                     Case OwnerReports.DocsSumm
@@ -168,7 +168,7 @@ Public Class OwnerReport_DBL
                                 "WHERE (OperType = 2 OR " & _
                                         "OperType = 16) AND " & _
                                         "Date = '" & _
-                                Format(DateTime.Today, "yyyy-MM-dd").ToString & "' " & _
+                                Format(DateTime.Today, "yyyy-MM-dd") & "' " & _
                                 "GROUP BY Acct HAVING SUM(Qtty*Mode) = 0"
                     Case Else
                         m_SQL = ""

@@ -27,12 +27,12 @@ Public Class ProductionNestedReport_DBL
                     Continue For
                 End If
 
-                Dim curProductID As Integer = GetMaxIDOfDocNo(ProductID, srcDocID)
+                Dim maxOperationID As Integer = GetMaxIDOfDocNo(ProductID, srcDocID)
 
-                If curProductID = -1 Then
+                If maxOperationID = -1 Then
                     Continue For
                 End If
-                Dim Range As MinMaxValues = GetIDRangeOfNestedRecipe(curProductID)
+                Dim Range As MinMaxValues = GetIDRangeOfNestedRecipe(maxOperationID)
                 FillNestedRecipeData(Range)
             Next
         Next
@@ -107,7 +107,7 @@ Public Class ProductionNestedReport_DBL
         End If
         sqlText += " GROUP BY operations.GoodID"
 
-        Dim rdr As IDataReader = db.ExecuteReader(sqlText, 6)
+        Dim rdr As IDataReader = db.ExecuteReader(sqlText, CInt(TOperType.Production))
         While rdr.Read
             prodID.Add(rdr.GetInt32(0))
         End While
@@ -128,7 +128,7 @@ Public Class ProductionNestedReport_DBL
             sqlText += " AND obj.Name = '" & m_dbApplication.ParseInputParameter(pObjectName.ParameterText, False) & "'"
         End If
 
-        Dim rdr As IDataReader = db.ExecuteReader(sqlText, productID, 6)
+        Dim rdr As IDataReader = db.ExecuteReader(sqlText, productID, CInt(TOperType.Production))
         While rdr.Read
             srcDocIDs.Add(rdr.GetInt32(0))
         End While
@@ -145,12 +145,12 @@ Public Class ProductionNestedReport_DBL
         sqlText = "SELECT MAX(ID) FROM operations" & _
                 " WHERE OperType IN (?, ?) AND GoodID = ? AND SrcDocID = ?"
 
-        maxId = db.ExecuteScalar(sqlText, 5, 6, productID, docNo)
+        maxId = db.ExecuteScalar(sqlText, CInt(TOperType.Materials), CInt(TOperType.Production), productID, docNo)
 
         sqlText = "SELECT OperType, GoodID FROM operations WHERE ID = ?"
 
         Row = db.ExecuteReader(sqlText, maxId + 1)
-        If Row.Read AndAlso CInt(Row("GoodID")) = productID AndAlso CInt(Row("OperType")) = 5 Then
+        If Row.Read AndAlso CInt(Row("GoodID")) = productID AndAlso CInt(Row("OperType")) = TOperType.Materials Then
             maxId = -1
         End If
         Row.Close()
@@ -179,7 +179,7 @@ Public Class ProductionNestedReport_DBL
         Dim hasBeginning As Boolean
         Dim dr As IDataReader = db.ExecuteReader(sqlText, maxID)
         While dr.Read()
-            If dr.GetInt32(1) = 6 Then
+            If dr.GetInt32(1) = TOperType.Production Then
 
                 If dr.GetInt32(3) <> currGoodID Then
                     minMax.minID = minID
@@ -234,7 +234,7 @@ Public Class ProductionNestedReport_DBL
 
             If Not firstRow Then
 
-                If prevOperType = 6 Then
+                If prevOperType = TOperType.Production Then
                     indent += 5
 
                     If Not hasNestedRecipeTitle Then
@@ -248,7 +248,7 @@ Public Class ProductionNestedReport_DBL
                         srcDocIDDict.Add(srcDocID, indent)
                     End If
 
-                ElseIf operType = 6 AndAlso prevOperType = 5 AndAlso productID = prevProductID Then
+                ElseIf operType = TOperType.Production AndAlso prevOperType = TOperType.Materials AndAlso productID = prevProductID Then
 
                     If Not hasNestedRecipeTitle Then
                         headerRow.LocationName = Telbebex.Resources.Dictionary.GetResource("strRPTObject") & " " & dr("LocationName")
@@ -265,7 +265,7 @@ Public Class ProductionNestedReport_DBL
                     sourceDocID = srcDocID
                     Continue For
 
-                ElseIf operType = 5 AndAlso prevOperType = 5 AndAlso _
+                ElseIf operType = TOperType.Materials AndAlso prevOperType = TOperType.Materials AndAlso _
                 srcDocID <> sourceDocID AndAlso srcDocIDDict.ContainsKey(srcDocID) Then
                     indent = srcDocIDDict(srcDocID)
                 End If

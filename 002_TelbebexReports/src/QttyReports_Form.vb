@@ -76,8 +76,7 @@ Public Class QttyReports_Form
     ''' A double-click is treated as F4 through TextBoxes_KeyDown.
     ''' </summary>
     Private Sub TextBoxes_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles tbDateFrom.DoubleClick, tbDateTo.DoubleClick, tbGoodsGroup.DoubleClick, tbGood.DoubleClick, tbPartnerGroup.DoubleClick, tbPartner.DoubleClick, tbObjectGroup.DoubleClick, tbUser.DoubleClick, tbUserGroup.DoubleClick
-        Dim Datasef As KeyEventArgs = New KeyEventArgs(Keys.F4)
-        TextBoxes_KeyDown(sender, Datasef)
+        TextBoxes_KeyDown(sender, New KeyEventArgs(Keys.F4))
     End Sub
 
 #End Region

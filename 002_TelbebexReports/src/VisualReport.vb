@@ -87,26 +87,26 @@ Partial Public Class VisualReport
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     Private Sub ComboBoxThemes_ItemSelected(ByVal sender As Object, ByVal e As EventArgs)
-        Dim tbCount As MICheckBox = Me.tpChoice.Controls("DiagramSettings").Controls("chbCount")
-        Dim tbMoney As MICheckBox = Me.tpChoice.Controls("DiagramSettings").Controls("chbMoney")
+        Dim chbCount As MICheckBox = Me.tpChoice.Controls("DiagramSettings").Controls("chbCount")
+        Dim chbMoney As MICheckBox = Me.tpChoice.Controls("DiagramSettings").Controls("chbMoney")
         Dim cmbCat As MIComboBox = Me.tpChoice.Controls("DiagramSettings").Controls("cmbCategories")
         Dim cmbGroups As MIComboBox = Me.tpChoice.Controls("DiagramSettings").Controls("cmbGroups")
 
         ' Indexes 0 and 1 are the first two listThemes entries.
         Dim tmpSelIdx As Integer = CType(sender, MIComboBox).SelectedIndex
 
-        If tbCount IsNot Nothing Then
+        If chbCount IsNot Nothing Then
             ' Unit choice applies only to the first two themes. Clearing chbCount raises
             ' Units_CheckedChanged, which checks chbMoney, so the other themes always run in
             ' money.
-            tbCount.Enabled = tmpSelIdx < 2
-            If tbCount.Checked AndAlso tmpSelIdx > 1 Then
-                tbCount.Checked = False
+            chbCount.Enabled = tmpSelIdx < 2
+            If chbCount.Checked AndAlso tmpSelIdx > 1 Then
+                chbCount.Checked = False
             End If
         End If
 
-        If tbMoney IsNot Nothing Then
-            tbMoney.Enabled = tmpSelIdx < 2
+        If chbMoney IsNot Nothing Then
+            chbMoney.Enabled = tmpSelIdx < 2
         End If
 
         SetItemsCategGroupCmb(tmpSelIdx, listCategories, cmbCat)
@@ -584,13 +584,9 @@ Partial Public Class VisualReport
         Printer.UseEXDialog = True
 
         If Printer.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-            Dim numCopies As Integer = Printer.PrinterSettings.Copies
-            Dim collate As Boolean = Printer.PrinterSettings.Collate
-            Dim sts As Drawing.Printing.PrinterSettings = Printer.PrinterSettings
-
             ' Every diagram is printed in list order with the same chosen settings.
             For Each Diag As BaseReportViewer In listDiagrams
-                Diag.PrintReport(sts)
+                Diag.PrintReport(Printer.PrinterSettings)
             Next
         End If
     End Sub
@@ -1156,10 +1152,10 @@ Partial Public Class VisualReport
     Private Sub ReportViewerRemove(ByVal reportViewer As BaseReportViewer)
         ' Viewers are matched by window handle. Removing from the list inside For Each works only
         ' because Exit Sub follows before the loop advances.
-        For Each rVier As BaseReportViewer In listDiagrams
-            If rVier.Handle = reportViewer.Handle Then
-                listDiagrams.Remove(rVier)
-                Me.pnlReport.Controls.Remove(rVier)
+        For Each viewer As BaseReportViewer In listDiagrams
+            If viewer.Handle = reportViewer.Handle Then
+                listDiagrams.Remove(viewer)
+                Me.pnlReport.Controls.Remove(viewer)
 
                 ' Controls.Remove raises no ControlAdded, so the remaining viewers are laid out
                 ' again here.
@@ -1169,7 +1165,7 @@ Partial Public Class VisualReport
                 Me.tpChoice.Controls("DiagramSettings").Controls("addReport").Enabled = (listDiagrams.Count < 4)
                 Exit Sub
             End If
-        Next rVier
+        Next viewer
     End Sub
 #End Region
 

@@ -68,7 +68,7 @@ Public Class PaymentsDates_DBL
 
     Protected Overrides Sub GenerateWhereStatement()
 
-        m_wSQL = " WHERE (NOT payments.OperType = " & 36 & ")"
+        m_wSQL = " WHERE (NOT payments.OperType = " & Telbebex.Common.CommonModule.TOperType.Advance & ")"
 
         ' CLng throws when the text is not numeric.
         If Not pDocNoFrom.Empty Then m_wSQL += " AND payments.Acct >= " & CLng(pDocNoFrom.ParameterText)
@@ -116,10 +116,10 @@ Public Class PaymentsDates_DBL
                     ' A balance of at least 0.01 either way with an end date before today counts
                     ' as overdue. Option 2 keeps everything else.
                     m_hSQL &= " ((Sum(payments.Qtty*payments.Mode)<=-0.01 OR Sum(payments.Qtty*payments.Mode)>=0.01) AND " +
-                              "payments.EndDate < '" & Format(Date.Now, "yyyy-MM-dd").ToString & "') "
+                              "payments.EndDate < '" & Format(Date.Now, "yyyy-MM-dd") & "') "
                 Case 2
                     m_hSQL &= " NOT ((Sum(payments.Qtty*payments.Mode)<=-0.01 OR Sum(payments.Qtty*payments.Mode)>=0.01) AND " +
-                              "payments.EndDate < '" & Format(Date.Now, "yyyy-MM-dd").ToString & "') "
+                              "payments.EndDate < '" & Format(Date.Now, "yyyy-MM-dd") & "') "
             End Select
         End If
         ' Each date condition ends in " AND". The last one is cut here so the clause stays valid.

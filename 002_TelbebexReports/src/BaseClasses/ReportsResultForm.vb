@@ -560,8 +560,8 @@ Public Class ReportsResultForm
         ' takes the "qtty" mapping, and its header is the strQuantityLong text followed by that
         ' unit.
         If columnData.ColumnName.StartsWith("qttyand") Then
-            Dim NewPropertyName As String = columnData.ColumnName.Substring(("qttyand").Length).Trim
-            sufix = GetResource("strQuantityLong") + " " + NewPropertyName
+            Dim unitName As String = columnData.ColumnName.Substring(("qttyand").Length).Trim
+            sufix = GetResource("strQuantityLong") + " " + unitName
             mapp = MappingRow("qtty")
         Else
             mapp = MappingRow(columnData.ColumnName)
@@ -790,8 +790,7 @@ Public Class ReportsResultForm
     End Sub
 
     Private Function MappingRow(ByVal name As String) As DataRow
-        Dim row As DataRow = m_MappingTable.Rows.Find(name)
-        Return row
+        Return m_MappingTable.Rows.Find(name)
     End Function
 
     Private Function GetResource(ByVal resourceName As String) As String
@@ -1342,24 +1341,24 @@ Public Class ReportsResultForm
                     End With
                 Case ReportResultsCommands.CreatePayment
                     Dim userRights As String() = {"mnuEdit", "mnuEditPayments", "mnuEditPays"}
-                    Dim visible As Boolean
-                    ' Here visible = True means the payment link is skipped. The first loop skips
+                    Dim skipLink As Boolean
+                    ' skipLink = True means the payment link is skipped. The first loop skips
                     ' it when any of the three menu rights is not Enabled.
                     For Each task2 As String In userRights
                         If Security.UserSecurity.Security.GetControlSetting(task2) <> PermisionType.Enabled Then
-                            visible = True
+                            skipLink = True
                             Exit For
                         End If
                     Next
-                    If visible Then Exit Select
+                    If skipLink Then Exit Select
                     Dim userRights3 As String() = {"mnuEditPaysbtnPay", "mnuEditPaysbtnGroupPayment", "mnuEditPaysbtnEdit"}
                     ' The second loop stops at the first Enabled button right, so the link is
                     ' skipped only when none of the three button rights is Enabled.
                     For Each task3 As String In userRights3
-                        visible = (Security.UserSecurity.Security.GetControlSetting(task3) <> PermisionType.Enabled)
-                        If Not visible Then Exit For
+                        skipLink = (Security.UserSecurity.Security.GetControlSetting(task3) <> PermisionType.Enabled)
+                        If Not skipLink Then Exit For
                     Next
-                    If visible Then Exit Select
+                    If skipLink Then Exit Select
                     With llCreatePayment
                         .Name = "llCreatePayment"
                         .Text = Dictionary.GetResource("strPayment")
@@ -1421,7 +1420,6 @@ Public Class ReportsResultForm
             .FlatStyle = FlatStyle.System
             frmEmail.Controls.Add(btnSend)
         End With
-        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ReportsResultForm))
         Me.MailErrorProvider = New ErrorProvider() With {.Icon = My.Resources.EmailErrorProvider_Icon}
         Me.MailErrorProvider.SetIconAlignment(Me.tbEmail, ErrorIconAlignment.MiddleRight)
         Me.MailErrorProvider.SetIconPadding(Me.tbEmail, 2)
@@ -1640,7 +1638,7 @@ Public Class ReportsResultForm
                 Dim rowData As DataRowView = DirectCast(dgvRow.DataBoundItem, DataRowView)
                 ' The totals row is never turned into an operation line.
                 If rowData.DataView.Table.Columns.Contains("IsTotal") AndAlso CInt(rowData.Item("IsTotal")) = 1 Then Continue For 'za da ne vzmi tozi red
-                Dim newrRow As ImportOperationRow = CType(.ResultTable.NewImportOperationRow, ImportOperationRow)
+                Dim newrRow As ImportOperationRow = .ResultTable.NewImportOperationRow
                 'Partners should be from Selected row!
                 If m_ResultTable.Columns.Contains("PartnerID") Then
                     newrRow.PartnerID = CInt(rowData.Item("PartnerID"))
@@ -1827,7 +1825,7 @@ Public Class ReportsResultForm
             .ResultTable = New ImportOperationTable
             For Each dgvRow As DataGridViewRow In MiDataGridViewer1.Grid.SelectedRows
                 Dim rowData As DataRowView = DirectCast(dgvRow.DataBoundItem, DataRowView)
-                Dim newRow As ImportOperationRow = CType(.ResultTable.NewImportOperationRow, ImportOperationRow)
+                Dim newRow As ImportOperationRow = .ResultTable.NewImportOperationRow
                 'Partners should be from Selected row!
                 If m_ResultTable.Columns.Contains("PartnerID") Then
 

@@ -917,8 +917,7 @@ Public Class UsersReportsFilterForm
                             If (cntDetails.Value IsNot Nothing) AndAlso (CType(cntDetails.Value, String) <> String.Empty) Then
                                 ' Dates are sent quoted as 'yyyy-MM-dd'. A missing or empty Value
                                 ' sends an empty string.
-                                Dim tmp As String = "'" & Format(CDate(cntDetails.Value), "yyyy-MM-dd").ToString & "'"
-                                LoadValue(mcmpX, cntDetails, tmp)
+                                LoadValue(mcmpX, cntDetails, "'" & Format(CDate(cntDetails.Value), "yyyy-MM-dd") & "'")
                             Else
                                 LoadValue(mcmpX, cntDetails, "")
                             End If

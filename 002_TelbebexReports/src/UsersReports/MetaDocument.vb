@@ -516,55 +516,55 @@ Public Class MetaDocument
 
     Private Function RetrieveValue(ByVal keyword As String) As String
         Dim result As String = String.Empty
-        Dim meValue As MetaComponent = Nothing
+        Dim component As MetaComponent = Nothing
         Dim dinamicCommand As String = GetCommandValue(keyword)
 
         If dinamicCommand <> String.Empty Then
             result = dinamicCommand
         ElseIf keyword.Contains(".") Then
-            meValue = Me.Component(keyword.Substring(0, keyword.IndexOf(".")))
-            If Not meValue.ShowCheckbox _
-             Or (meValue.ShowCheckbox And meValue.Checked) Then
+            component = Me.Component(keyword.Substring(0, keyword.IndexOf(".")))
+            If Not component.ShowCheckbox _
+             Or (component.ShowCheckbox And component.Checked) Then
                 Dim fieldIndex As Integer = Val(keyword.Substring(keyword.IndexOf("(") + 1, keyword.IndexOf(")") - keyword.IndexOf("(") - 1))
-                If meValue.Fields.Count > fieldIndex Then
-                    Dim fieldText As String = meValue.Fields(fieldIndex)
+                If component.Fields.Count > fieldIndex Then
+                    Dim fieldText As String = component.Fields(fieldIndex)
                     If fieldText.Contains("@") Then
-                        fieldText = fieldText.Replace("@", GetParsedParameter(meValue.Value1))
+                        fieldText = fieldText.Replace("@", GetParsedParameter(component.Value1))
                     End If
                     result = fieldText
                 End If
             End If
         Else
-            meValue = Me.Component(keyword)
-            If meValue IsNot Nothing Then
+            component = Me.Component(keyword)
+            If component IsNot Nothing Then
                 Dim firstPart As String = String.Empty
-                If meValue.Value1 = "" And meValue.Expression1.IndexOf("@") > -1 Then
+                If component.Value1 = "" And component.Expression1.IndexOf("@") > -1 Then
                     firstPart = ""
                 Else
-                    firstPart = meValue.Expression1
+                    firstPart = component.Expression1
                     If firstPart = "" Then
                         'continue nothing
                     Else
-                        If meValue.Type = TItemType.MultiGoodsGroups Then
-                            firstPart = firstPart.Replace("@", meValue.Value1)
+                        If component.Type = TItemType.MultiGoodsGroups Then
+                            firstPart = firstPart.Replace("@", component.Value1)
                         Else
-                            firstPart = firstPart.Replace("@", GetParsedParameter(meValue.Value1))
+                            firstPart = firstPart.Replace("@", GetParsedParameter(component.Value1))
                         End If
                     End If
                 End If
 
                 Dim secondPart As String = String.Empty
-                If meValue.Value2 = "" And meValue.Expression2.IndexOf("@") > -1 Then
+                If component.Value2 = "" And component.Expression2.IndexOf("@") > -1 Then
                     secondPart = ""
                 Else
-                    secondPart = meValue.Expression2
+                    secondPart = component.Expression2
                     If secondPart = "" Then
                         'continue nothing
                     Else
-                        If meValue.Type = TItemType.MultiGoodsGroups Then
-                            secondPart = secondPart.Replace("@", meValue.Value2)
+                        If component.Type = TItemType.MultiGoodsGroups Then
+                            secondPart = secondPart.Replace("@", component.Value2)
                         Else
-                            secondPart = secondPart.Replace("@", GetParsedParameter(meValue.Value2))
+                            secondPart = secondPart.Replace("@", GetParsedParameter(component.Value2))
                         End If
                     End If
                 End If
