@@ -232,7 +232,7 @@ Public Class VisualReportTests
             Assert.True(File.Exists(Path.Combine(folder, "diagrams(1).pdf")))
             ' Image export: the diagrams stacked in one PNG.
             Dim png As String = Path.Combine(folder, "diagrams.png")
-            GetType(VisualReport).GetMethod("ExportToImage", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(form, {png})
+            GetType(VisualReport).GetMethod("ExportToImage", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(form, {png, Imaging.ImageFormat.Png})
             Using picture As Image = Image.FromFile(png)
                 Assert.Equal(1170, picture.Width)
                 Assert.Equal(827 * 2, picture.Height)

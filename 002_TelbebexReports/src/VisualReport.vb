@@ -680,9 +680,9 @@ Partial Public Class VisualReport
                             End If
                         End Try
                     Case "jpg"
-                        ExportToImage(saveFileName)
+                        ExportToImage(saveFileName, System.Drawing.Imaging.ImageFormat.Jpeg)
                     Case "png"
-                        ExportToImage(saveFileName)
+                        ExportToImage(saveFileName, System.Drawing.Imaging.ImageFormat.Png)
                     Case Else
                         Exit Sub
                 End Select
@@ -710,7 +710,8 @@ Partial Public Class VisualReport
     ''' Export to image function.
     ''' </summary>
     ''' <param name="fileName">Path to new file.</param>
-    Private Sub ExportToImage(ByVal fileName As String)
+    ''' <param name="imageFormat">The format of the chosen file type.</param>
+    Private Sub ExportToImage(ByVal fileName As String, ByVal imageFormat As System.Drawing.Imaging.ImageFormat)
         ' Each diagram gets a fixed 1170 by 827 slot, stacked in one column; three diagrams make a
         ' 1170 by 2481 bitmap.
         Dim imageWidth As Integer = 1170
@@ -726,12 +727,7 @@ Partial Public Class VisualReport
 
         Dim memStream As New MemoryStream()
 
-        Dim saveFormat As System.Drawing.Imaging.ImageFormat = System.Drawing.Imaging.ImageFormat.Png
-        If Path.GetExtension(fileName).ToLower() = ".jpg" Then
-            saveFormat = System.Drawing.Imaging.ImageFormat.Jpeg
-        End If
-
-        exportBitmap.Save(memStream, saveFormat)
+        exportBitmap.Save(memStream, imageFormat)
         Dim exportBytesArray As Byte() = memStream.ToArray()
 
         File.WriteAllBytes(fileName, exportBytesArray)
