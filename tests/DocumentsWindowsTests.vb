@@ -4,6 +4,7 @@
 ' (both previewed, so nothing goes to a printer).
 Imports System.IO
 Imports System.Reflection
+Imports System.Xml.Linq
 Imports Telbebex.Common.CommonModule
 Imports Telbebex.Documents
 Imports Xunit
@@ -263,6 +264,39 @@ Public Class DocumentsWindowsTests
         Assert.Null(AddOnEmptyRow(False, "Sale template", "Payment"))
         Assert.Null(AddOnEmptyRow(False, New String() {Nothing}))
         Assert.Equal("Receipt.rpt, Sale.xls, Payment.rpt", SavedDocuments(2))
+    End Sub
+
+    ''' <summary>Escape in the print settings window closes it.</summary>
+    <Fact>
+    Public Sub EscapeClosesTheSettingsWindow()
+        Dim closing As Boolean
+        Assert.Null(InSettings(
+            Sub(form)
+                AddHandler form.FormClosing, Sub() closing = True
+                GetType(Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(form, {New KeyEventArgs(Keys.Escape)})
+                Assert.True(closing)
+            End Sub))
+    End Sub
+
+    ''' <summary>The catalogue of documents the selection window lists (DocumentDetailsCache), saved and read again: a
+    ''' template saved with a description and no group gives its description back, and one whose saved time can't be
+    ''' read is read again while the catalogue is still built.</summary>
+    <Fact>
+    Public Sub CatalogueKeepsDescriptionsAndOutlivesAnUnreadableTime()
+        Dim cacheFile As String
+        Using first As New DocumentDetailsCache()
+            cacheFile = first.DocumentDetailsCacheFilePath
+        End Using
+        Dim saved As XDocument = XDocument.Load(cacheFile)
+        Dim rows = saved.Root.Elements("Documents").ToList()
+        rows.First(Function(r) r.Element("Path").Value = "Sale.xls").Element("Group").Value = ""
+        rows.First(Function(r) r.Element("Path").Value.EndsWith(".rpt")).Element("LastChange").Value = "no time"
+        saved.Save(cacheFile)
+        Dim cache As DocumentDetailsCache = Nothing
+        Dim building As Task = Task.Run(Sub() cache = New DocumentDetailsCache())
+        Assert.True(building.Wait(30000), "the catalogue was not built")
+        Assert.Equal("A sale filled by its macro", cache.DocumentDetails("Sale.xls").Description)
+        cache.Dispose()
     End Sub
 
 End Class

@@ -189,6 +189,7 @@ Public Class DocumentDetailsCache : Implements IDisposable
                 For Each xFile As FileInfo In xFiles
                     Busy(True)
 
+                    m_WriteDocumentDetailsMutex.WaitOne()
                     Try
                         crystalDocumentsRow = m_cacheTable.Rows.Find(xFile.Name)
 
@@ -204,6 +205,10 @@ Public Class DocumentDetailsCache : Implements IDisposable
                         End If
                     Catch ex As Exception
                         Controls.ErrorReport.ShowError(ex, "Telbebex.Documents.DocumentDetailsCache.LoadCrystalDocuments(" & xFile.Name & ")", "")
+                        ' The file was counted above, so it still counts down here.
+                        DecreaseCrystalDocCount()
+                    Finally
+                        m_WriteDocumentDetailsMutex.ReleaseMutex()
                     End Try
                 Next
             End If
@@ -222,8 +227,11 @@ Public Class DocumentDetailsCache : Implements IDisposable
                 ' m_cacheTable is shared with the other async loads and with the synchronous
                 ' folder loads, so writes to it go through this mutex.
                 m_WriteDocumentDetailsMutex.WaitOne()
-                WriteDocumentDetails(documentDetailsInstance, file.LastWriteTime)
-                m_WriteDocumentDetailsMutex.ReleaseMutex()
+                Try
+                    WriteDocumentDetails(documentDetailsInstance, file.LastWriteTime)
+                Finally
+                    m_WriteDocumentDetailsMutex.ReleaseMutex()
+                End Try
                 m_saveFlag = True
             End Using
         Catch ex As Exception
@@ -273,6 +281,7 @@ Public Class DocumentDetailsCache : Implements IDisposable
             For Each xFile As FileInfo In xFiles
                 Busy(True)
 
+                m_WriteDocumentDetailsMutex.WaitOne()
                 Try
                     excelDocumentsRow = m_cacheTable.Rows.Find(xFile.Name)
 
@@ -285,6 +294,8 @@ Public Class DocumentDetailsCache : Implements IDisposable
                     End If
                 Catch ex As Exception
                     Controls.ErrorReport.ShowError(ex, "Telbebex.Documents.DocumentDetailsCache.LoadExcelDocuments(" & xFile.Name & ")", "")
+                Finally
+                    m_WriteDocumentDetailsMutex.ReleaseMutex()
                 End Try
             Next
         End If
@@ -316,6 +327,7 @@ Public Class DocumentDetailsCache : Implements IDisposable
                     Busy(True)
 
                     ' Try to use the file only if the type is Ok
+                    m_WriteDocumentDetailsMutex.WaitOne()
                     Try
                         userReportsRow = m_cacheTable.Rows.Find(xFile.Name)
 
@@ -347,6 +359,8 @@ Public Class DocumentDetailsCache : Implements IDisposable
                         End If
                     Catch ex As Exception
                         Controls.ErrorReport.ShowError(ex, "Telbebex.Documents.DocumentDetailsCache.LoadUsersReportsAndDocuments(" & xFile.Name & ")", "")
+                    Finally
+                        m_WriteDocumentDetailsMutex.ReleaseMutex()
                     End Try
                 End If
             Next
@@ -384,8 +398,8 @@ Public Class DocumentDetailsCache : Implements IDisposable
                         .Group = CStr(documentDetailsCacheRow("Group"))
                     End If
 
-                    If String.IsNullOrEmpty(CStr(documentDetailsCacheRow("Group"))) Then
-                        .Group = String.Empty
+                    If String.IsNullOrEmpty(CStr(documentDetailsCacheRow("Description"))) Then
+                        .Description = String.Empty
                     Else
                         .Description = CStr(documentDetailsCacheRow("Description"))
                     End If

@@ -133,7 +133,7 @@ Public Class PrintController
             Case Keys.Enter
                 btnSave_Click(sender, e)
             Case Keys.Escape
-                PrintCenterForm_Closing(sender, New System.ComponentModel.CancelEventArgs())
+                Me.Close()
         End Select
     End Sub
 
