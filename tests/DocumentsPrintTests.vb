@@ -286,4 +286,18 @@ Public Class DocumentsPrintTests
         End Using
     End Sub
 
+    ''' <summary>An invoice without a number (its header's InvoiceNo blank) still prints; its e-mail file goes without one.</summary>
+    <Fact>
+    Public Sub InvoiceWithoutANumberStillPrints()
+        Dim data As DataSet = InvoiceData()
+        data.Tables("OperationHeader").Rows(0)("InvoiceNo") = DBNull.Value
+        Using center As New PrintCenter(data, m_data.Db, m_data.Config), dialogs As New DocumentsDialogs()
+            Configure(center, InvoiceEntry, {"Invoice.rpt", "0", "1", "0", "1"})
+            center.Print("Invoice")
+            Assert.Equal(1, dialogs.Seen.Count)
+        End Using
+        Assert.Equal("Invoice.pdf", EmailProperties.AttachmentFileName)
+    End Sub
+
 End Class
+

@@ -1252,11 +1252,13 @@ Public Class PrintCenter
 
     Private Sub SetEmailProperties()
         Dim numberSuffix As String = String.Empty
-        If dsSource.Tables.Contains("OperationHeader") Then
-            ' The account number must convert to a Long. It is padded to ten digits, so "123"
-            ' becomes " 0000000123" and entry 2 then gives "Sale 0000000123.pdf". Without an
-            ' OperationHeader table the suffix is empty and the result is "Sale.pdf".
-            numberSuffix = " " & Format(CLng(GetOperationAcct()), "0000000000")
+        Dim operationAcct As Long
+        If dsSource.Tables.Contains("OperationHeader") AndAlso dsSource.Tables("OperationHeader").Rows.Count > 0 _
+            AndAlso Long.TryParse(GetOperationAcct(), operationAcct) Then
+            ' The account number is padded to ten digits, so "123" becomes " 0000000123" and
+            ' entry 2 then gives "Sale 0000000123.pdf". Without an OperationHeader row or a
+            ' whole account number the suffix is empty and the result is "Sale.pdf".
+            numberSuffix = " " & Format(operationAcct, "0000000000")
         End If
         EmailProperties.IsMessageBox = False
         ' Entry IDs not listed keep whatever file name and subject EmailProperties already held.
@@ -1400,6 +1402,8 @@ Public Class PrintCenter
         Catch ex As Exception
             If m_printAndSendEmail = Commonmodule.PrintAndSendEmail.PrintAndSend OrElse m_printAndSendEmail = Commonmodule.PrintAndSendEmail.Send Then
                 SetMDITempStatusWithColor(String.Format(Resources.Dictionary.GetResource("strErrorEmailSend"), EmailProperties.AttachmentFileName), Color.Red)
+            Else
+                Throw
             End If
         Finally
             If document IsNot Nothing Then
