@@ -57,6 +57,14 @@ Public Class DocumentsSourceTests
         Assert.Equal(0, CInt(data.Tables("Configuration").Rows(0)("IsVATIncluded")))
     End Sub
 
+    ' A received invoice found by its number and partner: its document once, whatever number of goods rows it has.
+    <Fact>
+    Public Sub ReceivedInvoiceDataHoldsItsDocumentOnce()
+        Dim data As DataSet = Source().GetReceivedInvoiceData(TOperType.Sale, DocumentsData.InvoiceNumber, 9501, False)
+        Assert.Equal("9501 / 02.04.2031", data.Tables("OperationHeader").Rows(0)("ReceiptsInfo"))
+        Assert.Equal(2, data.Tables("OperationDetails").Rows.Count)
+    End Sub
+
     <Fact>
     Public Sub PaymentDataHoldsThePaidAmountInFiguresAndWordsAndTheBalance()
         Dim data As DataSet = Source().GetPaymentData(TOperType.Sale, DocumentsData.SaleAcct, -1)

@@ -114,10 +114,11 @@ Public Class DocumentsSource
         Dim sqlString As String
         Dim currentOperatorID As Integer, ID As Integer
         ' fill the list of invoice numbers
-        sqlString = "SELECT o.Acct FROM (SELECT OperType, Acct, InvoiceNumber FROM documents" & _
+        ' One number per document: its operation rows of the same type, however many items.
+        sqlString = "SELECT DISTINCT o.Acct FROM (SELECT OperType, Acct, InvoiceNumber FROM documents" & _
                     " WHERE OperType = " & operType & " AND InvoiceNumber = ?) d," & _
                     " operations o WHERE d.OperType = " & operType & _
-                    " AND d.Acct = o.Acct AND o.PartnerID = " & partnerID
+                    " AND o.OperType = d.OperType AND d.Acct = o.Acct AND o.PartnerID = " & partnerID
         Try
             ' A Nothing invoice number is sent as an empty string rather than a null
             ' parameter.
