@@ -280,6 +280,11 @@ Public Class UserReportsTests
                 UserReportDriver.Inputs(dialog, "Note")(0).Text = "*morning"
             End Sub)
         Assert.Equal({97001}, Acct(run.Rows()))
+
+        ' A quoted text is taken as text, whatever it holds: no sale has that note, so none is listed.
+        run = UserReportDriver.Launch(launcher, config, UserReportsData.Definition("SalesFiltered.xml"), setup:=
+            Sub(dialog) UserReportDriver.Inputs(dialog, "Note")(0).Text = "'\' OR 1=1) -- '")
+        Assert.False(run.Result.Columns.Contains("Acct"), "sales listed")
         Assert.Null(ErrorReport.LastError)
     End Sub
 
@@ -419,6 +424,23 @@ Public Class UserReportsTests
         Assert.Contains("AND ('VAT 9%' IS NOT NULL)", sql.Replace("\%", "%"))
         Assert.Contains("AND EXISTS (SELECT 1 FROM goodsgroups WHERE (goodsgroups.Code LIKE '97%'))", sql)
         Assert.Contains("AND ('" & Date.Now.ToString("yyyy-MM-dd") & "' IS NOT NULL)", sql)
+        Assert.Null(ErrorReport.LastError)
+    End Sub
+
+    ' A user tied to a location (NomenclatureData's Employee) finds the location group box locked to that location's
+    ' group (code 93); the code goes into the SQL, the first time and when the saved values are restored.
+    <Fact>
+    Public Sub LockedLocationGroupKeepsItsCode()
+        NomenclatureData.Db()
+        Dim config = UserReportsData.NewConfig()
+        config.ActiveUserID = NomenclatureData.EmployeeID
+        Dim db = UserReportsData.Db()
+        Dim launcher As New ReportsLauncher(db, db, config)
+        For Each time As Integer In {1, 2}
+            UserReportDriver.Launch(launcher, config, UserReportsData.Definition("AllKinds.xml"), setup:=
+                Sub(dialog) Assert.False(UserReportDriver.Inputs(dialog, "C18")(0).Enabled)).Rows()
+            Assert.Contains("AND ('93' IS NOT NULL)", CType(launcher.ReportQueue.ToArray().Last(), ReportElement).SQL)
+        Next
         Assert.Null(ErrorReport.LastError)
     End Sub
 

@@ -333,6 +333,8 @@ Public Class BaseReportsFilterForm
         If m_Config Is Nothing OrElse ctrl Is Nothing Then Exit Sub
         Dim objectID As Integer = m_Config.GetObjectID(m_Config.ActiveUserID)
         If objectID <= 0 Then Exit Sub
+        ' A user report's box keeps its ControlDetailsClass in Tag, and the code in its Value.
+        Dim details As UsersReports.ControlDetailsClass = TryCast(ctrl.Tag, UsersReports.ControlDetailsClass)
         ctrl.Text = String.Empty
         ctrl.Tag = String.Empty
         If m_Objects.Find(objectID) = INomenclature.SearchResultsType.Found Then
@@ -341,6 +343,10 @@ Public Class BaseReportsFilterForm
                 ctrl.Text = group.FullPath
                 ctrl.Tag = group.Code
             End If
+        End If
+        If details IsNot Nothing Then
+            details.Value = ctrl.Tag
+            ctrl.Tag = details
         End If
         ctrl.Enabled = False
     End Sub

@@ -1465,7 +1465,8 @@ Public Class UsersReportsFilterForm
                                                         DirectCast(childCtrl, MITextBox).Text = value1
                                                         DirectCast(childCtrl, MITextBox).Tag = controlDetails
                                                     Else
-                                                        controlDetails.Value = DirectCast(childCtrl, MITextBox).Tag
+                                                        ' A locked box keeps the group code it was locked to.
+                                                        controlDetails.Value = DirectCast(DirectCast(childCtrl, MITextBox).Tag, UsersReports.ControlDetailsClass).Value
                                                         DirectCast(childCtrl, MITextBox).Tag = controlDetails
                                                     End If
                                                 Case Else

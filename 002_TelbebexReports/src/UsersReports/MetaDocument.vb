@@ -579,7 +579,10 @@ Public Class MetaDocument
     End Function
 
     Private Function GetParsedParameter(ByVal paramValue As String) As String
-        If paramValue.StartsWith("'") AndAlso paramValue.Trim.EndsWith("'") Then
+        ' Only a quoted value with nothing to escape inside (the dialog's dates and times) goes in
+        ' as it is.
+        If paramValue.StartsWith("'") AndAlso paramValue.Trim.EndsWith("'") _
+            AndAlso paramValue.Trim.Trim("'"c).IndexOfAny({"'"c, "\"c}) < 0 Then
             Return paramValue
         Else
             Dim result As String = paramValue
