@@ -24,7 +24,7 @@ Public Class VisualReportTests
     ''' Rows of their own in February 2034 (names "VR ...", IDs 93401.. as the diagrams leave out the built-in
     ''' rows with ID 1): deliveries of 10 apples at 10 (paid 100), sales of
     ''' 3 apples at 10 and 1 pear at 20 on Monday 6 February (due 50, paid 50) and of 2 apples at 10 on Wednesday
-    ''' 15 February (due 20, unpaid).
+    ''' 15 February (due 20, unpaid); a payment due of 30 on 6 March, unpaid.
     ''' </summary>
     Public Shared Function Db() As Telbebex.Data.Database
         Dim database As Telbebex.Data.Database = TestDb.Open()
@@ -53,7 +53,8 @@ Public Class VisualReportTests
                                            New Object() {1, 93401, supplier, 100.0, 1, -1, New Date(2034, 2, 2)},
                                            New Object() {2, 93401, client, 50.0, -1, 1, New Date(2034, 2, 6)},
                                            New Object() {2, 93401, client, 50.0, 1, 1, New Date(2034, 2, 6)},
-                                           New Object() {2, 93402, client, 20.0, -1, 1, New Date(2034, 2, 15)}}
+                                           New Object() {2, 93402, client, 20.0, -1, 1, New Date(2034, 2, 15)},
+                                           New Object() {2, 93403, client, 30.0, -1, 1, New Date(2034, 3, 6)}}
                     database.ExecuteNonQuery("INSERT INTO payments (OperType, Acct, PartnerID, Qtty, Mode, Sign, `Date`, UserID, ObjectID) " &
                                              "VALUES (?, ?, ?, ?, ?, ?, ?, ?, ?)", r(0), r(1), r(2), r(3), r(4), r(5), r(6), user, shop)
                 Next
@@ -151,6 +152,8 @@ Public Class VisualReportTests
         AssertFigures("VR Client=20", Diagram(Due, 0, -1))
         AssertFigures("15.2.34=20", Diagram(Due, 3, -1))
         AssertFigures("13.2.34 - 19.2.34=20", Diagram(Due, 3, 4))
+        ' The client's two unpaid accounts by day: one figure a day.
+        AssertFigures("VR Client|15.2.34=20; VR Client|6.3.34=30", Diagram(Due, 0, 3, toDate:=New Date(2034, 3, 31)))
         ' Profits total: every income row; expenses: every expense row; profit: all rows.
         AssertFigures("VR Client=120", Diagram(ProfitsTotal, 0, -1))
         AssertFigures("VR Supplier=200", Diagram(Expenses, 0, -1))

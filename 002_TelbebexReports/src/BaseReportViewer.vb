@@ -285,8 +285,10 @@ Public Class BaseReportViewer
                     End If
                     For Each row As DataRow In data.Rows
                         ' Column 0 is Value and column 1 is Category, following the SELECT order.
-                        ' Rows with the same category are merged by summing Value.
-                        If row.Item(1).ToString = dataCopy.Rows(i).Item("Category").ToString Then
+                        ' Rows with the same category, and the same group when one is chosen, are
+                        ' merged by summing Value.
+                        If row.Item(1).ToString = dataCopy.Rows(i).Item("Category").ToString _
+                        AndAlso (Not data.Columns.Contains("Group") OrElse row.Item("Group").ToString = dataCopy.Rows(i).Item("Group").ToString) Then
                             row.Item(0) = CInt(row.Item(0)) + CInt(dataCopy.Rows(i).Item("Value"))
                             rowIsFound = True
                             Exit For
@@ -301,8 +303,9 @@ Public Class BaseReportViewer
                 data.Columns.Remove("Count")
             End If
         Catch ex As Exception
-            ' On any failure, the columns the report binds to are added instead of the error being
-            ' passed on.
+            ' On any failure, an empty table with the columns the report binds to is shown instead
+            ' of the error being passed on.
+            data = New DataTable
             data.Columns.Add("Value")
             data.Columns.Add("Category")
             data.Columns.Add("Group")
