@@ -71,6 +71,13 @@ Public Class ReportsListsTests
         table = ReportsData.Run(dbl)
         Assert.Equal(1, table.Rows.Count)
         Assert.Equal("RPT rent", table.Rows(0)("Description"))
+        ' Sorted by incoming, by expense and by type, with the location, group and user columns shown too.
+        dbl = ReportsData.Prep(Make("CashBook_DBL"))
+        ReportsData.SetP(dbl, "pExtra", "0")
+        For Each sort In {({"2", "RPT rent", "RPT takings"}), ({"3", "RPT takings", "RPT rent"}), ({"5", "RPT takings", "RPT rent"})}
+            ReportsData.SetP(dbl, "pSortBy", sort(0))
+            Assert.Equal(sort.Skip(1), ReportsData.Run(dbl).Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("Description"))))
+        Next
     End Sub
 
     ''' <summary>ECRReceiptReport_Form: the date and the hour of the day are joined.</summary>
@@ -139,6 +146,11 @@ Public Class ReportsListsTests
         Dim table As DataTable = ReportsData.Run(dbl)
         Assert.Equal(7.0, ReportsData.Sum(table, "Qtty"))
         Assert.Equal(-4.0, CDbl(table.Select("ItemID = 9001")(0)("Availability")))
+        ' Sorted by location: the first column sorted on is the location's name.
+        ReportsData.SetP(dbl, "pSortBy", "1")
+        table = ReportsData.Run(dbl)
+        Dim sortedOn As Integer = CInt(Text.RegularExpressions.Regex.Match(dbl.SQL, "ORDER BY\s+(\d+)").Groups(1).Value)
+        Assert.Equal("Object", table.Columns(sortedOn - 1).ColumnName)
     End Sub
 
     ''' <summary>GoodsQuantityOnDate: stock at one location on a date, at recalculated prices.</summary>
@@ -212,6 +224,22 @@ Public Class ReportsListsTests
         Assert.Equal(2, table.Select("GoodName LIKE 'RPT*'").Length)
         Assert.Empty(table.Select("ItemID = 9002"))
         Assert.Contains(Telbebex.Resources.Dictionary.GetResource("strGoodPrintName"), CStr(table.Select("ItemID = 9003")(0)("DubplicateProperties")))
+    End Sub
+
+    ' The third barcode field lists codes: each later row sharing one of them is a duplicate.
+    <Fact>
+    Public Sub DuplicatesOfEachCodeOfTheThirdBarcode()
+        Dim table As New DataTable()
+        For Each column As String In {"GoodName", "GoodName2", "Code", "Barcode1", "Barcode2", "Barcode3"}
+            table.Columns.Add(column, GetType(String))
+        Next
+        table.Rows.Add("Juice", "", "1", "", "", "111, 222")
+        table.Rows.Add("Water", "", "2", "111", "", "")
+        table.Rows.Add("Milk", "", "3", "222", "", "")
+        table.Rows.Add("Bread", "", "4", "333", "", "")
+        Dim processor As New DublicatedNomenclatures_PostProcessor()
+        processor.Process(table)
+        Assert.Equal({"Juice", "Water", "Milk"}, table.Select().Select(Function(r) CStr(r("GoodName"))))
     End Sub
 
     ''' <summary>Owner's dashboard: every figure runs; today's cash; the unpaid documents' columns.</summary>

@@ -134,16 +134,14 @@ Public Class CashBook_DBL
             Case 1
                 m_oSQL = m_oSQL & " 2, "
             Case 2
+                ' Incoming follows Date and Description; Expense follows Incoming when it is
+                ' selected; Type follows both.
                 If pQuantity.InSELECT Then
-                    If pGoodPrice.InSELECT Then
-                        m_oSQL = m_oSQL & CStr(m_ColumnCounter - 1) & ", "
-                    Else
-                        m_oSQL = m_oSQL & CStr(m_ColumnCounter) & ", "
-                    End If
+                    m_oSQL = m_oSQL & " 3, "
                 End If
             Case 3
                 If pGoodPrice.InSELECT Then
-                    m_oSQL = m_oSQL & CStr(m_ColumnCounter) & ", "
+                    m_oSQL = m_oSQL & CStr(3 + If(pQuantity.InSELECT, 1, 0)) & ", "
                 End If
             Case 4
                 If pObjectName.InSELECT Then
@@ -151,7 +149,7 @@ Public Class CashBook_DBL
                 End If
             Case 5
                 If pExtra.InSELECT Then
-                    m_oSQL = m_oSQL & " 3, "
+                    m_oSQL = m_oSQL & CStr(3 + If(pQuantity.InSELECT, 1, 0) + If(pGoodPrice.InSELECT, 1, 0)) & ", "
                 End If
         End Select
 

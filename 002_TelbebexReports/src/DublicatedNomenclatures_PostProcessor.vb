@@ -54,14 +54,13 @@ Public Class DublicatedNomenclatures_PostProcessor
                 End If
 
                 ' Barcode3 holds comma-separated codes, and each part is trimmed before searching.
-                ' After the first part with a match, the remaining parts are not searched.
+                ' Every part is searched, so each later row sharing one of them is labelled.
                 If Not String.IsNullOrEmpty(Me.sourceTable.Rows(i)("Barcode3").ToString().Trim) Then
                     Dim barcodes() As String = Me.sourceTable.Rows(i)("Barcode3").ToString.Split(","c)
 
                     For Each Barcode As String In barcodes
                         If SearchInBarcodes(Barcode.Trim, i + 1) Then
                             AddMatchingProperty("strBarcode3", i)
-                            Exit For
                         End If
                     Next
 

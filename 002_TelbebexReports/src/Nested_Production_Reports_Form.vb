@@ -239,7 +239,7 @@ Public Class QttyBalance_DBL
                 m_oSQL += " 3, "
             Case 1
                 If pObjectName.InSELECT Then
-                    m_oSQL += " 4 ,3 ,"
+                    m_oSQL += " 6 ,3 ,"
                 End If
             Case 2
                 m_oSQL += " " & m_ColumnCounter - 1 & ",3 ,"
