@@ -74,12 +74,19 @@ Namespace StandIns
     Public Class WordTables
         ''' <summary>A table over the range; its cells are not kept, as the program then replaces the range's text.</summary>
         Public Function Add(ByVal Range As Object, ByVal NumRows As Object, ByVal NumColumns As Object) As WordTable
-            Return New WordTable
+            If CInt(NumRows) < 1 OrElse CInt(NumColumns) < 1 Then Throw New COMException("The number must be between 1 and 63.")
+            Return New WordTable With {.Rows = CInt(NumRows), .Columns = CInt(NumColumns)}
         End Function
     End Class
 
     Public Class WordTable
+        Friend Rows, Columns As Integer
+
+        ''' <summary>Rows and columns are numbered from 1, as in Word.</summary>
         Public Function Cell(ByVal Row As Object, ByVal Column As Object) As WordCell
+            If CInt(Row) < 1 OrElse CInt(Row) > Rows OrElse CInt(Column) < 1 OrElse CInt(Column) > Columns Then
+                Throw New COMException("The requested member of the collection does not exist.")
+            End If
             Return New WordCell
         End Function
     End Class

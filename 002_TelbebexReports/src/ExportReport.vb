@@ -608,7 +608,9 @@ Partial Public Class ExportReport
             Doc = Word.Documents.Add
             SelectedRange = Doc.Range
 
-            TableObject = Doc.Tables.Add(SelectedRange, m_DataView.Count - 1, m_ColCount - 1)
+            ' Word numbers a table's rows and columns from 1: the header row and one row per data
+            ' row, one column per exported column.
+            TableObject = Doc.Tables.Add(SelectedRange, m_DataView.Count + 1, m_ColCount)
 
             With TableObject
 
@@ -616,11 +618,11 @@ Partial Public Class ExportReport
                 For Col = 0 To m_ColCount - 1
                     If Col = m_ColCount - 1 Then
                         strValues += m_ColHeaders(Col)
-                        TableObject.Cell(1, Col).Range = m_ColHeaders(Col)
-                        TableObject.Cell(1, Col).Width = 40
+                        TableObject.Cell(1, Col + 1).Range = m_ColHeaders(Col)
+                        TableObject.Cell(1, Col + 1).Width = 40
                     Else
-                        TableObject.Cell(1, Col).Range = m_ColHeaders(Col)
-                        TableObject.Cell(1, Col).Width = 40
+                        TableObject.Cell(1, Col + 1).Range = m_ColHeaders(Col)
+                        TableObject.Cell(1, Col + 1).Width = 40
                         strValues += m_ColHeaders(Col) & vbTab
                     End If
                 Next
