@@ -432,6 +432,21 @@ Public Class ReportFormsTests
         Assert.Equal(2, run.Rows().Count(Function(r) CInt(r("RootDocNumber")) = 9108))
     End Sub
 
+    ' The all-documents report's operation list: "Received debit notes" gives the received debit notes.
+    <Fact>
+    Public Sub AllDocumentsOfTheChosenOperation()
+        Dim config = ReportFormDriver.NewConfig()
+        Dim run = ReportFormDriver.RunForm(New OperationsReport_Form(ReportsData.Db(), ReportsData.Db(), config), ReportType.rpt_AllDocuments,
+            Sub(f)
+                Dim list = ReportFormDriver.Box(Of MICheckedComboBox)(f, "ccbOperation")
+                For i As Integer = 0 To list.Items.Count - 1
+                    list.SetItemChecked(i, CType(list.Items(i), ComboItem).Name = "Received debit notes", True)
+                Next
+            End Sub)
+        Assert.NotEmpty(run.Rows())
+        Assert.All(run.Rows(), Sub(r) Assert.Equal(CInt(TOperType.ReceivedDebitNote), CInt(r("OperTypeInvisible"))))
+    End Sub
+
     ' The application log sorted by message with the user column off: the sort list is Date, Message, Source and the
     ' data layer numbers Date 1, User 2, Message 3 (the dialog sent 2 = user before).
     <Fact>

@@ -396,13 +396,13 @@ Partial Public Class OperationsReport_Form
                 cmbItem = New Common.ComboItem
 
                 cmbItem.Value = CInt(CommonModule.DocumentTypes.rpt_TakedDebitNotes)
-                cmbItem.Name = Telbebex.Resources.Dictionary.GetResource("chbReceiveCreditNotes.Text")
+                cmbItem.Name = Telbebex.Resources.Dictionary.GetResource("chbReceiveDebitNotes.Text")
                 ccbOperation.Items.Add(cmbItem)
 
                 cmbItem = New Common.ComboItem
 
                 cmbItem.Value = CInt(CommonModule.DocumentTypes.rpt_TakedCreditNotes)
-                cmbItem.Name = Telbebex.Resources.Dictionary.GetResource("chbReceiveDebitNotes.Text")
+                cmbItem.Name = Telbebex.Resources.Dictionary.GetResource("chbReceiveCreditNotes.Text")
                 ccbOperation.Items.Add(cmbItem)
             ' The documents list is the only list that includes revision and transfer entries. It
             ' omits recipes and the received note types.
