@@ -296,6 +296,15 @@ Public Class ChartReportTests
         End Using
     End Function
 
+    ' A definition of one chart: that chart is drawn and Create can be pressed again.
+    <Fact>
+    Public Sub DefinitionOfOneChartDrawsIt()
+        Using New Definitions(Definition("One chart", Nothing))
+            Assert.Contains("Chart Seller One=7701", Run("One chart", Sub(f)
+                                                                    End Sub)(0))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub DefinitionsAboveTheUsersLevelAreNotListed()
         Db()

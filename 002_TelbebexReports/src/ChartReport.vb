@@ -406,8 +406,8 @@ Partial Public Class ChartReport
                     Sub()
                         'Load the data and charts
                         For Each chart In chartControls
-                            'If the current chart is null get the next chart 
-                            If Not chart Is Nothing Then
+                            'If the current chart is null, or the report defines fewer charts, get the next chart
+                            If Not chart Is Nothing AndAlso downloadingChartIndex < charts(selectedReportIndex).Charts.Count Then
                                 'Clears the lists with labels and values
                                 labelsList.Clear()
                                 valuesList.Clear()
@@ -604,8 +604,8 @@ Partial Public Class ChartReport
                                                        End Select
                                                        'return to next chart 
                                                        downloadingChartIndex += 1
-                                                       'if the current chart is last break the loop
-                                                       If downloadingChartIndex > chartControls.Count() - 1 Then
+                                                       'if the current chart is the report's last break the loop
+                                                       If downloadingChartIndex > charts(selectedReportIndex).Charts.Count - 1 Then
 
                                                            'If the last chart is drawn tell if we can create a report again 
                                                            If Not downloadVisualizationTokenSource Is Nothing Then
@@ -622,7 +622,7 @@ Partial Public Class ChartReport
                                     ' here. The chart is skipped, but progress still moves on so
                                     ' later charts load and the run can finish.
                                     downloadingChartIndex += 1
-                                    If downloadingChartIndex > chartControls.Count() - 1 Then
+                                    If downloadingChartIndex > charts(selectedReportIndex).Charts.Count - 1 Then
                                         If Not downloadVisualizationTokenSource Is Nothing Then
                                             downloadVisualizationTokenSource.Cancel()
                                         End If
