@@ -94,6 +94,7 @@ Public Class CrystalTests
             "<Section Name=""DetailSection1""/>" &
             "<Section Name=""PageFooterSection1""><Text Name=""Foot"">strLicFooter</Text><Line Name=""lnPageFooter"" Left=""0"" Right=""500""/></Section>" &
             "<Subreport Name=""Totals""><Parameter Name=""@activeuserid""/><Section Name=""ReportHeaderSection1""><Text Name=""t"">Totals here</Text></Section></Subreport>" &
+            "<Subreport Name=""Notes""><Section Name=""ReportHeaderSection1""><Text Name=""n"">strTotal:</Text></Section></Subreport>" &
             "</Report>")
         Try
             Dim ds As DataSet = SaleData()
@@ -113,6 +114,9 @@ Public Class CrystalTests
                 Assert.DoesNotContain("[OperationHeader]", text)
                 Assert.True(lines.IndexOf("Head line") < lines.IndexOf("[Sales]"))
                 Assert.Contains("Totals here", text)
+                ' Each subreport's texts are translated, the second's too.
+                Assert.Contains(Telbebex.Resources.Dictionary.GetResource("strTotal") & ":", text)
+                Assert.DoesNotContain("strTotal", text)
                 ' HideDocumentFooter blanks the footer text and collapses the footer line.
                 Assert.DoesNotContain("strLicFooter", text)
                 Dim line As CrystalDecisions.CrystalReports.Engine.LineObject = doc.ReportDocument.ReportDefinition.Sections(2).ReportObjects.OfType(Of CrystalDecisions.CrystalReports.Engine.LineObject)().Single()

@@ -433,10 +433,10 @@ Public Class CrystalReportsDocument
                 Next
             Next
 
-            If _CrystalReportSubReportsCount > 0 Then
+            For subreportIndex As Integer = 0 To _CrystalReportSubReportsCount - 1
 
 
-                MyReportDefinition = CType(lc_CrystalRPT, CrystalDecisions.CrystalReports.Engine.ReportDocument).Subreports(0).ReportDefinition
+                MyReportDefinition = CType(lc_CrystalRPT, CrystalDecisions.CrystalReports.Engine.ReportDocument).Subreports(subreportIndex).ReportDefinition
 
                 For Each MySection In MyReportDefinition.Sections
 
@@ -478,7 +478,7 @@ Public Class CrystalReportsDocument
                     Next
                 Next
 
-            End If
+            Next
 
         Catch ex As Exception
             ErrorReport.ShowError(ex, "CrystalReportsDocument.ParseResources", "")
