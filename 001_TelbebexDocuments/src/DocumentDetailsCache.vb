@@ -182,8 +182,8 @@ Public Class DocumentDetailsCache : Implements IDisposable
                 xFiles = x.GetFiles("*.rpt")
 
                 ' Adds every file up front, so the counter can reach zero only after each file
-                ' has decremented once, either synchronously in the Else branch or through the
-                ' BeginInvoke callback.
+                ' has decremented once, either synchronously in the Else branch or the Catch, or
+                ' through the BeginInvoke callback.
                 m_CrystalDocCount += xFiles.Length
 
                 For Each xFile As FileInfo In xFiles

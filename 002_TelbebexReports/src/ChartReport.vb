@@ -397,9 +397,9 @@ Partial Public Class ChartReport
 
             If setChartDataTask Is Nothing OrElse setChartDataTask.Status = TaskStatus.Canceled OrElse
                 setChartDataTask.Status = TaskStatus.RanToCompletion Then
-                ' Loads the four charts one after another on a worker thread.
-                ' downloadingChartIndex picks both the chart definition (Charts(0) to Charts(3) of
-                ' the selected report) and the point where the loading animation starts. Invoke
+                ' Loads the charts one after another on a worker thread, up to four, as many as the
+                ' selected report defines. downloadingChartIndex picks both the chart definition
+                ' (Charts(0) onwards) and the point where the loading animation starts. Invoke
                 ' waits for the UI delegate, so the index has already moved on when the next loop
                 ' step reads it.
                 setChartDataTask = New Task(
