@@ -167,6 +167,16 @@ Public Class VisualReportTests
         AssertFigures("VR Apples=30; VR Pears=20", Diagram(Sales, 0, -1, toDate:=New Date(2034, 2, 10)))
     End Sub
 
+    ' A diagram whose query fails, made by the viewer that showed one before: empty, not the last one's figures.
+    <Fact>
+    Public Sub FailedQueryAfterADiagramShowsNoFigures()
+        Using viewer As New BaseReportViewer(Nothing, Db())
+            viewer.CreateReportViewerObject(Sales, 0, -1, False, False, DateFrom, DateTo, "Sales")
+            viewer.CreateReportViewerObject(Sales, 9, -1, False, False, DateFrom, DateTo, "No such category")
+            Assert.Equal(0, Field(Of DataTable)(viewer, "data").Rows.Count)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub DiagramRendersThroughItsDefinition()
         Using viewer As New BaseReportViewer(Nothing, Db())
