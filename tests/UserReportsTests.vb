@@ -343,6 +343,16 @@ Public Class UserReportsTests
         Assert.Null(ErrorReport.LastError)
     End Sub
 
+    ' With every condition empty the WHERE goes, and the query keeps its texts as written.
+    <Fact>
+    Public Sub EmptyConditionsKeepTheQuerysTexts()
+        Dim document As New MetaDocument(UserReportsData.Definition("SalesFiltered.xml"), UserReportsData.NewConfig())
+        document.SQL = "SELECT o.Acct AS Acct, IF(o.OperType = 2, 'Sale', 'Delivery') AS UrKind FROM operations o INNER JOIN goods g ON g.ID = o.GoodID AND g.Code LIKE 'UR-%' where $Note order by o.Acct"
+        Assert.True(document.GenerateSQL())
+        Dim kinds = UserReportsData.Db().ExecuteDataset(document.FinalSQL).Tables(0).Select().Select(Function(r) CStr(r("UrKind")))
+        Assert.Equal({"Sale", "Delivery"}, kinds.Distinct().ToArray())
+    End Sub
+
     ' noFilters runs at once, with no dialog and no filter: every sale of the UR goods.
     <Fact>
     Public Sub WithoutFiltersRunsAtOnce()

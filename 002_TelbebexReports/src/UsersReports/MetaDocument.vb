@@ -735,7 +735,7 @@ Public Class MetaDocument
              sSQL.ToLower.Substring(i1).Trim.StartsWith("group") Or _
              sSQL.ToLower.Substring(i1).Trim.StartsWith("having")) Then
 
-                sSQL = sSQL.ToLower.Substring(0, sSQL.IndexOf("where")) + sSQL.ToLower.Substring(sSQL.IndexOf("where") + 5)
+                sSQL = sSQL.Substring(0, sSQL.IndexOf("where")) + sSQL.Substring(sSQL.IndexOf("where") + 5)
 
                 Return True
 
