@@ -241,6 +241,12 @@ Public Class ReportsOperationsTests
         ReportsData.SetP(dbl, "pOperationType", "1")
         Dim table As DataTable = ReportsData.Run(dbl)
         Assert.Equal(21.0 + 10.0, ReportsData.Sum(table, "Sum", "Name LIKE 'RPT*'"))
+        ' Sorted by quantity (4) and by amount (5), with the goods' and the location's columns shown.
+        For Each sort As String In {"4|Qtty", "5|Sum"}
+            ReportsData.SetP(dbl, "pSortBy", sort.Split("|"c)(0))
+            Dim values = ReportsData.Run(dbl).Select("IsTotal = 0").Select(Function(r) CDbl(r(sort.Split("|"c)(1)))).ToArray()
+            Assert.Equal(values.OrderBy(Function(v) v).ToArray(), values)
+        Next
     End Sub
 
     ''' <summary>OperationsPeriod_Form without lots: deliveries of March 2031 in a month column.</summary>

@@ -30,7 +30,7 @@ Public Class OperationsGrouping_DBL
       End If
       m_ColumnCounter += 1
       m_sSQL &= " goods.Code, "
-      m_ColumnCounter += 2
+      m_ColumnCounter += 3
     End If
 
 
@@ -57,7 +57,7 @@ Public Class OperationsGrouping_DBL
 
     If (Me.pObjectName.InSELECT) Then
       m_sSQL &= "objects.Name AS ObjectName, operations.ObjectID AS LocationID, "
-      m_ColumnCounter += 1
+      m_ColumnCounter += 2
     End If
 
     If (Me.pObjectGroup.InSELECT) Then
