@@ -121,6 +121,8 @@ Public Class PrintController
 
         Catch Ex As Exception
             ErrorReport.ShowError(Ex, "Telbebex Warehouse.Documents.PrintCenterForm.frmMain_Load()", "")
+        Finally
+            Common.CommonModule.Busy(False)
         End Try
     End Sub
 
@@ -334,7 +336,8 @@ Public Class PrintController
     End Sub
 
     Private Sub btnPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPreview.Click
-        If dgDocuments.SelectedRows.Count > 0 AndAlso dgDocuments.SelectedRows(0).Cells("clnType").Value IsNot Nothing Then
+        If dgDocuments.SelectedRows.Count > 0 AndAlso dgDocuments.SelectedRows(0).Cells("clnType").Value IsNot Nothing _
+           AndAlso dgDocuments.SelectedRows(0).Cells("clnType").Value IsNot DBNull.Value Then
             ' FilePath and the numeric Type of the selected document select what is previewed.
             printCenter.Preview(CStr(dgDocuments.SelectedRows(0).Cells("clnFilePath").Value), _
                                 CType(CInt(dgDocuments.SelectedRows(0).Cells("clnTypeInv").Value), PrintCenter.TExternalElementType))
