@@ -2,10 +2,12 @@
 ' an entry point's document set to preview, a second document (an Excel template) added through the selection
 ' window with two copies, saved; then the print centre produces that entry point's documents with those settings
 ' (both previewed, so nothing goes to a printer).
+Imports System.Globalization
 Imports System.IO
 Imports System.Reflection
 Imports System.Xml.Linq
 Imports Telbebex.Common.CommonModule
+Imports Telbebex.Controls
 Imports Telbebex.Documents
 Imports Xunit
 
@@ -266,6 +268,17 @@ Public Class DocumentsWindowsTests
         Assert.Equal("Receipt.rpt, Sale.xls, Payment.rpt", SavedDocuments(2))
     End Sub
 
+    ''' <summary>Preview on the empty row left by a cancelled choice (no document yet) previews nothing.</summary>
+    <Fact>
+    Public Sub PreviewOfTheEmptyRowShowsNothing()
+        Assert.Null(InSettings(
+            Sub(form)
+                ChooseEmptyRow(Find(Of DataGridView)(form, "dgDocuments"))
+                Find(Of Button)(form, "btnPreview").PerformClick()
+            End Sub,
+            Sub(form) If TypeOf form Is DocumentSelectionForm Then Find(Of Button)(form, "btnCancel").PerformClick()))
+    End Sub
+
     ''' <summary>Escape in the print settings window closes it.</summary>
     <Fact>
     Public Sub EscapeClosesTheSettingsWindow()
@@ -297,6 +310,21 @@ Public Class DocumentsWindowsTests
         Assert.True(building.Wait(30000), "the catalogue was not built")
         Assert.Equal("A sale filled by its macro", cache.DocumentDetails("Sale.xls").Description)
         cache.Dispose()
+
+        ' Times saved in a culture with another time separator are read back.
+        File.Delete(cacheFile)
+        ErrorReport.LastError = Nothing
+        Dim culture As CultureInfo = CultureInfo.CurrentCulture
+        CultureInfo.CurrentCulture = New CultureInfo("fi-FI")
+        Try
+            For Each build As Integer In {1, 2}
+                cache = New DocumentDetailsCache()
+                cache.Dispose()
+            Next
+        Finally
+            CultureInfo.CurrentCulture = culture
+        End Try
+        Assert.Null(ErrorReport.LastError)
     End Sub
 
 End Class

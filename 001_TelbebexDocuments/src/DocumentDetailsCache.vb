@@ -489,7 +489,7 @@ Public Class DocumentDetailsCache : Implements IDisposable
             documentDetailsCacheRow("UserLevel") = CStr(details.UserLevel)
             ' The time is stored to the second only. FileWasModified relies on this
             ' resolution.
-            documentDetailsCacheRow("LastChange") = lastChange.ToString(TimeStampDateTimeFormat)
+            documentDetailsCacheRow("LastChange") = lastChange.ToString(TimeStampDateTimeFormat, CultureInfo.InvariantCulture)
             documentDetailsCacheRow("Author") = details.Author
 
             If newDocumentDetails Then
@@ -560,7 +560,7 @@ Public Class DocumentDetailsCache : Implements IDisposable
                 If File.Exists(result) Then
                     Dim fileX As FileInfo
                     fileX = New FileInfo(result)
-                    Row("LastChange") = fileX.LastWriteTime.ToString(TimeStampDateTimeFormat)
+                    Row("LastChange") = fileX.LastWriteTime.ToString(TimeStampDateTimeFormat, CultureInfo.InvariantCulture)
                 End If
             Next
         End If
@@ -662,7 +662,7 @@ Public Class DocumentDetailsCache : Implements IDisposable
             ' A version of 3 is written as "3". ValideTemplateXMLSchema reads it back with
             ' CDbl.
             docsPropertiesRow("Version") = CStr(DocumentDetailsCacheVersion)
-            docsPropertiesRow("LastUpdate") = Now.ToString(TimeStampDateTimeFormat)
+            docsPropertiesRow("LastUpdate") = Now.ToString(TimeStampDateTimeFormat, CultureInfo.InvariantCulture)
             docsPropertiesTable.Rows.Add(docsPropertiesRow)
 
             docsDetailsDataSet.Tables.Add(docsPropertiesTable)
