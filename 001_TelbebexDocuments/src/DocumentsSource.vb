@@ -58,8 +58,7 @@ Public Class DocumentsSource
         End If
         ' Only DocumentType values 0, 1 and 2 are taken, passed as the last three parameters.
         sqlString = "SELECT Acct FROM documents WHERE OperType IN (?, ?) AND InvoiceNumber = ? AND DocumentType IN (?, ?, ?)"
-        ' On an exception, the lists keep what was read so far and the DataSet is still built
-        ' from them.
+        ' An exception is passed on: no DataSet is built from the part of the lists read so far.
         Try
             reader = dbConnection.ExecuteReader(sqlString, paramValues)
             While reader.Read()
@@ -89,7 +88,7 @@ Public Class DocumentsSource
                 operatorID = currentOperatorID
             End If
         Catch ex As Exception
-
+            Throw
         End Try
         ' get document data
         Return GetDocumentData(operType, docNumbers.ToArray(), dates.ToArray(), _
@@ -147,7 +146,7 @@ Public Class DocumentsSource
                 operatorID = currentOperatorID
             End If
         Catch ex As Exception
-
+            Throw
         End Try
         ' get document data
         Return GetDocumentData(operType, docNumbers.ToArray(), dates.ToArray(), _
